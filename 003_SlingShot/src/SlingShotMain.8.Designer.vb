@@ -1,0 +1,51 @@
+Partial Class SlingShotMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MnuWindmillOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuGameInfo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuGameInPut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TableLayoutPanel13 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents Label117 As System.Windows.Forms.Label
+    Friend WithEvents TableLayoutPanel14 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel15 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents MnuRecord As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuRecordDisp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents Runner01 As System.Windows.Forms.Label
+    Friend WithEvents Runner02 As System.Windows.Forms.Label
+    Friend WithEvents Runner03 As System.Windows.Forms.Label
+    Friend WithEvents Batter0 As System.Windows.Forms.Label
+    Friend WithEvents Batter1 As System.Windows.Forms.Label
+    Friend WithEvents MenuBatterRunner As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuBRSetting As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RLabel As System.Windows.Forms.Label
+    Friend WithEvents BLabel As System.Windows.Forms.Label
+    Friend WithEvents Runner11 As System.Windows.Forms.Label
+    Friend WithEvents Runner12 As System.Windows.Forms.Label
+    Friend WithEvents Runner13 As System.Windows.Forms.Label
+    Friend WithEvents PictureBox00 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox01 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox02 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox03 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox10 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox11 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox12 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox13 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label118 As System.Windows.Forms.Label
+    Friend WithEvents Label119 As System.Windows.Forms.Label
+    Friend WithEvents MenuHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MnuVersion As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MnuSuspend As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BreakIn As System.Windows.Forms.Label
+    Friend WithEvents Combo09 As System.Windows.Forms.ComboBox
+    Friend WithEvents Combo08 As System.Windows.Forms.ComboBox
+    Friend WithEvents Combo07 As System.Windows.Forms.ComboBox
+End Class
