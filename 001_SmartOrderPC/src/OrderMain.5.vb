@@ -14,7 +14,6 @@ Partial Public Class OrderMain
     Inherits System.Windows.Forms.Form
 
     Const StaffCt As Integer = 11
-    Dim DataFiles()() As String
 
     Const fWidth As Integer = 320   'VIDEOサイズ 幅
     Const fHeight As Integer = 240  'VIDEOサイズ 高さ

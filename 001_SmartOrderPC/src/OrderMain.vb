@@ -24,7 +24,7 @@ Partial Public Class OrderMain
     Dim WorkFolder As String = ""  '作業用フォルダ
     Dim ZipFolder As String = "" 'ZIPを入れるフォルダ
     Dim ExtractFolder As String = "" '解凍用フォルダーのこと
-    Dim DataFiles(4)() As String        'データファイル
+    Dim DataFiles(5)() As String        'データファイル
     Dim DBFolder As String = ""         '維持管理DBフォルダ
     Dim DBPath As String = ""           '維持管理DB名
     Dim StaffPath As String = ""        'スタッフデータパス
