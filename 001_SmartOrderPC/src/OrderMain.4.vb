@@ -65,7 +65,8 @@ Partial Public Class OrderMain
     End Function
 
     Private Function ExcelCheckA() As Boolean
-        Dim aType As Type = Type.GetTypeFromProgID("Excel.Application")
+        Dim aType As Type = Nothing
+        Try : aType = CreateObject("Excel.Application").GetType() : Catch : End Try
         If aType Is Nothing Then Return False
         Dim aObject As Object = aType.InvokeMember(Nothing, System.Reflection.BindingFlags.CreateInstance, Nothing, Nothing, Nothing)
         Dim Version As Integer = aType.InvokeMember("Version", System.Reflection.BindingFlags.GetProperty, Nothing, aObject, Nothing)
@@ -79,8 +80,7 @@ Partial Public Class OrderMain
         ' One Excel instance is kept in objXlApp and reused by later calls.
         If Not objXlApp Is Nothing Then Return True
 
-        Dim aType As Type = Type.GetTypeFromProgID("Excel.Application")
-        objXlApp = Activator.CreateInstance(aType)
+        objXlApp = CreateObject("Excel.Application")
         ' The same False array is passed to both DisplayAlerts and Visible, so Excel runs hidden
         ' with alerts off.
         prm = {False}       ' 無効
@@ -152,7 +152,7 @@ Partial Public Class OrderMain
             '印刷命令実行
             If "" = pdfFName Then
                 '印刷命令実行
-                prm = {pCount}      ' 部数
+                prm = {Type.Missing, Type.Missing, pCount}      ' 部数
                 ws.GetType.InvokeMember("PrintOut", System.Reflection.BindingFlags.InvokeMethod, Nothing, ws, prm)
             Else
                 ' PDF export stops after the first entry. Below version 14 nothing is exported,
