@@ -27,8 +27,9 @@ Namespace ExcelStandIn
             Workbooks.Items.Clear()
         End Sub
 
-        Friend Shared Sub WritePrint(fileName As String, sheetName As String, copies As Object, blackAndWhite As Boolean)
-            Dim n As Integer = If(copies Is Nothing OrElse copies Is Type.Missing, 1, CInt(copies))
+        ' args are PrintOut's (From, To, Copies, ...); Copies is 1 when not given.
+        Friend Shared Sub WritePrint(fileName As String, sheetName As String, args() As Object, blackAndWhite As Boolean)
+            Dim n As Integer = If(args.Length < 3 OrElse args(2) Is Nothing OrElse args(2) Is Type.Missing, 1, CInt(args(2)))
             File.AppendAllText(PrintLog, String.Join(vbTab, Date.Now.ToString("yyyy/MM/dd HH:mm:ss"), fileName, sheetName, n.ToString(), If(blackAndWhite, "mono", "colour")) & vbLf)
         End Sub
 
@@ -102,8 +103,9 @@ Namespace ExcelStandIn
             End Get
         End Property
 
-        Public Sub PrintOut(Optional From As Object = Nothing, Optional [To] As Object = Nothing, Optional Copies As Object = Nothing)
-            Application.WritePrint(FullName, "*", Copies, SheetList.TrueForAll(Function(s) s.PageSetup.BlackAndWhite))
+        ''' <summary>PrintOut(From, To, Copies, ...) as Excel's; late-bound callers pass any number of them.</summary>
+        Public Sub PrintOut(ParamArray args() As Object)
+            Application.WritePrint(FullName, "*", args, SheetList.TrueForAll(Function(s) s.PageSetup.BlackAndWhite))
         End Sub
 
         Public Sub ExportAsFixedFormat(Type As Object, Filename As Object)
@@ -119,7 +121,7 @@ Namespace ExcelStandIn
             File.Delete(work)
         End Sub
 
-        Public Sub Close(Optional SaveChanges As Object = Nothing)
+        Public Sub Close(ParamArray args() As Object)
             Owner.Items.Remove(Me)
         End Sub
 
@@ -154,8 +156,8 @@ Namespace ExcelStandIn
             Me.Index = index
         End Sub
 
-        Public Sub PrintOut(Optional From As Object = Nothing, Optional [To] As Object = Nothing, Optional Copies As Object = Nothing)
-            Application.WritePrint(Book.FullName, Name, Copies, PageSetup.BlackAndWhite)
+        Public Sub PrintOut(ParamArray args() As Object)
+            Application.WritePrint(Book.FullName, Name, args, PageSetup.BlackAndWhite)
         End Sub
 
         Public Sub ExportAsFixedFormat(Type As Object, Filename As Object)
