@@ -114,10 +114,11 @@ Namespace ExcelStandIn
 
         Friend Sub ExportPdf(pdfName As String, sheetIndex As Integer)
             Dim crt As New JalvoRia.ExcelCreator.Creator()
+            If ".xlsx" = Path.GetExtension(FullName).ToLowerInvariant() Then crt.ExcelFileType = JalvoRia.ExcelCreator.ExcelFileType.xlsx
             Dim work As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & Path.GetExtension(FullName))
             crt.OpenBook(work, FullName)
             If 0 <= sheetIndex Then crt.SheetNo = sheetIndex
-            crt.CloseBook(True, pdfName, 0 > sheetIndex)
+            crt.CloseBook(True, pdfName, 0 <= sheetIndex)
             File.Delete(work)
         End Sub
 
