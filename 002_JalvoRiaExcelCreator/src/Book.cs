@@ -57,6 +57,9 @@ namespace JalvoRia.ExcelCreator
 
 		internal ISheet Sheet => Workbook.GetSheetAt(SheetIndex);
 
+		/// <summary>新しいセルの書式 (xls は 15、xlsx は 0)</summary>
+		internal ICellStyle DefaultStyle => Workbook.GetCellStyleAt((short)(Workbook is HSSFWorkbook ? 15 : 0));
+
 		/// <summary>
 		/// 保存する。数式は再計算し、テンプレートから作ったブックでは残ったテンプレート変数 (**name) を空にする
 		/// </summary>
@@ -173,7 +176,7 @@ namespace JalvoRia.ExcelCreator
 			evaluator = null;
 			if (cell.CellType == CellType.Formula)
 				cell.SetBlank();
-			if (value == null || value is DBNull)
+			if (value == null || value is DBNull || "".Equals(value))
 				cell.SetBlank();
 			else if (value is string)
 				cell.SetCellValue((string)value);
@@ -279,9 +282,11 @@ namespace JalvoRia.ExcelCreator
 		internal XYPoint MaxData(bool valuesOnly)
 		{
 			var p = new XYPoint(0, 0);
+			short plain = DefaultStyle.Index;
 			foreach (IRow row in Sheet) {
 				foreach (ICell cell in row) {
-					if (valuesOnly && (cell.CellType == CellType.Blank || (cell.CellType == CellType.String && cell.StringCellValue == "")))
+					bool empty = cell.CellType == CellType.Blank || (cell.CellType == CellType.String && cell.StringCellValue == "");
+					if (empty && (valuesOnly || cell.CellStyle.Index == plain))
 						continue;
 					p.X = Math.Max(p.X, cell.ColumnIndex);
 					p.Y = Math.Max(p.Y, row.RowNum);
@@ -321,7 +326,7 @@ namespace JalvoRia.ExcelCreator
 				CopyCell(cell, to.CreateCell(cell.ColumnIndex));
 			for (int i = sheet.NumMergedRegions - 1; i >= 0; i--) {
 				CellRangeAddress r = sheet.GetMergedRegion(i);
-				if (r.FirstRow == dest && r.LastRow == dest)
+				if (r.FirstRow <= dest && dest <= r.LastRow)
 					sheet.RemoveMergedRegion(i);
 			}
 			for (int i = sheet.NumMergedRegions - 1; i >= 0; i--) {
@@ -381,14 +386,15 @@ namespace JalvoRia.ExcelCreator
 			}
 			for (int x = column; x <= maxColumn; x++)
 				sheet.SetColumnWidth(x, sheet.GetColumnWidth(x + count));
-			for (int i = sheet.NumMergedRegions - 1; i >= 0; i--) {
-				CellRangeAddress r = sheet.GetMergedRegion(i);
-				int first = r.FirstColumn, last = r.LastColumn;
-				if (last < column)
-					continue;
-				first = first >= column + count ? first - count : Math.Min(first, column);
-				last = last >= column + count ? last - count : column - 1;
+			var regions = new List<CellRangeAddress>(sheet.MergedRegions);
+			for (int i = sheet.NumMergedRegions - 1; i >= 0; i--)
 				sheet.RemoveMergedRegion(i);
+			foreach (CellRangeAddress r in regions) {
+				int first = r.FirstColumn, last = r.LastColumn;
+				if (last >= column) {
+					first = first >= column + count ? first - count : Math.Min(first, column);
+					last = last >= column + count ? last - count : column - 1;
+				}
 				if (first < last || (first == last && r.FirstRow < r.LastRow))
 					sheet.AddMergedRegion(new CellRangeAddress(r.FirstRow, r.LastRow, first, last));
 			}

@@ -118,7 +118,7 @@ namespace JalvoRia.ExcelCreator
 			Each(c => {
 				book.SetValue(c, null);
 				if (mode != 0)
-					c.CellStyle = book.Workbook.GetCellStyleAt(0);
+					c.CellStyle = book.DefaultStyle;
 			});
 		}
 	}

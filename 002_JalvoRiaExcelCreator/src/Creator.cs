@@ -364,15 +364,24 @@ namespace JalvoRia.ExcelCreator.Xls
 		public void CloseBookEx(bool save, object bookId) { CloseById(save, bookId, null, false); }
 		public void CloseBookEx(bool save, object bookId, string pdfFileName, bool pdfFlag) { CloseById(save, bookId, pdfFileName, pdfFlag); }
 
-		/// <summary>source のワークシートを dest の位置へ newName でコピーする</summary>
+		/// <summary>source のワークシートを dest の位置へ newName でコピーする (印刷範囲と改ページも)</summary>
 		public void CopySheet(int source, int dest, string newName)
 		{
 			Book book = CurrentBook;
 			if (book == null || source < 0 || source >= SheetCount)
 				return;
-			book.Workbook.CloneSheet(source);
-			book.Workbook.SetSheetName(SheetCount - 1, newName);
-			book.Workbook.SetSheetOrder(newName, Math.Max(0, Math.Min(dest, SheetCount - 1)));
+			IWorkbook wb = book.Workbook;
+			ISheet from = wb.GetSheetAt(source);
+			string area = wb.GetPrintArea(source);
+			ISheet to = wb.CloneSheet(source);
+			wb.SetSheetName(SheetCount - 1, newName);
+			wb.SetSheetOrder(newName, Math.Max(0, Math.Min(dest, SheetCount - 1)));
+			if (area != null)
+				wb.SetPrintArea(wb.GetSheetIndex(newName), area.Substring(area.LastIndexOf('!') + 1));
+			foreach (int row in from.RowBreaks)
+				to.SetRowBreak(row);
+			foreach (int column in from.ColumnBreaks)
+				to.SetColumnBreak(column);
 		}
 		public void RowDelete(int row, int count = 1) { CurrentBook?.RowDelete(row, count); }
 		public void RowInsert(int row, int count) { CurrentBook?.RowInsert(row, count); }
