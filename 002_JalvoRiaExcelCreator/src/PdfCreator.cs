@@ -415,6 +415,7 @@ namespace JalvoRia.ExcelCreator
 			document.PdfIsRegacyFontStyle = pdfIsRegacyFontStyle;
 			document.PdfApplyPrintArea = applyPrintArea;
 			document.ApplyFormula = applyFormula;
+			document.CurrentSheetOnly = delete;
 			// The same EUDC array is assigned again here; the earlier assignment already set it,
 			// so removing one of the two lines changes nothing.
 			document.PdfEUDCFiles = pdfEudcFiles;

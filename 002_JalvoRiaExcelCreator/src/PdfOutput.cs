@@ -1,3 +1,9 @@
+using System;
+using System.IO;
+using NPOI.SS.UserModel;
+using JalvoRia.ExcelCreator.Xls;
+using JalvoRia.ExcelCreator.Xlsx;
+
 namespace JalvoRia.ExcelCreator
 {
 	/// <summary>
@@ -9,8 +15,31 @@ namespace JalvoRia.ExcelCreator
 		/// <param name="pdfFileName">出力 PDF</param>
 		/// <param name="currentSheetOnly">現ワークシートのみ出力の場合は true (PdfCreator.SaveAs の delete)</param>
 		/// <param name="sheetIndex">現ワークシート</param>
-		internal static void Write(string bookFile, string pdfFileName, bool currentSheetOnly, int sheetIndex)
+		/// <returns>エラー番号</returns>
+		internal static ErrorNo Write(string bookFile, string pdfFileName, bool currentSheetOnly, int sheetIndex)
 		{
+			PdfCreator pdfCreator = new PdfCreator(bookFile);
+
+			if (currentSheetOnly) {
+				// PdfCreator はブックのアクティブシートを現ワークシートとして出力するので、
+				// 違う場合はアクティブシートを現ワークシートにしたコピーを渡す
+				bool xls = String.Compare(Path.GetExtension(bookFile), ".xls", true) == 0;
+				IWorkbook book = xls ? (IWorkbook)new XlsCore(bookFile).Workbook : new XlsxCore(bookFile).Workbook;
+				if (book.ActiveSheetIndex != sheetIndex) {
+					book.SetActiveSheet(sheetIndex);
+					MemoryStream copy = new MemoryStream();
+					book.Write(copy);
+					pdfCreator.Dispose();
+					pdfCreator = new PdfCreator(new MemoryStream(copy.ToArray()), xls ? ExcelFileType.EXCEL97 : ExcelFileType.EXCEL2007);
+				}
+				book.Close();
+			}
+
+			using (pdfCreator) {
+				// 印刷と同じく印刷範囲を出力する
+				pdfCreator.ApplyPrintArea = true;
+				return pdfCreator.SaveAs(pdfFileName, currentSheetOnly);
+			}
 		}
 	}
 }
