@@ -26,7 +26,7 @@ namespace JalvoRiaExcelCreator.Tests
 		}
 
 		/// <summary>2 シートのブック (日本語、罫線、結合セル)</summary>
-		private string MakeBook(int activeSheet)
+		private string MakeBook(int activeSheet, Action<HSSFWorkbook> change = null)
 		{
 			HSSFWorkbook book = new HSSFWorkbook();
 			ISheet first = book.CreateSheet("打順表");
@@ -56,6 +56,8 @@ namespace JalvoRiaExcelCreator.Tests
 			first.SetColumnWidth(1, 20 * 256);
 			book.CreateSheet("スコア").CreateRow(2).CreateCell(1).SetCellValue("後攻チーム");
 			book.SetActiveSheet(activeSheet);
+			if (change != null)
+				change(book);
 
 			string file = Path.Combine(folder, "book.xls");
 			using (FileStream fs = new FileStream(file, FileMode.Create))
@@ -122,6 +124,36 @@ namespace JalvoRiaExcelCreator.Tests
 
 			Assert.Equal(1, calls);
 			Assert.Equal(1, PageCount(PdfText(pdf)));
+		}
+
+		[Fact]
+		public void PrintAreaAndRowBreaksShapeThePages()
+		{
+			string pdf = Path.Combine(folder, "out.pdf");
+			string file = MakeBook(0, book => {
+				book.SetPrintArea(0, "$A$1:$D$6");
+				book.GetSheetAt(0).SetRowBreak(3);
+			});
+			using (PdfCreator creator = new PdfCreator(file)) {
+				creator.ApplyPrintArea = true;
+				Assert.Equal(ErrorNo.OK, creator.SaveAs(pdf, true));
+			}
+
+			string[] pages = PdfText(pdf).Split('\f');
+			Assert.Equal(3, pages.Length);
+			Assert.Contains("選手③", pages[0]);
+			Assert.DoesNotContain("選手④", pages[0]);
+			Assert.Contains("選手⑤", pages[1]);
+			Assert.DoesNotContain("選手⑥", pages[1]);
+		}
+
+		[Fact]
+		public void UnreadableBookIsAnOpenError()
+		{
+			string file = Path.Combine(folder, "broken.xls");
+			File.WriteAllText(file, "not a workbook");
+			using (PdfCreator creator = new PdfCreator(file))
+				Assert.Equal(ErrorNo.FileOpenError, creator.SaveAs(Path.Combine(folder, "out.pdf"), false));
 		}
 	}
 }
