@@ -342,7 +342,8 @@ namespace JalvoRia.ExcelCreator
 			catch {
 				return ErrorNo.FileOpenError;
 			}
-			return SavePDF(fs, false);
+			using (fs)
+				return SavePDF(fs, false);
 		}
 
 		/// <summary>
@@ -364,7 +365,8 @@ namespace JalvoRia.ExcelCreator
 			catch {
 				return ErrorNo.FileOpenError;
 			}
-			return SavePDF(fs, delete);
+			using (fs)
+				return SavePDF(fs, delete);
 		}
 
 		/// <summary>

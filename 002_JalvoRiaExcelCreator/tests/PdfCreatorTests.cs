@@ -148,6 +148,18 @@ namespace JalvoRiaExcelCreator.Tests
 		}
 
 		[Fact]
+		public void SavingAgainToTheSamePdfWorks()
+		{
+			string pdf = Path.Combine(folder, "out.pdf");
+			string file = MakeBook(0);
+			for (int i = 0; i < 2; i++) {
+				using (PdfCreator creator = new PdfCreator(file))
+					Assert.Equal(ErrorNo.OK, creator.SaveAs(pdf, true));
+			}
+			Assert.Equal(1, PageCount(PdfText(pdf)));
+		}
+
+		[Fact]
 		public void UnreadableBookIsAnOpenError()
 		{
 			string file = Path.Combine(folder, "broken.xls");
