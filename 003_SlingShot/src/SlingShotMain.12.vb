@@ -156,14 +156,14 @@ Partial Public Class SlingShotMain
                     ' UNCombo is zero-based by order slot, hence the - 1. PName column 0 feeds the
                     ' Japanese line and column 4 the English line. Row 0 of the result holds
                     ' Japanese text and row 1 holds English.
-                    InningStart(0, 0) = "タイブレーク三塁走者 " & PName(InningTB)(UNCombo(InningTB, iTaber2 - 1).SelectedIndex, 0)
-                    InningStart(0, 1) = "タイブレーク二塁走者 " & PName(InningTB)(UNCombo(InningTB, iTaber - 1).SelectedIndex, 0)
-                    InningStart(1, 0) = PName(InningTB)(UNCombo(InningTB, iTaber2 - 1).SelectedIndex, 4) & " placed on third"
-                    InningStart(1, 1) = PName(InningTB)(UNCombo(InningTB, iTaber - 1).SelectedIndex, 4) & " placed on second"
+                    InningStart.SetValue("タイブレーク三塁走者 " & PName(InningTB)(UNCombo(InningTB, iTaber2 - 1).SelectedIndex, 0), 0, 0)
+                    InningStart.SetValue("タイブレーク二塁走者 " & PName(InningTB)(UNCombo(InningTB, iTaber - 1).SelectedIndex, 0), 0, 1)
+                    InningStart.SetValue(PName(InningTB)(UNCombo(InningTB, iTaber2 - 1).SelectedIndex, 4) & " placed on third", 1, 0)
+                    InningStart.SetValue(PName(InningTB)(UNCombo(InningTB, iTaber - 1).SelectedIndex, 4) & " placed on second", 1, 1)
                 Else
                     InningStart = New String(1, 0) {}
-                    InningStart(0, 0) = "タイブレーク走者 " & PName(InningTB)(UNCombo(InningTB, iTaber - 1).SelectedIndex, 0)
-                    InningStart(1, 0) = PName(InningTB)(UNCombo(InningTB, iTaber - 1).SelectedIndex, 4) & " placed on second"
+                    InningStart.SetValue("タイブレーク走者 " & PName(InningTB)(UNCombo(InningTB, iTaber - 1).SelectedIndex, 0), 0, 0)
+                    InningStart.SetValue(PName(InningTB)(UNCombo(InningTB, iTaber - 1).SelectedIndex, 4) & " placed on second", 1, 0)
                 End If
                 ' Runner index 2 holds the runner placed on second and index 3 the runner placed
                 ' on third, matching the texts built above.

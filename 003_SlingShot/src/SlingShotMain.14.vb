@@ -11,50 +11,6 @@ Imports Microsoft
 Partial Public Class SlingShotMain
     Inherits Form
 
-    Private InningTB As Integer
-    Private PointL(,) As Label
-    Private PositionT(,) As ComboBox
-    Private TeamC() As ComboBox
-    Private UNCombo(,) As ComboBox
-    Private CmdButton() As Button
-    Private GameNo As Integer   '試合ナンバー　（チーム公開時に使用)
-    Public TeamNo() As Integer
-    Private SheetNo() As Integer
-    Private RowNo() As Integer
-    Private PlayerIndex(,,) As Integer  ' (a,b,c)  a=0,1 チーム  b=0-10背番号　c=0-3 入力シート0,1,集計用2.3
-    Public Tie_Break() As Integer
-    Private ExeMode As Integer
-    Private ChangeCode As Integer
-    Private TitleName() As String
-    ''' <summary>
-    ''' The value 26 also bounds the button codes and the column loops below, so changing it moves
-    ''' those bounds too.
-    ''' </summary>
-    Const WM_SETTINGCHANGE As Integer = 26
-    Public DataVer As Integer
-
-    Friend WithEvents TableLayoutPanel1 As TableLayoutPanel
-    Friend WithEvents Out1 As Button
-    Friend WithEvents Go1 As Button
-    Friend WithEvents TableLayoutPanel2 As TableLayoutPanel
-    Friend WithEvents Out2 As Button
-    Friend WithEvents Go2 As Button
-    Friend WithEvents TableLayoutPanel3 As TableLayoutPanel
-    Friend WithEvents Out3 As Button
-    Friend WithEvents Go3 As Button
-    Friend WithEvents OutLabel As Label
-    Friend WithEvents BallLabel As Label
-    Friend WithEvents Label29 As Label
-    Friend WithEvents Label27 As Label
-    Friend WithEvents Label28 As Label
-    Friend WithEvents GameEnd As Button
-    Friend WithEvents GameStop As Button
-    Friend WithEvents GameStart As Button
-    Friend WithEvents Label114 As Label
-    Friend WithEvents TeamCombo1 As ComboBox
-    Friend WithEvents Label119 As Label
-    Friend WithEvents XlsCrt As JalvoRia.ExcelCreator.Xls.XlsCreator
-    Friend WithEvents INextA As CustomButton.CustomButton
 
     ''' <summary>
     ''' Reports whether command intBcode may run now. intOpt means something different for each

@@ -19,7 +19,6 @@ Imports System.Windows.Forms
 Partial Public Class SlingShotMain
     Inherits System.Windows.Forms.Form
 
-    Private Const WM_SETTINGCHANGE As Integer = 26
 
 #Region "★印刷"
 

@@ -7,7 +7,6 @@ Imports System.IO
 Partial Public Class SlingShotMain
     Inherits System.Windows.Forms.Form
 
-    Private Const WM_SETTINGCHANGE As Integer = 26
 
     Private Sub Create_LiveReportsExeE(ByVal Index As Integer, ByVal pCt As Integer) '試合用記録EXE版
         Dim GRPath As String = Path.Combine(Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location), "記録速報" & ".xls")

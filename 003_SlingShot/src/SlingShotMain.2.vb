@@ -101,8 +101,6 @@ Partial Public Class SlingShotMain
     Private battCount(10) As Integer                        '打数（打者打数：[0]／記録用：[1]チーム打数（表／裏）[2](表)[3](裏)／okIcon_Click用:総イニング表裏打数[4]）
 
     '---------------------------------------------------
-    Const WM_SETTINGCHANGE As Integer = 26 'おまじない1
-    Const HWND_BROADCAST As Long = &HFFFF& 'おまじない2
     '---------------------------------------------------
     Public DataVer As Integer = 7                           'データバージョン
     '-------------------------------------------------------

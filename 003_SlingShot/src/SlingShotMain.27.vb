@@ -14,13 +14,6 @@ Partial Public Class SlingShotMain
     '       0:延長'インニング     1:タイブレーク'インニング   2:          3:
 
 #Region "WM_SETTINGCHANGEメッセージ処理関連の宣言"
-    'ウインドウハンドルを検索する関数FindWindowのインポート
-    <DllImport("user32.dll", CharSet:=CharSet.Auto)> _
-    Public Shared Function FindWindow( _
-        ByVal lpClassName As String, _
-        ByVal lpWindowName As String) As IntPtr
-    End Function
-    Private Const WM_SETTINGCHANGE As Integer = 26
 #End Region
 #End Region
 

@@ -33,8 +33,6 @@ Partial Public Class SlingShotMain
     ' Excel アプリケーションオブジェクト 遅延バインディングの為 as object
     ' データバージョン
 
-    ' カウント表示の全角/半角切り替え
-    Public Property bCountFlag As Boolean
 
 #End Region
 

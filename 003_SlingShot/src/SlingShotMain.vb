@@ -94,16 +94,8 @@ Partial Public Class SlingShotMain
     '-----Log----
 
     '-----Batting---
-    Private Batting()(,) As Integer
     '---PName: 表示用　PlayerName[][rtn] = Sheet=Team [i=postion]
-    Private PName()(,) As String
 
-    ''' <summary>
-    ''' Like Batting, this is jagged: each element is a separate array that can differ in size and
-    ''' is Nothing until it is assigned.
-    ''' </summary>
-    Private OldPosition()(,) As String
-    Private Staff()() As String
 
     Private LeftHand() As CheckBox
 
