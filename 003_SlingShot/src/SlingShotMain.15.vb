@@ -355,6 +355,32 @@ Partial Public Class SlingShotMain
     End Function
 
 
+    Public Function Cmd_Execute(ByVal owner As IWin32Window, ByVal CnStr As String, ByVal QStr As String, ByVal ParamArray Values() As Object) As Boolean
+        '----------------------------------------------------------------------------
+        '   機能：   アクセスDBの更新処理
+        '   引数：   owner      I   エラー表示の親ウィンドウ
+        '          ： CnStr      I   接続情報
+        '          ： QStr       I   更新SQL（? の位置に Values を順に渡す）
+        '   戻値：   True=更新成功、False=更新時Error発生
+        '----------------------------------------------------------------------------
+        Try
+            Using Cn As New OleDb.OleDbConnection(CnStr)
+                Cn.Open()
+                Using cmd As New OleDb.OleDbCommand(QStr, Cn)
+                    For Each Value As Object In Values
+                        cmd.Parameters.AddWithValue("?", If(Value, DBNull.Value))
+                    Next
+                    cmd.ExecuteNonQuery()
+                End Using
+            End Using
+        Catch ex As Exception
+            MessageBox.Show(owner, ex.Message, "転送エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return False
+        End Try
+        Return True
+    End Function
+
+
     Private Sub Create_GameReports(ByVal rFileName As String, ByVal PrintFlag As Boolean)
         '----------------------------------------------------------------------------
         '	機能：得点速報Excel作成処理

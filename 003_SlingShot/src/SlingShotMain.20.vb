@@ -76,6 +76,67 @@ Partial Public Class SlingShotMain
         LongHits(24)
     End Sub
 
+    Private Sub LongHits(ByVal Code As Integer)
+        ' Code is the batter column of the hit: 24 本塁打, 25 三塁打, 26 二塁打. Code - 23 is the hit kind
+        ' of hitDir (1 本塁打, 2 三塁打, 3 二塁打), so the record code is 14 + kind as in Put_HitDirection.
+        Exit_OrderMode()
+        Dim PlayID As Integer = AdvancedCheck(False, 0, "")
+        Dim LastPoint As String = PointL(InningTB, InningCt \ 2).Text
+        Dim BIndex As Integer = Integer.Parse(Runner(InningTB, 0).Text)
+        If OutCheck(4, "", True) = False Then Exit Sub
+
+        Dim hKind As Integer = Code - 23
+        Dim HitName(,) As String = {{"本塁打", "三塁打", "二塁打"}, {"homered", "tripled", "doubled"}}
+        hitDir = CInt((CLng((PlayIndex + 1) * 65536) Or (PlayID * 256) Or hKind))
+        PbPArray = New String(,) { _
+            {PName(InningTB)(UNCombo(InningTB, BIndex - 1).SelectedIndex, 0) & " *" & HitName(0, hKind - 1) & " (" & BallLabel.Text.Length.ToString & "-" & StrikeLabel.Text.Length.ToString & If(BCountLabel.Text = "0", "", "/" & BSF_CountUp(32, "").Split(CType(",", Char()))(1)) & ")"}, _
+            {PName(InningTB)(UNCombo(InningTB, BIndex - 1).SelectedIndex, 4) & " " & HitName(1, hKind - 1) & " to * (" & BallLabel.Text.Length.ToString & "-" & StrikeLabel.Text.Length.ToString & If(BCountLabel.Text = "0", "", "/" & BSF_CountUp(32, "").Split(CType(",", Char()))(1)) & ")"}}
+        ' The extra-base hit is counted for the batter and, in 本塁打/三塁打/二塁打 (15, 20, 21), for the
+        ' pitcher; BoB(13) then counts the hit and puts the batter on first like a single.
+        intCountUp(InningTB, PlayerIndex(InningTB, BIndex, 1), Code, 1, False)
+        intCountUp(InningTB Xor 3, PlayerIndex(InningTB Xor 1, 0, 3), New Integer() {15, 20, 21}(hKind - 1), 1, False)
+        BoB(13, False)
+        ' The batter runner goes on base by base (2, 3 or 4 bases in all), pushing the runners
+        ' ahead of him as BoB does; a runner pushed past third scores.
+        For Base As Integer = 1 To 4 - hKind
+            Dim iLoop As Integer
+            For iLoop = Base + 1 To 3
+                If "" = Runner(InningTB, iLoop).Text Then Exit For
+            Next
+            For jLoop As Integer = iLoop - 1 To Base Step -1
+                RunnerGo(jLoop, True)
+            Next
+        Next
+
+        Dim StrLast As String = PointL(InningTB, InningCt \ 2).Text
+        If LastPoint <> StrLast Then
+            Dim DSP As Integer = Integer.Parse(StrLast) - Integer.Parse(LastPoint)
+            intCountUp(InningTB, PlayerIndex(InningTB, BIndex, 1), 15, DSP, False)
+            InningRecUp(InningCt, 15, 0, DSP)
+        End If
+
+        SFlyA.CtmEnabled = RunnerCheck() AndAlso 2 <> OutLabel.Text.Length
+        BuntA.CtmEnabled = RunnerCheck() AndAlso 2 <> OutLabel.Text.Length
+
+        PutRealPlay(PlayerIndex(InningTB, BIndex, 1), HitName(0, hKind - 1), 0, (LastPoint <> StrLast))
+        CurFlag = 1
+        PlayIndex += 1
+        AdvancedCheck(True, PlayIndex, "")
+
+        Dim TempStr() As String = New String() {}
+        XUndone(0, PlayIndex, HitName(0, hKind - 1), 14 + hKind, PlayID * 1024, TempStr, True)
+        Dim BackupScoreComm(,) As String = CType(ScoreComm.Clone, String(,))
+        For ct As Integer = PbPArray.GetLowerBound(1) To PbPArray.GetUpperBound(1)
+            Create_PlayByPlay(True, 1, PlayIndex, 1, PbPArray(0, ct), "")
+        Next
+        Dim TempBPStr As String = PbPArray(1, 0)
+        For ct As Integer = PbPArray.GetLowerBound(1) + 1 To PbPArray.GetUpperBound(1)
+            TempBPStr &= ("," & PbPArray(1, ct))
+        Next
+        Create_PlayByPlay(False, 1, PlayIndex, 1, TempBPStr, "")
+        ScoreComm = CType(BackupScoreComm.Clone, String(,))
+    End Sub
+
     Private Sub StrikeLabel_TextChanged(sender As Object, e As EventArgs)
         ' Bit 4 of DataVer enables the right-click penalty strike. Once two strike marks are
         ' shown, only the penalty entry is offered.

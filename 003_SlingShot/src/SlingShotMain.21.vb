@@ -460,6 +460,74 @@ Partial Public Class SlingShotMain
 
         Return res
     End Function
+    Private Function Trans_Windmill(ByVal mdbPath As String, ByVal gNo As Integer, ByVal team0 As Integer, ByVal team1 As Integer) As Boolean
+        ' 選択中の試合データブックの各シート（SheetNo(0～5)、データは 1～RowNo 行）を Windmill の表へ
+        ' 書き込む。シートの 0 行目はその列に当たる Windmill の列名で、空欄の列は書き込まない。
+        Dim res As Boolean = True
+        Dim Tables() As String = {"選手成績", "選手成績", "選手成績", "選手成績", "試合情報", "速報"}
+        For ix As Integer = 0 To Tables.GetUpperBound(0)
+            XlsCrt.SheetNo = SheetNo(ix)
+            Dim Fields As New List(Of String)
+            Dim Cols As New List(Of Integer)
+            For Col As Integer = 0 To XlsCrt.GetMaxData(0).X
+                If "" <> XlsCrt.Cell("A1", Col, 0).Str Then
+                    Fields.Add(XlsCrt.Cell("A1", Col, 0).Str)
+                    Cols.Add(Col)
+                End If
+            Next
+            Dim strSQL As String = "INSERT INTO " & Tables(ix) & " (" & String.Join(",", Fields) & ") VALUES (" & String.Join(",", Enumerable.Repeat("?", Fields.Count)) & ")"
+            For Row As Integer = 1 To RowNo(ix)
+                Dim Values As New List(Of Object)
+                For Each Col As Integer In Cols
+                    Values.Add(XlsCrt.Cell("A1", Col, Row).Value)
+                Next
+                res = res AndAlso Cmd_Execute(Me, ConnStr & mdbPath, strSQL, Values.ToArray)
+            Next
+        Next
+        If Not res Then Return False
+
+        ' 打順表：先攻・後攻の打撃守備シートから、打順ごとの先発（最初の行）と交代選手（11 番以降）
+        XlsCrt.SheetNo = SheetNo(4)
+        Dim gDate As String = XlsCrt.Cell("A1", 1, 1).Str
+        res = Cmd_Execute(Me, ConnStr & mdbPath, "DELETE FROM Ｔ打順表_SUB WHERE 試合番号=?", gNo) AndAlso
+              Cmd_Execute(Me, ConnStr & mdbPath, "DELETE FROM Ｔ打順表 WHERE 試合番号=?", gNo) AndAlso
+              Cmd_Execute(Me, ConnStr & mdbPath, "INSERT INTO Ｔ打順表 (試合番号,日付) VALUES (?,?)", gNo, gDate) AndAlso
+              Cmd_Execute(Me, ConnStr & mdbPath, "INSERT INTO Ｔ打順表_SUB (試合番号,日付) VALUES (?,?)", gNo, gDate)
+        For k As Integer = 0 To 1
+            Dim Tgts As String = If(0 = k, "先", "後")
+            Dim RowData(,) As Integer = Nothing
+            DataSort(k, RowData)
+            Dim Sets As New List(Of String) From {Tgts & "攻チーム番号=?"}
+            Dim Values As New List(Of Object) From {If(0 = k, team0, team1)}
+            Dim SubSets As New List(Of String)
+            Dim SubValues As New List(Of Object)
+            Dim Slot As Integer = 10
+            For J As Integer = 1 To 10
+                For n As Integer = 1 To RowData(J, 0)
+                    Dim Row As Integer = RowData(J, n)
+                    Dim TgtName As String
+                    If 1 = n Then
+                        TgtName = StrConv(J.ToString, VbStrConv.Wide)
+                        Sets.Add(Tgts & "位置" & TgtName & "=?") : Values.Add(XlsCrt.Cell("A1", 5, Row).Str)
+                    Else
+                        Slot += 1
+                        If 30 < Slot Then Continue For
+                        TgtName = StrConv(Slot.ToString, VbStrConv.Wide)
+                    End If
+                    Sets.Add(Tgts & "背番号" & TgtName & "=?") : Values.Add(XlsCrt.Cell("A1", 10, Row).Str)
+                    Sets.Add(Tgts & "氏名" & TgtName & "=?") : Values.Add(XlsCrt.Cell("A1", 9, Row).Str)
+                    If "" <> XlsCrt.Cell("A1", 31, Row).Str Then SubSets.Add(Tgts & "ＩＤ" & TgtName & "=?") : SubValues.Add(XlsCrt.Cell("A1", 31, Row).Str)
+                Next
+            Next
+            Values.Add(gNo)
+            res = res AndAlso Cmd_Execute(Me, ConnStr & mdbPath, "UPDATE Ｔ打順表 SET " & String.Join(",", Sets) & " WHERE 試合番号=?", Values.ToArray)
+            If 0 < SubSets.Count Then
+                SubValues.Add(gNo)
+                res = res AndAlso Cmd_Execute(Me, ConnStr & mdbPath, "UPDATE Ｔ打順表_SUB SET " & String.Join(",", SubSets) & " WHERE 試合番号=?", SubValues.ToArray)
+            End If
+        Next
+        Return res
+    End Function
     Private Function CheckWindmillEx(ByVal CheckMDBFile As String) As Boolean
         Do While True
             ' Jet keeps a .ldb lock file beside an open .mdb, so the file is treated as in use
