@@ -25,10 +25,12 @@ Module Licence
         End If
         Wdt = Date.FromBinary(Convert.ToInt64(Wstr, 16))
         System.IO.File.SetCreationTime(LicenceFile, Wdt)
+        System.IO.File.SetLastWriteTime(LicenceFile, Wdt)     'ファイルシステムが作成日時を持たない場合（Linux）は最終更新日時が作成日時として読まれる
         Wdt = System.IO.File.GetCreationTime(LicenceFile)
         Wfs = New System.IO.StreamWriter(LicenceFile, True, System.Text.Encoding.GetEncoding("shift_jis"))
         Wfs.WriteLine("シリアルキー:" & (Wdt.ToBinary Xor lngSerialNo).ToString("X"))
         Wfs.Close()
+        System.IO.File.SetLastWriteTime(LicenceFile, Wdt)
         Dim Wat As System.IO.FileAttributes = System.IO.File.GetAttributes(LicenceFile)
         Wat = Wat Or System.IO.FileAttributes.ReadOnly
         System.IO.File.SetAttributes(LicenceFile, Wat)

@@ -637,7 +637,8 @@ Partial Public Class SlingShotMain
     Private Function ExcelCheckA() As Boolean
         ' Returns False when Excel is not registered. Otherwise Excel's Version must be 14 or
         ' above; "16.0", for example, converts to 16.
-        Dim ExcelType As Type = Type.GetTypeFromProgID("Excel.Application")     ' 329 Check excel is fine.
+        Dim ExcelType As Type = Nothing     ' 329 Check excel is fine.
+        Try : ExcelType = CreateObject("Excel.Application").GetType() : Catch : End Try
         If ExcelType Is Nothing Then Return False
         Dim objXlApp0 As Object = ExcelType.InvokeMember(Nothing, Reflection.BindingFlags.CreateInstance, Nothing, Nothing, Nothing)
         Return CInt(ExcelType.InvokeMember("Version", Reflection.BindingFlags.GetProperty, Nothing, objXlApp0,
@@ -651,8 +652,7 @@ Partial Public Class SlingShotMain
         If Not ExcelPro Then Return 0
 
         If objXlApp IsNot Nothing Then Return 1
-        Dim ExcelType As Type = Type.GetTypeFromProgID("Excel.Application")
-        objXlApp = Activator.CreateInstance(ExcelType)
+        objXlApp = CreateObject("Excel.Application")
         ' The single array holding False sets both DisplayAlerts and Visible.
         Dim pBJ As Object() = New Object() {False}
         objXlApp.GetType.InvokeMember("DisplayAlerts", Reflection.BindingFlags.SetProperty, Nothing, objXlApp, pBJ)
