@@ -208,6 +208,87 @@ Partial Public Class GameInfo
         Return Not (IDChar = xlRCx.ToString)
 
     End Function
+    ''' <summary>
+    ''' シートの Cells(行, 列) の値。cell は {行, 列}（1 から）。空のセルは Nothing。
+    ''' </summary>
+    Private Function GetCellValue(ByVal sht As Object, ByVal cell() As Object) As Object
+        Dim xlRang As Object = sht.GetType.InvokeMember("Cells", Reflection.BindingFlags.GetProperty, Nothing, sht, cell)
+        Return xlRang.GetType.InvokeMember("Value", Reflection.BindingFlags.GetProperty, Nothing, xlRang, Nothing)
+    End Function
+
+    ''' <summary>
+    ''' 戦績表（Excel）から両チームの勝・敗・分を数えて TextBox5-10 に入れる。Button5 は先に
+    ''' この試合の結果（○●△と得点）を両チームの交わるセルへ書いて保存する。表は「☆」のセル
+    ''' （対角）から Get_Sheet_Value1 が探し、利用者が確認したものを使う。
+    ''' </summary>
+    Private Sub Button5_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button4.Click, Button5.Click
+        Dim ofd As New OpenFileDialog
+        ofd.Title = "戦績表を開く"
+        ofd.Filter = "Excelファイル (*.xls;*.xlsx)|*.xls;*.xlsx"
+        If DialogResult.OK <> ofd.ShowDialog(Me) Then Exit Sub
+
+        Dim exApp As Object = CreateObject("Excel.Application")
+        Dim WkBk As Object = exApp.Workbooks.Open(ofd.FileName)
+        Try
+            Dim tCx(SlingShotMain.TeamNo.Max) As Integer
+            Dim exFormat As New SheetFormat
+            Dim WkSt As Object = Nothing
+            For Each sht As Object In WkBk.Worksheets
+                If Get_Sheet_Value1(exApp, WkBk, sht, tCx, exFormat) Then
+                    WkSt = sht
+                    Exit For
+                End If
+            Next
+            If WkSt Is Nothing Then
+                MessageBox.Show(Me, "戦績表が見つかりません。", "戦績表", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
+            End If
+            ' 先攻・後攻の表の中の位置
+            Dim slot() As Integer = {tCx(Integer.Parse(Me.Team0Label.Text)), tCx(Integer.Parse(Me.Team1Label.Text))}
+            If sender Is Button5 Then
+                Dim pt() As String = {SlingShotMain.Label47.Text, SlingShotMain.Label62.Text}
+                For t As Integer = 0 To 1
+                    Dim mark As String = If("*" = Me.WinT.Text, "△", If(t.ToString = Me.WinT.Text, "○", "●"))
+                    WkSt.Cells(exFormat.Data_Ry + slot(t) * exFormat.Row_Pitch, exFormat.Data_Cx + slot(1 - t) * exFormat.Column_Pitch).Value = mark & pt(t) & "-" & pt(1 - t)
+                Next
+                WkBk.Save()
+            End If
+            ' 各チームの行の○●△を数える
+            Dim tb(,) As TextBox = {{Me.TextBox5, Me.TextBox6, Me.TextBox7}, {Me.TextBox8, Me.TextBox9, Me.TextBox10}}
+            For t As Integer = 0 To 1
+                Dim wld() As Integer = {0, 0, 0}
+                For k As Integer = 0 To SlingShotMain.TeamName.GetUpperBound(0)
+                    Dim v As Object = GetCellValue(WkSt, New Object() {exFormat.Data_Ry + slot(t) * exFormat.Row_Pitch, exFormat.Data_Cx + k * exFormat.Column_Pitch})
+                    If k = slot(t) OrElse v Is Nothing OrElse "" = v.ToString Then Continue For
+                    Dim ix As Integer = "○●△".IndexOf(v.ToString.Substring(0, 1))
+                    If 0 <= ix Then wld(ix) += 1
+                Next
+                For x As Integer = 0 To 2
+                    tb(t, x).Text = wld(x).ToString
+                Next
+            Next
+        Finally
+            WkBk.Close(False)
+            exApp.Quit()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 勝利投手・敗戦投手：選んだ投手（一人だけなら その投手）に ○ / ● を付ける。同じ印は一人だけ。
+    ''' ボタン名の末尾 "0" は ListView02（先攻）、"1" は ListView12（後攻）。
+    ''' </summary>
+    Private Sub WinButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles WinButton0.Click, LoseButton0.Click, WinButton1.Click, LoseButton1.Click
+        Dim btn As Button = DirectCast(sender, Button)
+        Dim lvi As ListView = If("0" = Microsoft.VisualBasic.Right(btn.Name, 1), Me.ListView02, Me.ListView12)
+        Dim mark As String = If(btn.Name.StartsWith("Win"), "○", "●")
+        If 1 = lvi.Items.Count Then lvi.Items(0).Selected = True
+        If 0 = lvi.SelectedItems.Count Then Exit Sub
+        For Each item As ListViewItem In lvi.Items
+            If mark = item.Text Then item.Text = ""
+        Next
+        lvi.SelectedItems(0).Text = mark
+    End Sub
+
     Private Sub TextBox02_EnabledChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TextBox02.EnabledChanged
         Label59.Enabled = TextBox02.Enabled
         Label60.Enabled = TextBox02.Enabled

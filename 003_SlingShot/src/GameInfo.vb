@@ -62,7 +62,7 @@ Partial Public Class GameInfo
         Me.DialogResult = DialogResult.Cancel
     End Sub
 
-    Private Sub GameInfo_Activated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GameInfo_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         Me.Text = SlingShotMain.Text
         Me.Label61.Text = SlingShotMain.Label98.Text
         Me.Label62.Text = SlingShotMain.Label114.Text
@@ -388,6 +388,22 @@ Partial Public Class GameInfo
         ElseIf Color.Aquamarine = TextBox1.BackColor Then
             SaveGameInfo()
         End If
+    End Sub
+
+    Public Sub Page1_Clear()
+        ' 試合情報タブ：日時・試合時間・第　日・タイブレーク・チーム番号・各コンボボックス
+        ' （Label26 の既定タイブレークと試合番号は残す）
+        Dim lb() As Label = {Me.Label27, Me.Label28, Me.Label29, Me.Label30, Me.Label31, Me.Team0Label, Me.Team1Label}
+        For x As Integer = lb.GetLowerBound(0) To lb.GetUpperBound(0)
+            lb(x).Text = ""
+        Next
+        Me.TextBox2.Text = ""
+        Me.TextBox3.Text = ""
+        Dim cb() As ComboBox = {Me.ComboBox1, Me.ComboBox2, Me.ComboBox11, Me.ComboBox3, Me.ComboBox4, Me.ComboBox5, Me.ComboBox6, Me.ComboBox7, Me.ComboBox8, Me.ComboBox9, Me.ComboBox10, Me.ComboBox12}
+        For x As Integer = cb.GetLowerBound(0) To cb.GetUpperBound(0)
+            cb(x).SelectedIndex = -1
+            cb(x).Text = ""
+        Next
     End Sub
 
     Public Sub Page2_Clear()
