@@ -293,7 +293,9 @@ Partial Class FTPForm
         '
         'Button3
         '
-        Me.Button3.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Button3.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Button3.Size = New System.Drawing.Size(84, 28)
         Me.Button3.UseVisualStyleBackColor = True
         Me.Button3.Name = "Button3"
         Me.Button3.TabIndex = 15
@@ -301,7 +303,9 @@ Partial Class FTPForm
         '
         'Button4
         '
-        Me.Button4.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Button4.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Button4.Size = New System.Drawing.Size(84, 28)
         Me.Button4.UseVisualStyleBackColor = True
         Me.Button4.Name = "Button4"
         Me.Button4.TabIndex = 16

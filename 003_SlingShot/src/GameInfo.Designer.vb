@@ -1348,7 +1348,6 @@ Partial Class GameInfo
         Me.Controls.Add(Me.TableLayoutPanel9)
         Me.Controls.Add(Me.TabFlag)
         Me.Controls.Add(Me.WinT)
-        Me.Font = New System.Drawing.Font("MS UI Gothic", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False
