@@ -499,7 +499,7 @@ Partial Class GameInfo
         'Label16
         '
         Me.Label16.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.Label16.Text = "試合時間（分）"
+        Me.Label16.Text = "制限時間（分）"
         Me.Label16.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.Label16.Name = "Label16"
         '
@@ -507,7 +507,7 @@ Partial Class GameInfo
         '
         Me.NumericUpDown1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.NumericUpDown1.Increment = New Decimal(New Integer() {5, 0, 0, 0})
-        Me.NumericUpDown1.Maximum = New Decimal(New Integer() {300, 0, 0, 0})
+        Me.NumericUpDown1.Maximum = New Decimal(New Integer() {999, 0, 0, 0})
         Me.NumericUpDown1.TabIndex = 16
         Me.NumericUpDown1.Name = "NumericUpDown1"
         '
