@@ -250,7 +250,7 @@ Partial Public Class SlingShotMain
         MnuPDF1.Visible = ExcelPro
         MenuBandW.Enabled = ExcelPro
         MenuItemHelp.Enabled = File.Exists(Path.Combine(Path.GetDirectoryName(Assembly.GetExecutingAssembly.Location), HelpFile)) _
-                           AndAlso (AdobeRdCheck(AdobePath) OrElse CommandCheck(".pdf", "open"))
+                           AndAlso (AdobeRdCheck(AdobePath) OrElse CommandCheck(".pdf", "open") OrElse PlatformID.Unix = Environment.OSVersion.Platform) ' Unix: no shell verbs; Process.Start opens the PDF through xdg-open
 
         'initialize
         Show()
