@@ -354,7 +354,10 @@ Partial Public Class OrderMain
         Dim ary As String()
 
         Try
-            Me.graphic.DrawImage(bmp, 0, 0, Me.frame.Cols, Me.frame.Rows)
+            'MonoはBitmap(scan0)の24bppを1画素4バイトで読むので、画素を写したBitmapで描く
+            Using view As Bitmap = BitmapConverter.ToBitmap(Me.frame)
+                Me.graphic.DrawImage(view, 0, 0, Me.frame.Cols, Me.frame.Rows)
+            End Using
         Catch ex As Exception
         End Try
 
