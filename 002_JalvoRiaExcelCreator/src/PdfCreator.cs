@@ -342,7 +342,8 @@ namespace JalvoRia.ExcelCreator
 			catch {
 				return ErrorNo.FileOpenError;
 			}
-			return SavePDF(fs, false);
+			using (fs)
+				return SavePDF(fs, false);
 		}
 
 		/// <summary>
@@ -364,7 +365,8 @@ namespace JalvoRia.ExcelCreator
 			catch {
 				return ErrorNo.FileOpenError;
 			}
-			return SavePDF(fs, delete);
+			using (fs)
+				return SavePDF(fs, delete);
 		}
 
 		/// <summary>
@@ -415,6 +417,7 @@ namespace JalvoRia.ExcelCreator
 			document.PdfIsRegacyFontStyle = pdfIsRegacyFontStyle;
 			document.PdfApplyPrintArea = applyPrintArea;
 			document.ApplyFormula = applyFormula;
+			document.CurrentSheetOnly = delete;
 			// The same EUDC array is assigned again here; the earlier assignment already set it,
 			// so removing one of the two lines changes nothing.
 			document.PdfEUDCFiles = pdfEudcFiles;
