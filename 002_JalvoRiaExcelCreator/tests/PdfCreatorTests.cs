@@ -2,15 +2,14 @@ using System;
 using System.Diagnostics;
 using System.IO;
 using JalvoRia.ExcelCreator;
-using NPOI.HSSF.UserModel;
-using NPOI.SS.UserModel;
-using NPOI.SS.Util;
+using JalvoRia.ExcelCreator.Xls;
 using Xunit;
-using BorderStyle = NPOI.SS.UserModel.BorderStyle;
-using HorizontalAlignment = NPOI.SS.UserModel.HorizontalAlignment;
 
 namespace JalvoRiaExcelCreator.Tests
 {
+	/// <summary>
+	/// PDF 出力 (CloseBook / CloseBookEx の PDF 形式、PdfCreator) を pdftotext で読み返して確かめる
+	/// </summary>
 	public class PdfCreatorTests : IDisposable
 	{
 		private readonly string folder = Path.Combine(Path.GetTempPath(), "PdfCreatorTests" + Path.GetRandomFileName());
@@ -26,42 +25,30 @@ namespace JalvoRiaExcelCreator.Tests
 		}
 
 		/// <summary>2 シートのブック (日本語、罫線、結合セル)</summary>
-		private string MakeBook(int activeSheet, Action<HSSFWorkbook> change = null)
+		private string MakeBook()
 		{
-			HSSFWorkbook book = new HSSFWorkbook();
-			ISheet first = book.CreateSheet("打順表");
-			ICellStyle box = book.CreateCellStyle();
-			box.BorderLeft = box.BorderRight = box.BorderTop = box.BorderBottom = BorderStyle.Thin;
-			box.Alignment = HorizontalAlignment.Center;
-			IFont bold = book.CreateFont();
-			bold.IsBold = true;
-			bold.FontHeightInPoints = 16;
-			ICellStyle title = book.CreateCellStyle();
-			title.SetFont(bold);
-			title.Alignment = HorizontalAlignment.Center;
-			title.BorderBottom = BorderStyle.Hair;
-			first.CreateRow(0).CreateCell(0).SetCellValue("第１回　ソフトボール大会");
-			first.GetRow(0).GetCell(0).CellStyle = title;
-			first.AddMergedRegion(new CellRangeAddress(0, 0, 0, 3));
-			first.GetRow(0).HeightInPoints = 24;
-			for (int i = 1; i <= 9; i++) {
-				IRow row = first.CreateRow(i);
-				row.CreateCell(0).SetCellValue(i);
-				row.CreateCell(1).SetCellValue("選手" + "①②③④⑤⑥⑦⑧⑨"[i - 1]);
-				row.CreateCell(2).SetCellValue("１２３");
-				row.CreateCell(3).SetCellValue("￥500");
-				for (int c = 0; c < 4; c++)
-					row.GetCell(c).CellStyle = box;
-			}
-			first.SetColumnWidth(1, 20 * 256);
-			book.CreateSheet("スコア").CreateRow(2).CreateCell(1).SetCellValue("後攻チーム");
-			book.SetActiveSheet(activeSheet);
-			if (change != null)
-				change(book);
-
 			string file = Path.Combine(folder, "book.xls");
-			using (FileStream fs = new FileStream(file, FileMode.Create))
-				book.Write(fs);
+			Creator crt = new Creator();
+			Assert.Equal(0, crt.CreateBook(file, 2, xlsVersion.ver2003));
+			crt.SheetName = "打順表";
+			crt.Pos(0, 0).Str = "ソフトボール大会";
+			crt.Pos(0, 0).Attr.FontStyle = FontStyle.Bold;
+			crt.Pos(0, 0, 3, 0).Attr.MergeCells = true;
+			crt.Pos(0, 0, 3, 0).Attr.HorizontalAlignment = HorizontalAlignment.Center;
+			for (int i = 1; i <= 9; i++) {
+				crt.Pos(0, i).Long = i;
+				crt.Pos(1, i).Str = "選手" + "①②③④⑤⑥⑦⑧⑨"[i - 1];
+				crt.Pos(2, i).Str = "１２３";
+				crt.Pos(3, i).Str = "￥500";
+			}
+			crt.Pos(0, 1, 3, 9).Attr.Box(0, 0x1000000, 0x70000000);
+			crt.Cell("B1").ColWidth = 20;
+			crt.SheetNo = 1;
+			crt.SheetName = "スコア";
+			crt.Pos(1, 2).Str = "後攻チーム";
+			crt.Pos(1, 2).Attr.LineBottom(BorderStyle.Hair, xlColor.Auto);
+			crt.SheetNo = 0;
+			crt.CloseBook(true);
 			return file;
 		}
 
@@ -85,26 +72,41 @@ namespace JalvoRiaExcelCreator.Tests
 		}
 
 		[Fact]
-		public void CurrentSheetOnlyWritesOnePage()
+		public void CloseBookWritesTheCurrentSheet()
 		{
+			// SmartOrderPC: 出来上がったブックを開き直して CloseBook(True, pdfName, True)
 			string pdf = Path.Combine(folder, "out.pdf");
-			using (PdfCreator creator = new PdfCreator(MakeBook(0)))
-				Assert.Equal(ErrorNo.OK, creator.SaveAs(pdf, true));
+			Creator crt = new Creator();
+			crt.OpenBook(Path.Combine(folder, "temp.xls"), MakeBook());
+			crt.CloseBook(true, pdf, true);
 
 			string text = PdfText(pdf);
 			Assert.Equal(1, PageCount(text));
 			Assert.Contains("ソフトボール大会", text);
 			Assert.Contains("選手⑨", text);
 			Assert.Contains("１２３", text);
+			Assert.Contains("500", text);
 			Assert.DoesNotContain("後攻チーム", text);
+
+			// 現ワークシートが 2 枚目なら 2 枚目だけ
+			crt.OpenBook(Path.Combine(folder, "temp.xls"), MakeBook());
+			crt.SheetNo = 1;
+			crt.CloseBook(true, pdf, true);
+			text = PdfText(pdf);
+			Assert.Equal(1, PageCount(text));
+			Assert.Contains("後攻チーム", text);
+			Assert.DoesNotContain("選手①", text);
 		}
 
 		[Fact]
-		public void WholeBookWritesEverySheet()
+		public void CloseBookExWritesTheWholeBook()
 		{
+			// SlingShot: CloseBookEx(True, BookID(n), pdfName, False)
 			string pdf = Path.Combine(folder, "out.pdf");
-			using (PdfCreator creator = new PdfCreator(MakeBook(1)))
-				Assert.Equal(ErrorNo.OK, creator.SaveAs(pdf, false));
+			XlsCreator xlsCrt = new XlsCreator();
+			object bookId = null;
+			xlsCrt.OpenBookEx(Path.Combine(folder, "report.xls"), MakeBook(), ref bookId);
+			xlsCrt.CloseBookEx(true, bookId, pdf, false);
 
 			string text = PdfText(pdf);
 			Assert.Equal(2, PageCount(text));
@@ -113,31 +115,15 @@ namespace JalvoRiaExcelCreator.Tests
 		}
 
 		[Fact]
-		public void StopInProgressEndsTheSave()
-		{
-			string pdf = Path.Combine(folder, "out.pdf");
-			int calls = 0;
-			using (PdfCreator creator = new PdfCreator(MakeBook(0))) {
-				creator.Progress += (sender, e) => { calls++; e.Stop = true; };
-				Assert.Equal(ErrorNo.OK, creator.SaveAs(pdf, false));
-			}
-
-			Assert.Equal(1, calls);
-			Assert.Equal(1, PageCount(PdfText(pdf)));
-		}
-
-		[Fact]
 		public void PrintAreaAndRowBreaksShapeThePages()
 		{
 			string pdf = Path.Combine(folder, "out.pdf");
-			string file = MakeBook(0, book => {
-				book.SetPrintArea(0, "$A$1:$D$6");
-				book.GetSheetAt(0).SetRowBreak(3);
-			});
-			using (PdfCreator creator = new PdfCreator(file)) {
-				creator.ApplyPrintArea = true;
-				Assert.Equal(ErrorNo.OK, creator.SaveAs(pdf, true));
-			}
+			XlsCreator xlsCrt = new XlsCreator();
+			object bookId = null;
+			xlsCrt.OpenBookEx(Path.Combine(folder, "report.xls"), MakeBook(), ref bookId);
+			xlsCrt.PrintArea(0, 0, 3, 5);
+			xlsCrt.Pos(0, 4).Break = true;
+			xlsCrt.CloseBookEx(true, bookId, pdf, true);
 
 			string[] pages = PdfText(pdf).Split('\f');
 			Assert.Equal(3, pages.Length);
@@ -148,10 +134,24 @@ namespace JalvoRiaExcelCreator.Tests
 		}
 
 		[Fact]
+		public void StopInProgressEndsTheSave()
+		{
+			string pdf = Path.Combine(folder, "out.pdf");
+			int calls = 0;
+			using (PdfCreator creator = new PdfCreator(MakeBook())) {
+				creator.Progress += (sender, e) => { calls++; e.Stop = true; };
+				Assert.Equal(ErrorNo.OK, creator.SaveAs(pdf, false));
+			}
+
+			Assert.Equal(1, calls);
+			Assert.Equal(1, PageCount(PdfText(pdf)));
+		}
+
+		[Fact]
 		public void SavingAgainToTheSamePdfWorks()
 		{
 			string pdf = Path.Combine(folder, "out.pdf");
-			string file = MakeBook(0);
+			string file = MakeBook();
 			for (int i = 0; i < 2; i++) {
 				using (PdfCreator creator = new PdfCreator(file))
 					Assert.Equal(ErrorNo.OK, creator.SaveAs(pdf, true));
