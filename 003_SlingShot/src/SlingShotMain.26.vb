@@ -473,6 +473,8 @@ Partial Public Class SlingShotMain
                 aProg.StartInfo.Verb = "open"
                 aProg.StartInfo.Arguments = (" /n" + " /a ""Page=3&scrollbar=1&pagemode=bookmarks"" """ + strPath + """")
             End If
+            ' Unix: Mono's shell execute of a document fails; xdg-open opens it with its viewer
+            If PlatformID.Unix = Environment.OSVersion.Platform Then aProg.StartInfo = New ProcessStartInfo("xdg-open", """" + strPath + """")
             aProg.Start()
         End Sub
 End Class
