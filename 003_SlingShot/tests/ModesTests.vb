@@ -1,4 +1,5 @@
 Imports System.Data
+Imports System.Drawing
 Imports System.Net
 Imports System.Reflection
 Imports Mono.Data.Sqlite
@@ -32,6 +33,11 @@ Public Class ModesTests
 
     Friend Shared Sub SetField(target As Object, name As String, value As Object)
         target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).SetValue(target, value)
+    End Sub
+
+    ' Raises a control's event as a user's click would (OnClick, OnDoubleClick, OnActivated...).
+    Friend Shared Sub Raise(control As Control, onEvent As String)
+        GetType(Control).GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
     End Sub
 
     Friend Shared Function Query(connection As String, sql As String) As DataTable
@@ -131,6 +137,38 @@ Public Class ModesTests
             wc.Credentials = New NetworkCredential("anonymous", "")
             Assert.Equal(File.ReadAllBytes(report), wc.DownloadData("ftp://" & server & "/live/ModesLive.pdf"))
         End Using
+    End Sub
+
+    ' Main window: JD.LEAGUE, click mode and mouse-button radios, bench-side swap, 守備・操作表示.
+    <Fact>
+    Public Sub MainWindowSettings()
+        Dim main As SlingShot.SlingShotMain = SlingShot.My.MyProject.Forms.SlingShotMain
+        main.MnuJDL.Checked = False
+        main.MnuJDL.PerformClick()
+        Assert.Equal(1, main.Tie_Break(2))
+        Assert.Equal(Color.Red, main.BreakIn.ForeColor)
+
+        Dim field = Function(name As String) main.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(main)
+        main.ClickModeCombo.SelectedIndex = 2
+        main.RadioButton3.Checked = True
+        Assert.Equal(2, CInt(field("ClickMode")))
+        Assert.Equal(2, CInt(field("ButtonCode")))
+        main.ClickModeCombo.SelectedIndex = 0
+        Assert.Equal(0, CInt(field("ButtonCode")))
+
+        Dim first As String = main.Label115.Text
+        Dim box0 As Point = main.CheckBox0.Location
+        Raise(main.Label115, "OnClick")
+        Assert.Equal(first, main.Label116.Text)
+        Assert.Equal(box0, main.CheckBox1.Location)
+        Raise(main.Label116, "OnClick")
+        Assert.Equal(first, main.Label115.Text)
+        Assert.Equal(box0, main.CheckBox0.Location)
+
+        main.MnuRecordDisp.PerformClick()
+        Assert.True(SlingShot.My.MyProject.Forms.SubForm.Visible)
+        main.MnuRecordDisp.PerformClick()
+        Assert.False(SlingShot.My.MyProject.Forms.SubForm.Visible)
     End Sub
 
     ' バージョン: the assembly's name, version and copyright.
