@@ -1,4 +1,4 @@
-Option Compare Text
+﻿Option Compare Text
 Imports System.IO
 Imports JalvoRia.ExcelCreator
 Imports System.Configuration.ConfigurationManager
@@ -426,6 +426,14 @@ Partial Public Class SlingShotMain
         If e.KeyCode = Keys.Down Or e.KeyCode = Keys.Up Then e.Handled = True
         e.Handled = Game
     End Sub
+    Private Sub GameNoCombo_Enter(sender As Object, e As EventArgs) Handles GameNoCombo.Enter
+        GameNoCombo.Select(0, GameNoCombo.Text.Length)
+    End Sub
+    Private Sub GameNoCombo_KeyPress(sender As Object, e As KeyPressEventArgs) Handles GameNoCombo.KeyPress
+        ' 数字とBackSpaceのみ。Enterで入力した試合番号を選択する
+        If (e.KeyChar < "0"c OrElse "9"c < e.KeyChar) AndAlso e.KeyChar <> ChrW(Keys.Back) Then e.Handled = True
+        If e.KeyChar = ChrW(Keys.Enter) AndAlso 0 <= GameNoCombo.FindStringExact(GameNoCombo.Text) Then GameNoCombo.SelectedIndex = GameNoCombo.FindStringExact(GameNoCombo.Text)
+    End Sub
     Private Sub Exit_OrderMode()
         ' KeyPreview is turned off while an order is being edited, so it serves as the edit-mode
         ' flag.
@@ -531,6 +539,38 @@ Partial Public Class SlingShotMain
     Private Sub TeamCombo0_TextChanged(sender As Object, e As EventArgs) Handles TeamCombo0.TextChanged
         Label98.Text = TeamCombo0.Text
         Label118.Text = TeamCombo0.Text
+    End Sub
+
+    ' 新規試合：選択したチームの選手名簿（氏名・通算成績番号・背番号・仮名・英語名）を読込む
+    ' （サスペンド再開・リプレーでは開始データから読込む）
+    Private Sub TeamCombo0_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TeamCombo0.SelectedIndexChanged, TeamCombo1.SelectedIndexChanged
+        Dim T As Integer = Array.IndexOf(TeamC, sender)
+        If 0 <> ExeMode OrElse T < 0 Then Exit Sub
+        ' 両チームが決まれば打順を入力して試合開始できる
+        TableLayoutPanel8.Enabled = 0 <= TeamC(0).SelectedIndex AndAlso 0 <= TeamC(1).SelectedIndex
+        TableLayoutPanel9.Enabled = TableLayoutPanel8.Enabled
+        GameStart.Enabled = TableLayoutPanel8.Enabled
+        If TeamC(T).SelectedIndex < 0 Then Exit Sub
+        Dim DS As New DataSet
+        If Not Get_DataSet(ConnStr + Windmill, "SELECT 選手名,通算成績番号,背番号,仮名,FirstName,LastName,チーム番号 FROM 選手 ORDER BY VAL(背番号)", "PLAYER", DS) Then Exit Sub
+        Dim res() As DataRow = DS.Tables("PLAYER").Select("チーム番号=" & TeamNo(TeamC(T).SelectedIndex).ToString)
+        ReDim PName(T)(res.Length - 1, 4)
+        ReDim Batting(T)(res.Length - 1, 4)
+        For i As Integer = 0 To res.Length - 1
+            For j As Integer = 0 To 3
+                PName(T)(i, j) = If(IsDBNull(res(i).Item(j)), "", res(i).Item(j).ToString)
+            Next
+            PName(T)(i, 4) = (If(IsDBNull(res(i).Item(4)), "", res(i).Item(4).ToString + " ") + If(IsDBNull(res(i).Item(5)), "", res(i).Item(5).ToString)).Trim
+        Next
+        For j As Integer = 0 To UNCombo.GetUpperBound(1)
+            UNCombo(T, j).Items.Clear()
+            PlayerC(T, j).Items.Clear()
+            For i As Integer = 0 To res.Length - 1
+                UNCombo(T, j).Items.Add(PName(T)(i, 2))
+                PlayerC(T, j).Items.Add(PName(T)(i, 0))
+            Next
+        Next
+        PlayerC(T, PlayerC.GetUpperBound(1)).Items.Add("")
     End Sub
     Private Sub Excel_Create(ByVal strOutFileName As String)
 

@@ -15,7 +15,7 @@ Partial Public Class SlingShotMain
 
 #Region "フォームコントロール"
 
-    Private Sub pComboBox00_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles pComboBox00.KeyPress, pComboBox16.KeyPress, pComboBox15.KeyPress, pComboBox14.KeyPress, pComboBox13.KeyPress, pComboBox12.KeyPress, pComboBox11.KeyPress, pComboBox10.KeyPress, pComboBox08.KeyPress, pComboBox07.KeyPress, pComboBox06.KeyPress, pComboBox05.KeyPress, pComboBox04.KeyPress, pComboBox03.KeyPress, pComboBox02.KeyPress, pComboBox01.KeyPress, pComboBox18.KeyPress, pComboBox17.KeyPress
+    Private Sub pComboBox00_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles pComboBox00.KeyPress, pComboBox16.KeyPress, pComboBox15.KeyPress, pComboBox14.KeyPress, pComboBox13.KeyPress, pComboBox12.KeyPress, pComboBox11.KeyPress, pComboBox10.KeyPress, pComboBox08.KeyPress, pComboBox07.KeyPress, pComboBox06.KeyPress, pComboBox05.KeyPress, pComboBox04.KeyPress, pComboBox03.KeyPress, pComboBox02.KeyPress, pComboBox01.KeyPress, pComboBox18.KeyPress, pComboBox17.KeyPress, pComboBox09.KeyPress, pComboBox19.KeyPress
         Dim selCombo As ComboBox = DirectCast(sender, ComboBox)
         ' The control name encodes the position: the tens digit is the team row and the units
         ' digit 0–8 is the batting slot minus one. "pComboBox16" gives row 1, column 7;

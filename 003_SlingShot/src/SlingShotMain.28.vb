@@ -119,12 +119,11 @@ Partial Public Class SlingShotMain
         DummyButton(Index).Focus()
         EditFlag(Index) = False
     End Sub
-    Private Sub Combo00_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Combo00.KeyDown, Combo01.KeyDown, Combo02.KeyDown, Combo03.KeyDown, Combo04.KeyDown, Combo05.KeyDown, Combo06.KeyDown, Combo07.KeyDown, Combo08.KeyDown, Combo09.KeyDown, Combo10.KeyDown, Combo11.KeyDown, Combo12.KeyDown, Combo13.KeyDown, Combo14.KeyDown, Combo15.KeyDown, Combo16.KeyDown, Combo17.KeyDown, Combo18.KeyDown, Combo19.KeyDown
+    Private Sub Combo00_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Combo00.KeyDown, Combo01.KeyDown, Combo02.KeyDown, Combo03.KeyDown, Combo04.KeyDown, Combo05.KeyDown, Combo06.KeyDown, Combo07.KeyDown, Combo08.KeyDown, Combo09.KeyDown, Combo10.KeyDown, Combo11.KeyDown, Combo12.KeyDown, Combo13.KeyDown, Combo14.KeyDown, Combo15.KeyDown, Combo16.KeyDown, Combo17.KeyDown, Combo18.KeyDown, Combo19.KeyDown, ComboBox00.KeyDown, ComboBox01.KeyDown, ComboBox02.KeyDown, ComboBox03.KeyDown, ComboBox04.KeyDown, ComboBox05.KeyDown, ComboBox06.KeyDown, ComboBox07.KeyDown, ComboBox08.KeyDown, ComboBox09.KeyDown, ComboBox10.KeyDown, ComboBox11.KeyDown, ComboBox12.KeyDown, ComboBox13.KeyDown, ComboBox14.KeyDown, ComboBox15.KeyDown, ComboBox16.KeyDown, ComboBox17.KeyDown, ComboBox18.KeyDown, ComboBox19.KeyDown, pComboBox00.KeyDown, pComboBox01.KeyDown, pComboBox02.KeyDown, pComboBox03.KeyDown, pComboBox04.KeyDown, pComboBox05.KeyDown, pComboBox06.KeyDown, pComboBox07.KeyDown, pComboBox08.KeyDown, pComboBox09.KeyDown, pComboBox10.KeyDown, pComboBox11.KeyDown, pComboBox12.KeyDown, pComboBox13.KeyDown, pComboBox14.KeyDown, pComboBox15.KeyDown, pComboBox16.KeyDown, pComboBox17.KeyDown, pComboBox18.KeyDown, pComboBox19.KeyDown
         If Game Then
-            ' The two digits of the combo name are team and row: the tens digit is the team and
-            ' the units digit is the row, so Combo13 is team 1, row 3. Renaming a combo breaks
-            ' Integer.Parse.
-            Dim Index As Integer = Integer.Parse(DirectCast(sender, ComboBox).Name.Replace("Combo", ""))
+            ' The last two digits of the combo name are team and row: the tens digit is the team and
+            ' the units digit is the row, so Combo13, ComboBox13 and pComboBox13 are team 1, row 3.
+            Dim Index As Integer = Integer.Parse(Strings.Right(DirectCast(sender, ComboBox).Name, 2))
             If Windows.Forms.Keys.Control = e.Modifiers Then
                 ' Every Ctrl key press is swallowed during a game, including combinations not
                 ' handled below.
