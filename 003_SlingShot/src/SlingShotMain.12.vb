@@ -536,7 +536,7 @@ Partial Public Class SlingShotMain
     End Function
 
 
-    Private Sub TeamCombo0_TextChanged(sender As Object, e As EventArgs) Handles TeamCombo0.TextChanged
+    Private Sub TeamCombo0_TextChanged(sender As Object, e As EventArgs) Handles TeamCombo0.TextChanged, TeamCombo0.SelectedIndexChanged
         Label98.Text = TeamCombo0.Text
         Label118.Text = TeamCombo0.Text
     End Sub
@@ -550,6 +550,7 @@ Partial Public Class SlingShotMain
         TableLayoutPanel8.Enabled = 0 <= TeamC(0).SelectedIndex AndAlso 0 <= TeamC(1).SelectedIndex
         TableLayoutPanel9.Enabled = TableLayoutPanel8.Enabled
         GameStart.Enabled = TableLayoutPanel8.Enabled
+        TableLayoutPanel7.Enabled = TableLayoutPanel8.Enabled
         If TeamC(T).SelectedIndex < 0 Then Exit Sub
         Dim DS As New DataSet
         If Not Get_DataSet(ConnStr + Windmill, "SELECT 選手名,通算成績番号,背番号,仮名,FirstName,LastName,チーム番号 FROM 選手 ORDER BY VAL(背番号)", "PLAYER", DS) Then Exit Sub

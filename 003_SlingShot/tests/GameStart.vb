@@ -1,0 +1,78 @@
+Imports Microsoft.Win32
+Imports SlingShot
+
+''' <summary>
+''' Starts SlingShot as the program does and begins a new game on a Windmill file made from
+''' stubs/: the main form's Load (licence check in its trial, StartUp's 新規試合 with the file the
+''' registry names), game number 1 with its stored line-ups, then 試合開始. The dialogs on the way
+''' are answered by a timer on the form's thread: StartUp with OK, a message box with the next
+''' entry of Answers or else its first button.
+''' </summary>
+Friend Module GameStart
+
+    ' Answers for the next message boxes, in order.
+    Friend ReadOnly Answers As New Queue(Of DialogResult)
+    ' Captions of the message boxes answered since NewGame, in order.
+    Friend ReadOnly Boxes As New List(Of String)
+
+    Private WithEvents Answerer As Timer
+
+    Friend ReadOnly Property Main As SlingShotMain
+        Get
+            Return SlingShot.My.MyProject.Forms.SlingShotMain
+        End Get
+    End Property
+
+    ' The folder beside the program that holds the click log, play-by-play and snapshot books.
+    Friend ReadOnly Property LogPath As String
+        Get
+            Return Path.Combine(Path.GetDirectoryName(GetType(SlingShotMain).Assembly.Location), "SlingShotLog")
+        End Get
+    End Property
+
+    Friend Function NewGame() As SlingShotMain
+        Dim mdb As String = DatabaseTests.MakeWindmill("SlingShotGame.mdb")
+        Registry.CurrentUser.CreateSubKey("Software\VB and VBA Program Settings\" & SlingShot.My.MyProject.Application.Info.ProductName & "\WindmillDB").SetValue("windmill", mdb)
+        Answers.Clear()
+        Boxes.Clear()
+        Answerer = New Timer With {.Interval = 30, .Enabled = True}
+        Main.Show()
+        Main.GameNoCombo.SelectedIndex = Main.GameNoCombo.FindStringExact("1")
+        Main.GameStart.PerformClick()
+        Return Main
+    End Function
+
+    Friend Sub EndGame()
+        Answerer.Enabled = False
+        Main.Dispose()
+        SlingShot.My.MyProject.Forms.SubForm.Dispose()
+        SlingShot.My.MyProject.Forms.GameInfo.Dispose()
+    End Sub
+
+    ' A key pressed on the form (its KeyDown, as the keyboard reaches it).
+    Friend Sub Press(key As Keys)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main, {New KeyEventArgs(key)})
+    End Sub
+
+    ' A mouse button pressed on a control (the scoring buttons act on MouseDown).
+    Friend Sub Mouse(c As Control, Optional button As MouseButtons = MouseButtons.Left)
+        GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {New MouseEventArgs(button, 1, 5, 5, 0)})
+    End Sub
+
+    Private Sub Answerer_Tick(sender As Object, e As EventArgs) Handles Answerer.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+            If Not f.Modal OrElse Not f.Visible Then Continue For
+            If TypeOf f Is StartUp Then
+                DirectCast(f, StartUp).OK_Button.PerformClick()
+            ElseIf f.GetType.Name = "MessageBoxForm" Then
+                Boxes.Add(f.Text)
+                If 0 < Answers.Count Then
+                    f.DialogResult = Answers.Dequeue()
+                Else
+                    f.Controls.OfType(Of Button).OrderBy(Function(b) b.Left).First().PerformClick()
+                End If
+            End If
+        Next
+    End Sub
+
+End Module
