@@ -185,7 +185,7 @@ Partial Public Class SlingShotMain
                 ' swaps with a runner.
                 If (1 = ClickMode) AndAlso My.Computer.Keyboard.ShiftKeyDown OrElse (2 = ClickMode) AndAlso (1 = ButtonCode) Then
                     clickFlag = 2
-                ElseIf ((1 = ClickMode) AndAlso My.Computer.Keyboard.CtrlKeyDown) OrElse ((2 = ClickMode) AndAlso (1 = ButtonCode)) Then
+                ElseIf ((1 = ClickMode) AndAlso My.Computer.Keyboard.CtrlKeyDown) OrElse ((2 = ClickMode) AndAlso (2 = ButtonCode)) Then
                     clickFlag = 1
                 End If
             Case System.Windows.Forms.MouseButtons.Middle

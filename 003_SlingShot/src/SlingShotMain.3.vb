@@ -47,6 +47,7 @@ Partial Public Class SlingShotMain
 
         ' Top-row digits only. KeyValue for D1 to D9 is 49 to 57, so subtracting Asc("0") gives 1
         ' to 9, e.g. D3 gives 51 - 48 = 3.
+        ' With Shift or Ctrl held, KeyCode is used: on Mono KeyValue carries the modifier bits.
         If Target >= Keys.D1 And Target <= Keys.D9 Then
 
 
@@ -72,14 +73,14 @@ Partial Public Class SlingShotMain
                              And BNextA.Enabled = False Then
                         ' OutCheck receives 2 for Shift and 3 for Ctrl, against 1 for a plain
                         ' digit.
-                        OutCheck(Modify + 1, "" & e.KeyValue - Asc("0"), True)
+                        OutCheck(Modify + 1, "" & e.KeyCode - Asc("0"), True)
                     End If
 
                 Case 2
                     ' Option Compare Text makes this caption match case-insensitive.
                     If INextA.Enabled = False _
                         And GameStop.Text = "中断(&X)" Then
-                        OutCheck(Modify + 1, "" & e.KeyValue - Asc("0"), True)
+                        OutCheck(Modify + 1, "" & e.KeyCode - Asc("0"), True)
                     End If
 
             End Select
@@ -124,7 +125,7 @@ Partial Public Class SlingShotMain
                     If UserButton.GetLowerBound(0) <= CmdCode(ci) _
                         And UserButton.GetUpperBound(0) >= CmdCode(ci) Then
                         If UserButton(CmdCode(ci)).Enabled = True Then
-                            If UserButton(ci) Is Out0A Then
+                            If UserButton(CmdCode(ci)) Is Out0A Then
                                 Out0_Exec(0)
                             Else
 
@@ -137,7 +138,7 @@ Partial Public Class SlingShotMain
 
                 ' Shift edits lineup row 0 and Ctrl edits row 1.
                 Case 1, 2
-                    ci = e.KeyValue - Keys.F1
+                    ci = e.KeyCode - Keys.F1
                     With PositionT
                         For i = PositionT.GetLowerBound(1) To .GetUpperBound(1)
                             ' Tab stops follow visibility, so Tab moves only through the visible

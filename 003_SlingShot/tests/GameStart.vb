@@ -12,7 +12,7 @@ Friend Module GameStart
 
     ' Answers for the next message boxes, in order.
     Friend ReadOnly Answers As New Queue(Of DialogResult)
-    ' Captions of the message boxes answered since NewGame, in order.
+    ' Caption and text of the message boxes answered since NewGame, in order.
     Friend ReadOnly Boxes As New List(Of String)
 
     Private WithEvents Answerer As Timer
@@ -54,10 +54,27 @@ Friend Module GameStart
         GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main, {New KeyEventArgs(key)})
     End Sub
 
-    ' A mouse button pressed on a control (the scoring buttons act on MouseDown).
-    Friend Sub Mouse(c As Control, Optional button As MouseButtons = MouseButtons.Left)
-        GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {New MouseEventArgs(button, 1, 5, 5, 0)})
+    ' A mouse button pressed on a control at height y (the scoring buttons act on MouseDown, the
+    ' out button on MouseClick).
+    Friend Sub Mouse(c As Control, Optional button As MouseButtons = MouseButtons.Left, Optional y As Integer = 5, Optional onEvent As String = "OnMouseDown")
+        GetType(Control).GetMethod(onEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {New MouseEventArgs(button, 1, 5, y, 0)})
     End Sub
+
+    ' Column A of the rows of one of the game's open books (BookID(n): 2 play-by-play, 3 click log)
+    ' on the sheet named, row 1 on.
+    Friend Function BookRows(n As Integer, sheet As Object) As List(Of String)
+        Dim ids() As Object = DirectCast(GetType(SlingShotMain).GetField("BookID", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Main), Object())
+        Dim rows As New List(Of String)
+        With Main.XlsCrt
+            .SelectBook(ids(n))
+            .SheetNo = If(TypeOf sheet Is String, .SheetNo2(CStr(sheet)), CInt(sheet))
+            For r As Integer = 1 To .GetMaxData(JalvoRia.ExcelCreator.MaxEndPoint.Default).Y
+                rows.Add(.Cell("A1", 0, r).Str)
+            Next
+            .SelectBook(ids(0))
+        End With
+        Return rows
+    End Function
 
     Private Sub Answerer_Tick(sender As Object, e As EventArgs) Handles Answerer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
@@ -65,7 +82,7 @@ Friend Module GameStart
             If TypeOf f Is StartUp Then
                 DirectCast(f, StartUp).OK_Button.PerformClick()
             ElseIf f.GetType.Name = "MessageBoxForm" Then
-                Boxes.Add(f.Text)
+                Boxes.Add(f.Text & ":" & CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f)))
                 If 0 < Answers.Count Then
                     f.DialogResult = Answers.Dequeue()
                 Else
