@@ -253,7 +253,7 @@ Partial Public Class SlingShotMain
                            AndAlso (AdobeRdCheck(AdobePath) OrElse CommandCheck(".pdf", "open"))
 
         'initialize
-        Show()
+        Hide() : Show()     ' Mono は Load の中の Show だけではフォームを表示しない
         '-------
         '名前を選択を可能にする
         For i As Integer = Runner.GetLowerBound(0) To Runner.GetUpperBound(0)
