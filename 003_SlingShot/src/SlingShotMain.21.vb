@@ -461,29 +461,41 @@ Partial Public Class SlingShotMain
         Return res
     End Function
     Private Function Trans_Windmill(ByVal mdbPath As String, ByVal gNo As Integer, ByVal team0 As Integer, ByVal team1 As Integer) As Boolean
-        ' 選択中の試合データブックの各シート（SheetNo(0～5)、データは 1～RowNo 行）を Windmill の表へ
-        ' 書き込む。シートの 0 行目はその列に当たる Windmill の列名で、空欄の列は書き込まない。
-        Dim res As Boolean = True
+        ' 選択中の試合データブックのシート（SheetNo(0～5)、データは 1～RowNo 行）を Windmill の表へ書き込む。
+        ' 各シートの Windmill の列名と、それに当たるシートの列
+        Dim BatterFields As String = "背番号,選手名,補殺,刺殺,打席数,打数,安打,得点,打点,犠牲打バント,犠牲打フライ,四球,死球,三振,本塁打,失策,残塁,打撃妨,盗塁,三塁打,二塁打,区分,チーム番号,試合番号,試合日,通算成績取込み済,大会名,出場試合"
+        Dim BatterCols() As Integer = {10, 9, 1, 2, 11, 12, 13, 14, 15, 16, 17, 18, 19, 20, 24, 3, 22, 23, 21, 25, 26, 27, 28, 29, 30, 32, 33, 34}
+        ' 投手は同じ列の並びに入る（投球回→補殺、打者数→打席数、被安打→安打…）
+        Dim PitcherCols() As Integer = {1, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11, 12, 13, 14, 15, 16, 17, 18, 19, 20, 21, 22, 23, 24, 25, 27, 28, 29}
+        Dim GameFields As String = "試合番号,試合日,第　日,第　回戦,球場名,風力,開始時間,終了時間,中断時間,試合時間,先攻チーム番号,後攻チーム番号,球審,一塁,二塁,三塁,勝投手,負投手,記録,天候,コールド,試合タイブレーカー,先合計,後合計,先攻勝ち,後攻勝ち"
+        Dim GameCols As New List(Of Integer)({0, 1, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11, 12, 13, 14, 15, 16, 17, 18, 19, 20, 21, 50, 51, 52, 53})
+        ' イニングの得点は 22 列目から先攻・後攻の交互
+        For Inn As Integer = 1 To 14
+            GameFields &= ",先" & StrConv(Inn.ToString, VbStrConv.Wide) & "回,後" & StrConv(Inn.ToString, VbStrConv.Wide) & "回"
+            GameCols.AddRange({20 + Inn * 2, 21 + Inn * 2})
+        Next
+        Dim ReportFields As String = "試合番号,試合日,戦評タイトル,戦評内容,特記事項"
+        Dim ReportCols() As Integer = {0, 1, 10, 11, 31}
+
         Dim Tables() As String = {"選手成績", "選手成績", "選手成績", "選手成績", "試合情報", "速報"}
+        Dim Fields() As String = {BatterFields, BatterFields, BatterFields, BatterFields, GameFields, ReportFields}
+        Dim Cols()() As Integer = {BatterCols, BatterCols, PitcherCols, PitcherCols, GameCols.ToArray, ReportCols}
+        Dim res As Boolean = True
         For ix As Integer = 0 To Tables.GetUpperBound(0)
-            XlsCrt.SheetNo = SheetNo(ix)
-            Dim Fields As New List(Of String)
-            Dim Cols As New List(Of Integer)
-            For Col As Integer = 0 To XlsCrt.GetMaxData(0).X
-                If "" <> XlsCrt.Cell("A1", Col, 0).Str Then
-                    Fields.Add(XlsCrt.Cell("A1", Col, 0).Str)
-                    Cols.Add(Col)
-                End If
-            Next
-            Dim strSQL As String = "INSERT INTO " & Tables(ix) & " (" & String.Join(",", Fields) & ") VALUES (" & String.Join(",", Enumerable.Repeat("?", Fields.Count)) & ")"
+            Dim strSQL As String = "INSERT INTO " & Tables(ix) & " (" & Fields(ix) & ") VALUES (" & String.Join(",", Enumerable.Repeat("?", Cols(ix).Length)) & ")"
             For Row As Integer = 1 To RowNo(ix)
+                XlsCrt.SheetNo = SheetNo(ix)
                 Dim Values As New List(Of Object)
-                For Each Col As Integer In Cols
+                For Each Col As Integer In Cols(ix)
                     Values.Add(XlsCrt.Cell("A1", Col, Row).Value)
                 Next
                 res = res AndAlso Cmd_Execute(Me, ConnStr & mdbPath, strSQL, Values.ToArray)
             Next
         Next
+        ' チームの安打・失策（速報シート 1 行目の 12～15 列）
+        XlsCrt.SheetNo = SheetNo(5)
+        res = res AndAlso Cmd_Execute(Me, ConnStr & mdbPath, "UPDATE 試合情報 SET 先安打=?,先失策=?,後安打=?,後失策=? WHERE 試合番号=?",
+                                      XlsCrt.Cell("A1", 12, 1).Long, XlsCrt.Cell("A1", 13, 1).Long, XlsCrt.Cell("A1", 14, 1).Long, XlsCrt.Cell("A1", 15, 1).Long, gNo)
         If Not res Then Return False
 
         ' 打順表：先攻・後攻の打撃守備シートから、打順ごとの先発（最初の行）と交代選手（11 番以降）
