@@ -480,7 +480,11 @@ Partial Public Class SlingShotMain
         Dim Tables() As String = {"選手成績", "選手成績", "選手成績", "選手成績", "試合情報", "速報"}
         Dim Fields() As String = {BatterFields, BatterFields, BatterFields, BatterFields, GameFields, ReportFields}
         Dim Cols()() As Integer = {BatterCols, BatterCols, PitcherCols, PitcherCols, GameCols.ToArray, ReportCols}
+        ' この試合の行を書き直す（データ転送では呼出し元が消していない）
         Dim res As Boolean = True
+        For Each Table As String In Tables.Distinct
+            res = res AndAlso Cmd_Execute(Me, ConnStr & mdbPath, "DELETE FROM " & Table & " WHERE 試合番号=?", gNo)
+        Next
         For ix As Integer = 0 To Tables.GetUpperBound(0)
             Dim strSQL As String = "INSERT INTO " & Tables(ix) & " (" & Fields(ix) & ") VALUES (" & String.Join(",", Enumerable.Repeat("?", Cols(ix).Length)) & ")"
             For Row As Integer = 1 To RowNo(ix)

@@ -62,11 +62,11 @@ Public Class DatabaseTests
     Public Sub GameEndTransfersGameDataIntoWindmill()
         Dim mdb As String = MakeWindmill("SlingShotTransfer.mdb")
         Using form As New SlingShotMain()
-            ' A game book from the embedded template, as Excel_Create makes it, with one batter,
-            ' one pitcher, the game row and the report row.
+            ' A game book of game 1 from the embedded template, as Excel_Create makes it, with one
+            ' batter, one pitcher, the game row and the report row.
             Dim id As Object = 0
             With form.XlsCrt
-                .OpenBookEmbedEx(Path.Combine(Path.GetTempPath(), "GameData2.xls"), GetType(SlingShotMain).Assembly.GetManifestResourceStream("SlingShot.SlingShotTemplate.xls"), id)
+                .OpenBookEmbedEx(Path.Combine(Path.GetTempPath(), "GameData1.xls"), GetType(SlingShotMain).Assembly.GetManifestResourceStream("SlingShot.SlingShotTemplate.xls"), id)
                 .SelectBook(id)
                 Dim sheets() As Integer = {.SheetNo2("先打撃守備"), .SheetNo2("後打撃守備"), .SheetNo2("先投手"), .SheetNo2("後投手"), .SheetNo2("試合情報"), .SheetNo2("速報")}
                 SetField(form, "SheetNo", sheets)
@@ -77,20 +77,22 @@ Public Class DatabaseTests
                 .SheetNo = sheets(2)
                 .Cell("A1", 1, 1).Str = "18" : .Cell("A1", 2, 1).Str = "鈴木一郎" : .Cell("A1", 3, 1).Long = 7 : .Cell("A1", 14, 1).Long = 5 : .Cell("A1", 22, 1).Long = 2
                 .SheetNo = sheets(4)
-                .Cell("A1", 0, 1).Long = 2 : .Cell("A1", 1, 1).Str = "2026/05/03" : .Cell("A1", 10, 1).Long = 1 : .Cell("A1", 11, 1).Long = 2
+                .Cell("A1", 0, 1).Long = 1 : .Cell("A1", 1, 1).Str = "2026/05/03" : .Cell("A1", 10, 1).Long = 1 : .Cell("A1", 11, 1).Long = 2
                 .Cell("A1", 22, 1).Str = "3" : .Cell("A1", 23, 1).Str = "0" : .Cell("A1", 50, 1).Long = 3 : .Cell("A1", 51, 1).Long = 0 : .Cell("A1", 52, 1).Long = 1
                 .SheetNo = sheets(5)
-                .Cell("A1", 0, 1).Long = 2 : .Cell("A1", 10, 1).Str = "先制" : .Cell("A1", 12, 1).Long = 5
+                .Cell("A1", 0, 1).Long = 1 : .Cell("A1", 10, 1).Str = "先制" : .Cell("A1", 12, 1).Long = 5
             End With
-            Assert.True(CBool(GetType(SlingShotMain).GetMethod("Trans_Windmill", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {mdb, 2, 1, 2})))
+            Assert.True(CBool(GetType(SlingShotMain).GetMethod("Trans_Windmill", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {mdb, 1, 1, 2})))
         End Using
 
         Assert.Equal({"6", "山田太郎", "2", "1", "1"}, Query(mdb, "SELECT 背番号,選手名,安打,本塁打,二塁打 FROM 選手成績 WHERE 区分=1"))
         Assert.Equal({"18", "7", "5"}, Query(mdb, "SELECT 背番号,補殺,三振 FROM 選手成績 WHERE 区分=2"))
-        Assert.Equal({"1", "2", "3", "0", "3", "5"}, Query(mdb, "SELECT 先攻チーム番号,後攻チーム番号,先１回,後１回,先合計,先安打 FROM 試合情報 WHERE 試合番号=2"))
-        Assert.Equal({"先制"}, Query(mdb, "SELECT 戦評タイトル FROM 速報 WHERE 試合番号=2"))
-        Assert.Equal({"1", "遊", "6", "山田太郎"}, Query(mdb, "SELECT 先攻チーム番号,先位置１,先背番号１,先氏名１ FROM Ｔ打順表 WHERE 試合番号=2"))
-        Assert.Equal({"101"}, Query(mdb, "SELECT 先ＩＤ１ FROM Ｔ打順表_SUB WHERE 試合番号=2"))
+        ' The sample's rows of game 1 are replaced, not added to.
+        Assert.Equal({"1"}, Query(mdb, "SELECT COUNT(*) FROM 試合情報 WHERE 試合番号=1"))
+        Assert.Equal({"1", "2", "3", "0", "3", "5"}, Query(mdb, "SELECT 先攻チーム番号,後攻チーム番号,先１回,後１回,先合計,先安打 FROM 試合情報 WHERE 試合番号=1"))
+        Assert.Equal({"先制"}, Query(mdb, "SELECT 戦評タイトル FROM 速報 WHERE 試合番号=1"))
+        Assert.Equal({"1", "遊", "6", "山田太郎"}, Query(mdb, "SELECT 先攻チーム番号,先位置１,先背番号１,先氏名１ FROM Ｔ打順表 WHERE 試合番号=1"))
+        Assert.Equal({"101"}, Query(mdb, "SELECT 先ＩＤ１ FROM Ｔ打順表_SUB WHERE 試合番号=1"))
     End Sub
 
 End Class
