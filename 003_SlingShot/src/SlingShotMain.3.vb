@@ -323,7 +323,7 @@ Partial Public Class SlingShotMain
 
                 If PBButtonA.Enabled = True Then
 
-                    WPButton_Exec(0, Modify, False)
+                    WPButton_Exec(1, Modify, False)
                     e.SuppressKeyPress = True
 
                 Else

@@ -60,16 +60,16 @@ Friend Module GameStart
         GetType(Control).GetMethod(onEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {New MouseEventArgs(button, 1, 5, y, 0)})
     End Sub
 
-    ' Column A of the rows of one of the game's open books (BookID(n): 2 play-by-play, 3 click log)
-    ' on the sheet named, row 1 on.
-    Friend Function BookRows(n As Integer, sheet As Object) As List(Of String)
+    ' Column col of the rows of one of the game's open books (BookID(n): 2 play-by-play, 3 click
+    ' log) on the sheet named or numbered, row 1 on.
+    Friend Function BookRows(n As Integer, sheet As Object, Optional col As Integer = 0) As List(Of String)
         Dim ids() As Object = DirectCast(GetType(SlingShotMain).GetField("BookID", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Main), Object())
         Dim rows As New List(Of String)
         With Main.XlsCrt
             .SelectBook(ids(n))
             .SheetNo = If(TypeOf sheet Is String, .SheetNo2(CStr(sheet)), CInt(sheet))
             For r As Integer = 1 To .GetMaxData(JalvoRia.ExcelCreator.MaxEndPoint.Default).Y
-                rows.Add(.Cell("A1", 0, r).Str)
+                rows.Add(.Cell("A1", col, r).Str)
             Next
             .SelectBook(ids(0))
         End With
