@@ -30,8 +30,15 @@ Friend Module GameStart
         End Get
     End Property
 
-    Friend Function NewGame() As SlingShotMain
+    ' setUp: SQL run on the Windmill file first (e.g. the game's own settings).
+    Friend Function NewGame(Optional setUp As String = "") As SlingShotMain
         Dim mdb As String = DatabaseTests.MakeWindmill("SlingShotGame.mdb")
+        If "" <> setUp Then
+            Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & mdb), cmd As New Mono.Data.Sqlite.SqliteCommand(setUp, cn)
+                cn.Open()
+                cmd.ExecuteNonQuery()
+            End Using
+        End If
         Registry.CurrentUser.CreateSubKey("Software\VB and VBA Program Settings\" & SlingShot.My.MyProject.Application.Info.ProductName & "\WindmillDB").SetValue("windmill", mdb)
         Answers.Clear()
         Boxes.Clear()

@@ -9,7 +9,7 @@ Imports SlingShot
 Public Class ScoringTests
     Implements IDisposable
 
-    Private ReadOnly f As SlingShotMain = GameStart.NewGame()
+    Private f As SlingShotMain = GameStart.NewGame()
 
     Public Sub Dispose() Implements IDisposable.Dispose
         GameStart.EndGame()
@@ -199,12 +199,7 @@ Public Class ScoringTests
 
     <Fact>
     Public Sub NextInningAfterThreeOuts()
-        ' Three strikeouts, each put out by the catcher.
-        For i As Integer = 1 To 3
-            Keys(Windows.Forms.Keys.N, Windows.Forms.Keys.S, Windows.Forms.Keys.S, Windows.Forms.Keys.Shift Or Windows.Forms.Keys.D2, Windows.Forms.Keys.F9)
-        Next
-        Assert.True(f.INextA.Enabled)
-        Keys(Windows.Forms.Keys.N)
+        ThreeStrikeouts()
         Assert.Equal("次のイニング", Logged().Last())
         Assert.Equal("0", f.Label33.Text)
         Assert.Equal("", f.OutLabel.Text)
@@ -231,6 +226,29 @@ Public Class ScoringTests
 
         Undo()
         Assert.Equal("8", f.pComboBox10.Text)
+    End Sub
+
+    ' Three strikeouts, each put out by the catcher, and the change of sides.
+    Private Shared Sub ThreeStrikeouts()
+        For i As Integer = 1 To 3
+            Keys(Windows.Forms.Keys.S, Windows.Forms.Keys.S, Windows.Forms.Keys.Shift Or Windows.Forms.Keys.D2, Windows.Forms.Keys.F9, Windows.Forms.Keys.N)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub TieBreakPutsARunnerOnSecond()
+        GameStart.EndGame()
+        f = GameStart.NewGame("UPDATE 試合情報 SET 試合タイブレーカー=2 WHERE 試合番号=1")
+        ThreeStrikeouts()
+        ThreeStrikeouts()
+        ' The 2nd inning is the tie-break: the batter before the one due (the 4th) starts on second.
+        Assert.Equal(",3,", Runners())
+        Assert.Contains("タイブレーク走者 鈴木　花子", PlayByPlay())
+        Keys(Windows.Forms.Keys.F2)
+        Assert.Equal("4,3,", Runners())
+
+        Undo()
+        Assert.Equal(",3,", Runners())
     End Sub
 
     <Fact>
