@@ -30,8 +30,9 @@ Friend Module GameStart
         End Get
     End Property
 
-    ' setUp: SQL run on the Windmill file first (e.g. the game's own settings).
-    Friend Function NewGame(Optional setUp As String = "") As SlingShotMain
+    ' setUp: SQL run on the Windmill file first (e.g. the game's own settings); start: False stops
+    ' before 試合開始.
+    Friend Function NewGame(Optional setUp As String = "", Optional start As Boolean = True) As SlingShotMain
         Dim mdb As String = DatabaseTests.MakeWindmill("SlingShotGame.mdb")
         If "" <> setUp Then
             Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & mdb), cmd As New Mono.Data.Sqlite.SqliteCommand(setUp, cn)
@@ -45,7 +46,7 @@ Friend Module GameStart
         Answerer = New Timer With {.Interval = 30, .Enabled = True}
         Main.Show()
         Main.GameNoCombo.SelectedIndex = Main.GameNoCombo.FindStringExact("1")
-        Main.GameStart.PerformClick()
+        If start Then Main.GameStart.PerformClick()
         Return Main
     End Function
 
