@@ -43,7 +43,7 @@ Partial Class FileModeSelect
         Me.Zip_Button.Font = New System.Drawing.Font("MS UI Gothic", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.Zip_Button.Location = New System.Drawing.Point(12, 60)
         Me.Zip_Button.Name = "Zip_Button"
-        Me.Zip_Button.Size = New System.Drawing.Size(110, 36)
+        Me.Zip_Button.Size = New System.Drawing.Size(124, 36)
         Me.Zip_Button.TabIndex = 0
         Me.Zip_Button.Text = "ZIPファイル(&Z)"
         Me.Zip_Button.UseVisualStyleBackColor = True
@@ -52,9 +52,9 @@ Partial Class FileModeSelect
         '
         Me.Folder_Button.DialogResult = System.Windows.Forms.DialogResult.No
         Me.Folder_Button.Font = New System.Drawing.Font("MS UI Gothic", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Folder_Button.Location = New System.Drawing.Point(128, 60)
+        Me.Folder_Button.Location = New System.Drawing.Point(142, 60)
         Me.Folder_Button.Name = "Folder_Button"
-        Me.Folder_Button.Size = New System.Drawing.Size(110, 36)
+        Me.Folder_Button.Size = New System.Drawing.Size(124, 36)
         Me.Folder_Button.TabIndex = 1
         Me.Folder_Button.Text = "フォルダ(&F)"
         Me.Folder_Button.UseVisualStyleBackColor = True
@@ -63,9 +63,9 @@ Partial Class FileModeSelect
         '
         Me.Cancel_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Cancel_Button.Font = New System.Drawing.Font("MS UI Gothic", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Cancel_Button.Location = New System.Drawing.Point(244, 60)
+        Me.Cancel_Button.Location = New System.Drawing.Point(272, 60)
         Me.Cancel_Button.Name = "Cancel_Button"
-        Me.Cancel_Button.Size = New System.Drawing.Size(110, 36)
+        Me.Cancel_Button.Size = New System.Drawing.Size(124, 36)
         Me.Cancel_Button.TabIndex = 2
         Me.Cancel_Button.Text = "キャンセル(&C)"
         Me.Cancel_Button.UseVisualStyleBackColor = True
@@ -76,7 +76,7 @@ Partial Class FileModeSelect
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.Cancel_Button
-        Me.ClientSize = New System.Drawing.Size(366, 108)
+        Me.ClientSize = New System.Drawing.Size(408, 108)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.Zip_Button)
         Me.Controls.Add(Me.Folder_Button)
