@@ -52,6 +52,8 @@ Partial Class Dialog2
         Me.TableLayoutPanel1.Controls.Add(Me.OK_Button, 0, 4)
         Me.TableLayoutPanel1.Controls.Add(Me.Cancel_Button, 1, 4)
         Me.TableLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(9, 9)
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(266, 202)
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
         Me.TableLayoutPanel1.RowCount = 5
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 20.0!))

@@ -92,6 +92,8 @@ Partial Class FTPForm
         Me.TableLayoutPanel1.Controls.Add(Me.Button3, 1, 13)
         Me.TableLayoutPanel1.Controls.Add(Me.Button4, 2, 13)
         Me.TableLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(6, 6)
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(508, 432)
         Me.TableLayoutPanel1.Font = New System.Drawing.Font("MS UI Gothic", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
         Me.TableLayoutPanel1.RowCount = 14

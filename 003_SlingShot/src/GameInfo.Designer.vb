@@ -181,7 +181,9 @@ Partial Class GameInfo
         'TabPage1
         '
         Me.TabPage1.Controls.Add(Me.TableLayoutPanel1)
+        Me.TabPage1.Location = New System.Drawing.Point(4, 22)
         Me.TabPage1.Padding = New System.Windows.Forms.Padding(3)
+        Me.TabPage1.Size = New System.Drawing.Size(616, 444)
         Me.TabPage1.Text = "試合情報"
         Me.TabPage1.UseVisualStyleBackColor = True
         Me.TabPage1.Name = "TabPage1"
@@ -197,7 +199,9 @@ Partial Class GameInfo
         Me.TabPage2.Controls.Add(Me.Button4)
         Me.TabPage2.Controls.Add(Me.Button5)
         Me.TabPage2.Controls.Add(Me.TabControl2)
+        Me.TabPage2.Location = New System.Drawing.Point(4, 22)
         Me.TabPage2.Padding = New System.Windows.Forms.Padding(3)
+        Me.TabPage2.Size = New System.Drawing.Size(616, 444)
         Me.TabPage2.Text = "記録４号"
         Me.TabPage2.UseVisualStyleBackColor = True
         Me.TabPage2.Name = "TabPage2"
@@ -205,7 +209,9 @@ Partial Class GameInfo
         'TabPage3
         '
         Me.TabPage3.Controls.Add(Me.TableLayoutPanel6)
+        Me.TabPage3.Location = New System.Drawing.Point(4, 22)
         Me.TabPage3.Padding = New System.Windows.Forms.Padding(3)
+        Me.TabPage3.Size = New System.Drawing.Size(616, 444)
         Me.TabPage3.Text = "戦評"
         Me.TabPage3.UseVisualStyleBackColor = True
         Me.TabPage3.Name = "TabPage3"
@@ -282,6 +288,8 @@ Partial Class GameInfo
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
         Me.TableLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(3, 3)
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(610, 438)
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
         '
         'Label1
@@ -359,7 +367,7 @@ Partial Class GameInfo
         'Label6
         '
         Me.Label6.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.Label6.Text = "天候"
+        Me.Label6.Text = "アナウンス"
         Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.Label6.Name = "Label6"
         '
@@ -373,7 +381,7 @@ Partial Class GameInfo
         'Label7
         '
         Me.Label7.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.Label7.Text = "風力"
+        Me.Label7.Text = "第　試合"
         Me.Label7.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.Label7.Name = "Label7"
         '
@@ -387,7 +395,7 @@ Partial Class GameInfo
         'Label8
         '
         Me.Label8.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.Label8.Text = "コールド"
+        Me.Label8.Text = "試合終了"
         Me.Label8.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.Label8.Name = "Label8"
         '
@@ -485,7 +493,7 @@ Partial Class GameInfo
         'Label15
         '
         Me.Label15.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.Label15.Text = "記録"
+        Me.Label15.Text = "記録員"
         Me.Label15.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.Label15.Name = "Label15"
         '
@@ -921,7 +929,9 @@ Partial Class GameInfo
         'TabPage4
         '
         Me.TabPage4.Controls.Add(Me.TableLayoutPanel12)
+        Me.TabPage4.Location = New System.Drawing.Point(4, 22)
         Me.TabPage4.Padding = New System.Windows.Forms.Padding(3)
+        Me.TabPage4.Size = New System.Drawing.Size(596, 288)
         Me.TabPage4.Text = "先攻"
         Me.TabPage4.UseVisualStyleBackColor = True
         Me.TabPage4.Name = "TabPage4"
@@ -947,6 +957,8 @@ Partial Class GameInfo
         Me.TableLayoutPanel12.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 34.0!))
         Me.TableLayoutPanel12.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 45.0!))
         Me.TableLayoutPanel12.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TableLayoutPanel12.Location = New System.Drawing.Point(3, 3)
+        Me.TableLayoutPanel12.Size = New System.Drawing.Size(590, 282)
         Me.TableLayoutPanel12.Name = "TableLayoutPanel12"
         '
         'Label63
@@ -1071,7 +1083,9 @@ Partial Class GameInfo
         'TabPage5
         '
         Me.TabPage5.Controls.Add(Me.TableLayoutPanel13)
+        Me.TabPage5.Location = New System.Drawing.Point(4, 22)
         Me.TabPage5.Padding = New System.Windows.Forms.Padding(3)
+        Me.TabPage5.Size = New System.Drawing.Size(596, 288)
         Me.TabPage5.Text = "後攻"
         Me.TabPage5.UseVisualStyleBackColor = True
         Me.TabPage5.Name = "TabPage5"
@@ -1097,6 +1111,8 @@ Partial Class GameInfo
         Me.TableLayoutPanel13.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 34.0!))
         Me.TableLayoutPanel13.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 45.0!))
         Me.TableLayoutPanel13.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TableLayoutPanel13.Location = New System.Drawing.Point(3, 3)
+        Me.TableLayoutPanel13.Size = New System.Drawing.Size(590, 282)
         Me.TableLayoutPanel13.Name = "TableLayoutPanel13"
         '
         'Label64
@@ -1236,6 +1252,8 @@ Partial Class GameInfo
         Me.TableLayoutPanel6.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 40.0!))
         Me.TableLayoutPanel6.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 22.0!))
         Me.TableLayoutPanel6.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TableLayoutPanel6.Location = New System.Drawing.Point(3, 3)
+        Me.TableLayoutPanel6.Size = New System.Drawing.Size(610, 438)
         Me.TableLayoutPanel6.Name = "TableLayoutPanel6"
         '
         'Label52
