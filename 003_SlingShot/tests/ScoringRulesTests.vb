@@ -72,13 +72,19 @@ Public Class ScoringRulesTests
     End Sub
 
     <Fact>
-    Public Sub LineUpKeysRestoreAChangedPosition()
+    Public Sub LineUpAndGameNumberKeys()
         Dim f As SlingShotMain = GameStart.NewGame()
         f.pComboBox10.Text = "9"
         Assert.True(f.P_ChangeA.Enabled)
         ' Ctrl+- in the position box puts back the position the player holds.
         GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.pComboBox10, {New KeyEventArgs(Windows.Forms.Keys.Control Or Windows.Forms.Keys.OemMinus)})
         Assert.Equal("8", f.pComboBox10.Text)
+        ' Letters that name no position (the FP row too) and no game number are refused.
+        For Each c As Control In {f.pComboBox09, f.pComboBox19, f.GameNoCombo}
+            Dim k As New KeyPressEventArgs("x"c)
+            GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {k})
+            Assert.True(k.Handled, c.Name)
+        Next
     End Sub
 
     <Fact>
