@@ -50,7 +50,9 @@ Friend Module GameStart
         Return Main
     End Function
 
+    ' Closes the program as 終了 does (OK to 試合中です), which saves its books and stops its clock.
     Friend Sub EndGame()
+        Main.Close()
         Answerer.Enabled = False
         Main.Dispose()
         SlingShot.My.MyProject.Forms.SubForm.Dispose()
