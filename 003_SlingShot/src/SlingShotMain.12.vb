@@ -1,4 +1,4 @@
-﻿Option Compare Text
+Option Compare Text
 Imports System.IO
 Imports JalvoRia.ExcelCreator
 Imports System.Configuration.ConfigurationManager
