@@ -2,30 +2,12 @@ Imports System.Data
 Imports System.Drawing
 Imports System.Net
 Imports System.Reflection
-Imports Mono.Data.Sqlite
 
 ''' <summary>
 ''' SlingShot's other windows and modes: game info, output settings, FTP upload, version.
 ''' The forms are reached as the program reaches them (its default instances).
 ''' </summary>
 Public Class ModesTests
-
-    Private Const Jet As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
-
-    ' A Windmill file made from stubs/windmill-schema.sql and stubs/windmill-sample.sql.
-    Friend Shared Function MakeWindmill(name As String) As String
-        Dim file As String = Path.Combine(Path.GetTempPath(), name)
-        IO.File.Delete(file)
-        Using cn As New SqliteConnection("Data Source=" & file & ";Version=3")
-            cn.Open()
-            For Each script As String In {"windmill-schema.sql", "windmill-sample.sql"}
-                Using cmd As New SqliteCommand(IO.File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, script)), cn)
-                    cmd.ExecuteNonQuery()
-                End Using
-            Next
-        End Using
-        Return file
-    End Function
 
     Friend Shared Function Invoke(target As Object, name As String, ParamArray args() As Object) As Object
         Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, args)
@@ -55,7 +37,7 @@ Public Class ModesTests
         Directory.CreateDirectory(logPath)
         SetField(main, "LogPath", logPath)
         SetField(main, "TeamC", New ComboBox() {main.TeamCombo0, main.TeamCombo1})   ' as Load sets it
-        Dim windmill As String = MakeWindmill("ModesGameInfo.mdb")
+        Dim windmill As String = DatabaseTests.MakeWindmill("ModesGameInfo.mdb")
         Dim args() As Object = {windmill}
         Assert.True(CBool(Invoke(main, "OpenDB", args)))
         Dim info As SlingShot.GameInfo = SlingShot.My.MyProject.Forms.GameInfo
