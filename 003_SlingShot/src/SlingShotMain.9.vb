@@ -473,7 +473,7 @@ Partial Public Class SlingShotMain
         Dim BukVal As Object
 
         xlBuffObject = objSheet.GetType.InvokeMember("HPageBreaks", BindingFlags.GetProperty, Nothing, objSheet, Nothing)
-        BukVal = objSheet.GetType.InvokeMember("Count", BindingFlags.GetProperty, Nothing, xlBuffObject, Nothing)
+        BukVal = xlBuffObject.GetType.InvokeMember("Count", BindingFlags.GetProperty, Nothing, xlBuffObject, Nothing)
         If CInt(BukVal) < bkNum Then Return -1
 
         Dim BuffObject = New Object() {bkNum} ' ブレイクナンバー
