@@ -169,6 +169,77 @@ Partial Public Class OrderMain
 #End Region
 
 
+#Region " データ "
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
+        Dim FilePath As String = GetOpenName("名簿ファイル(*.xls;*.xlsx)|*.xls;*.xlsx", 1)
+        If "" = FilePath Then Exit Sub
+
+        Dim Ext As String = If(".xlsx" = Path.GetExtension(FilePath), ".xlsx", ".xls")
+        StaffPath = Path.Combine(DBFolder, StaffFile & Ext)
+        If FilePath <> StaffPath Then File.Copy(FilePath, StaffPath, True)
+        '両方あると.xlsが読まれるので、もう一方の形式は消しておく
+        Dim OtherPath As String = Path.Combine(DBFolder, StaffFile & If(".xls" = Ext, ".xlsx", ".xls"))
+        If File.Exists(OtherPath) Then File.Delete(OtherPath)
+
+        MessageBox.Show(Me, "名簿ファイルを登録しました。", "名簿ファイル", MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
+
+    Private Sub Button13_Click(sender As Object, e As EventArgs) Handles Button13.Click
+        Dim TeamList(,) As String
+        Dim DataMode As Integer = 0
+
+        If RadioButton4.Checked Then
+            '選択したチーム
+            DataMode = 1
+            ReDim TeamList(1, ListBox2.SelectedItems.Count - 1)
+            For cc = 0 To ListBox2.SelectedItems.Count - 1
+                TeamList(0, cc) = ListBox2.SelectedItems(cc)("チーム番号").ToString()
+                TeamList(1, cc) = ListBox2.SelectedItems(cc)("チーム名").ToString()
+            Next
+        Else
+            '全チーム
+            ReDim TeamList(1, TeamData.GetUpperBound(1))
+            For cc = 0 To TeamData.GetUpperBound(1)
+                TeamList(0, cc) = TeamData(0, cc)
+                TeamList(1, cc) = TeamData(1, cc)
+            Next
+        End If
+
+        Dim fName As String = GetSaveFileName("試合データ(*.csv)|*.csv", 1, "csv", "TeamList.csv")
+        If "" = fName Then Exit Sub
+        If CreateAceDataT(TeamList, fName, DataMode) Then
+            MessageBox.Show(Me, "ファイルを出力しました。", "試合データ作成", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
+    End Sub
+
+    Private Sub CreateButton_Click(sender As Object, e As EventArgs) Handles CreateButton.Click
+        Dim GameNo As String = ListBox1.SelectedItem.ToString()
+
+        Dim fName As String = GetSaveFileName("打順データ(*.csv)|*.csv", 1, "csv", "OrderList" & GameNo & ".csv")
+        If "" = fName Then Exit Sub
+        '先攻、後攻の順
+        If GetOrderList1(fName, GameNo, 0) AndAlso GetOrderList1(fName, GameNo, 1) Then
+            MessageBox.Show(Me, "ファイルを出力しました。", "打順データ作成", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Else
+            MessageBox.Show(Me, "打順データを作成できません。", "打順データ作成", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        End If
+    End Sub
+
+    ' 試合番号で選ぶ（打順データ、全チームの試合データ）か、チーム名で選ぶ（選択チームの試合データ）か
+    Private Sub RadioButton3_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton3.CheckedChanged, RadioButton4.CheckedChanged,
+                                                                                   ListBox1.SelectedIndexChanged, ListBox2.SelectedIndexChanged
+        ListBox1.Enabled = RadioButton3.Checked
+        ListBox2.Enabled = RadioButton4.Checked
+        CreateButton.Enabled = RadioButton3.Checked AndAlso 0 <= ListBox1.SelectedIndex
+        Button13.Enabled = 0 <= TeamData.GetUpperBound(1) AndAlso (RadioButton3.Checked OrElse 0 < ListBox2.SelectedItems.Count)
+    End Sub
+
+    Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox1.CheckedChanged
+        JDL = If(CheckBox1.Checked, "1", "0")
+    End Sub
+#End Region
+
+
     Private Function GetSaveFileName(fFilter As String, fIndex As Integer, fExt As String, Optional defFile As String = "") As String
 
 
@@ -249,7 +320,7 @@ Partial Public Class OrderMain
                 sd.Write((cc + 1).ToString & "," & TeamList(0, cc) & "," & TeamList(1, cc) & StaffData)
                 sd.Write(Environment.NewLine)
 
-                Get_PLayerData(TeamList(0, cc), sName, sPos, sNo)
+                Get_PLayerData(TeamList(0, cc), sName, sNo, sPos)
 
                 If playercnt < sName.Length Then playercnt = sName.Length
 
@@ -581,7 +652,7 @@ Partial Public Class OrderMain
                 Dim idNo As Integer = 0
                 Dim val As String() = {"代表者", "トレーナー", "トレーナー", "ドクター",
                 "通訳", "通訳", "スコアラー"}
-                For ii = 3 To LineID.GetUpperBound(0) - 1
+                For ii = 3 To LineID.GetUpperBound(0)
                     If "" <> LineID(ii) Then
                         id = "**Option" & (idNo + 4).ToString
                         If Crt1.VarCheck(id) Then

@@ -188,6 +188,52 @@ Partial Public Class OrderMain
         If RadioButton2.Checked = True Then OrderMode = 1
     End Sub
 
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        Dim OrderPath As String = GetOpenName1()
+        If "" = OrderPath Then Exit Sub
+
+        Label6.Text = ""
+        Label8.Text = ""
+        Label9.Text = ""
+        Label5.Text = ""
+        Button6.Enabled = False
+        Button11.Enabled = False
+
+        File.Copy(OrderPath, Path.Combine(WorkFolder, "OrderA.csv"), True)
+
+        ' Order###_###.csv : 試合番号_チーム番号
+        Dim fName As String = Path.GetFileNameWithoutExtension(OrderPath)
+        Dim TeamNo As String = CInt(fName.Substring(9, 3)).ToString
+        For xx As Integer = 0 To TeamData.GetUpperBound(1)
+            If TeamNo = TeamData(0, xx) Then
+                Label6.Text = CInt(fName.Substring(5, 3)).ToString
+                Label8.Text = TeamNo
+                Label9.Text = TeamData(1, xx)
+                Label5.Text = TeamData(2, xx)
+                Button6.Enabled = True
+                Button11.Enabled = True
+                Exit For
+            End If
+        Next
+    End Sub
+
+    ' printMode：1=印刷、2=PDF保存（印刷はExcelがある場合のみ。どちらもダイアログのキャンセルで省ける）
+    Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
+        Print_Order(1, If(ExcelPro, 3, 2))
+    End Sub
+
+    Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
+        Print_Score(True, If(ExcelPro, 3, 2))
+    End Sub
+
+    Private Sub Button10_Click(sender As Object, e As EventArgs) Handles Button10.Click
+        Print_Order(0, If(ExcelPro, 3, 2))
+    End Sub
+
+    Private Sub Button11_Click(sender As Object, e As EventArgs) Handles Button11.Click
+        Print_Score1(If(ExcelPro, 3, 2))
+    End Sub
+
 
     Private Sub Print_Order(oIndex As Integer, printMode As Integer)
         ' Both labels replace "***" padded to three digits, so 7 and 12 give "007_012".
@@ -396,7 +442,7 @@ Partial Public Class OrderMain
         End If
     End Sub
 
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click, Button12.Click
         DBSaveAs()
     End Sub
 

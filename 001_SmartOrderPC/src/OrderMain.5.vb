@@ -331,12 +331,67 @@ Partial Public Class OrderMain
 
     End Sub '<---速報作成　おわり！
 
+    '***** 転送する試合データの選択 *****************************************
+    Private Sub Button9_Click(sender As Object, e As EventArgs) Handles Button9.Click
+        Dim ZipName As String = GetOpenName("試合データ(*.zip)|*.zip", 1)
+        If "" = ZipName Then Exit Sub
+
+        Button14.Enabled = False
+        Label13.Text = ""
+        Label15.Text = ""
+        Label17.Text = ""
+
+        '解凍用フォルダー
+        If Directory.Exists(ExtractFolder) Then
+            ClearFolder(ExtractFolder)
+        Else
+            Directory.CreateDirectory(ExtractFolder)
+        End If
+        Try
+            IO.Compression.ZipFile.ExtractToDirectory(ZipName, ExtractFolder)
+        Catch ex As Exception
+            MessageBox.Show(Me, ex.Message, "展開エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End Try
+
+        'Windmillデータ、試合情報、打撃守備（先・後）、投手（先・後）、打順データ、速報
+        Dim Patterns As String() = {"*.mdb", "試合情報*.csv", "*打撃守備*.csv", "*投手*.csv", "OrderList*.csv", "速報*.csv"}
+        For i As Integer = 0 To Patterns.GetUpperBound(0)
+            DataFiles(i) = Directory.GetFiles(ExtractFolder, Patterns(i), SearchOption.AllDirectories)
+            If 0 = DataFiles(i).Length Then
+                MessageBox.Show(Me, Patterns(i) & " がありません。", "試合データエラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Exit Sub
+            End If
+            Array.Sort(DataFiles(i))
+        Next
+
+        Dim DS As New DataSet
+        If Not Get_DataSet(ConnStr & DataFiles(0)(0), "SELECT 大会名 FROM 大会名", "GAME", DS) OrElse 0 = DS.Tables("GAME").Rows.Count Then
+            MessageBox.Show(Me, "大会名を読込みできません。", "データエラー", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
+        Label13.Text = DS.Tables("GAME").Rows(0)("大会名").ToString()
+        '打順データの試合番号
+        Label15.Text = File.ReadAllLines(DataFiles(4)(0))(1).Split(",")(2)
+        Label17.Text = ZipName
+
+        Button14.Enabled = True
+    End Sub
+
 
     Private Sub OrderMain_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         BackgroundWorker1.CancelAsync()
         Do While BackgroundWorker1.IsBusy
             Application.DoEvents()
         Loop
+    End Sub
+
+    Private Sub OrderMain_Closed(sender As Object, e As EventArgs) Handles Me.Closed
+        If Not IsNothing(capt) Then capt.Dispose()
+        If Not (objXlApp Is Nothing) Then
+            objXlApp.GetType.InvokeMember("Quit", System.Reflection.BindingFlags.InvokeMethod, Nothing, objXlApp, Nothing)
+            objXlApp = Nothing
+        End If
     End Sub
 
     Private Sub BackgroundWorker1_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
