@@ -172,8 +172,10 @@ Partial Public Class OrderMain
 #Region " データ "
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
         Dim FilePath As String = GetOpenName("名簿ファイル(*.xls;*.xlsx)|*.xls;*.xlsx", 1)
-        If "" = FilePath Then Exit Sub
+        If "" <> FilePath Then SetStaffFile(FilePath)
+    End Sub
 
+    Private Sub SetStaffFile(FilePath As String)
         Dim Ext As String = If(".xlsx" = Path.GetExtension(FilePath), ".xlsx", ".xls")
         StaffPath = Path.Combine(DBFolder, StaffFile & Ext)
         If FilePath <> StaffPath Then File.Copy(FilePath, StaffPath, True)

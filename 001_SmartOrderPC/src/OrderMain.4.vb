@@ -190,8 +190,10 @@ Partial Public Class OrderMain
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim OrderPath As String = GetOpenName1()
-        If "" = OrderPath Then Exit Sub
+        If "" <> OrderPath Then ReadOrderA(OrderPath)
+    End Sub
 
+    Private Sub ReadOrderA(OrderPath As String)
         Label6.Text = ""
         Label8.Text = ""
         Label9.Text = ""

@@ -334,8 +334,10 @@ Partial Public Class OrderMain
     '***** 転送する試合データの選択 *****************************************
     Private Sub Button9_Click(sender As Object, e As EventArgs) Handles Button9.Click
         Dim ZipName As String = GetOpenName("試合データ(*.zip)|*.zip", 1)
-        If "" = ZipName Then Exit Sub
+        If "" <> ZipName Then ReadGameFiles(ZipName)
+    End Sub
 
+    Private Sub ReadGameFiles(ZipName As String)
         Button14.Enabled = False
         Label13.Text = ""
         Label15.Text = ""
