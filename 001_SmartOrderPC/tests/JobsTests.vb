@@ -11,6 +11,7 @@ Public Class JobsTests
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
     Private Shared ReadOnly BinDir As String = Path.GetDirectoryName(GetType(SmartOrderPC.OrderMain).Assembly.Location)
     Private Shared ReadOnly WorkFolder As String = Path.Combine(BinDir, "SmartOrderWork")
+    Private Shared ReadOnly WorkDB As String = Path.Combine(BinDir, "DB", "Work.mdb")
     Private Shared ReadOnly TestDir As String = Path.Combine(Path.GetTempPath(), "SmartOrderJobsTests")
 
     '--- helpers -------------------------------------------------------------------------------------------------
@@ -23,7 +24,7 @@ Public Class JobsTests
     End Function
 
     ''' <summary>Runs sqlite3 on a database with the given input and returns its output lines.</summary>
-    Friend Shared Function Sql(db As String, input As String) As String()
+    Private Shared Function Sql(db As String, input As String) As String()
         Dim psi As New ProcessStartInfo("sqlite3", "-batch -separator , """ & db & """") With {
             .UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True,
             .StandardOutputEncoding = Encoding.UTF8}
@@ -37,19 +38,13 @@ Public Class JobsTests
         End Using
     End Function
 
-    ''' <summary>A Windmill file from the stubs' schema and sample.</summary>
-    Friend Shared Sub MakeWindmill(db As String)
-        If File.Exists(db) Then File.Delete(db)
-        Sql(db, ".read '" & Path.Combine(RepoRoot(), "stubs", "windmill-schema.sql") & "'" & vbLf &
-                ".read '" & Path.Combine(RepoRoot(), "stubs", "windmill-sample.sql") & "'")
-    End Sub
-
-    ''' <summary>Starts the form as the program does, on a fresh DB\Work.mdb.</summary>
+    ''' <summary>Starts the form as the program does, on a Windmill file made from the stubs' schema and sample.</summary>
     Private Shared Function OpenForm() As SmartOrderPC.OrderMain
         Dim dbDir As String = Path.Combine(BinDir, "DB")
         If Directory.Exists(dbDir) Then Directory.Delete(dbDir, True)
         Directory.CreateDirectory(dbDir)
-        MakeWindmill(Path.Combine(dbDir, "Work.mdb"))
+        Sql(WorkDB, ".read '" & Path.Combine(RepoRoot(), "stubs", "windmill-schema.sql") & "'" & vbLf &
+                    ".read '" & Path.Combine(RepoRoot(), "stubs", "windmill-sample.sql") & "'")
         If Directory.Exists(TestDir) Then Directory.Delete(TestDir, True)
         Directory.CreateDirectory(TestDir)
         Dim f As New SmartOrderPC.OrderMain()
@@ -69,16 +64,23 @@ Public Class JobsTests
         Return f.GetType().GetField(name, Flags).GetValue(f)
     End Function
 
-    ''' <summary>Answers the next modal dialogs (message boxes, file and print dialogs) in order.</summary>
-    Private Shared Sub Answer(ParamArray results() As DialogResult)
-        Dim q As New Queue(Of DialogResult)(results)
+    ''' <summary>Answers the next modal dialogs in order: a DialogResult closes a message box or dialog with it;
+    ''' a path (or several, each in quotes) is typed into a file dialog, which is then accepted.</summary>
+    Private Shared Sub Dialogs(ParamArray answers() As Object)
+        Dim q As New Queue(Of Object)(answers)
         Dim done As New HashSet(Of Form)
         Dim t As New Windows.Forms.Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                For Each fm As Form In Application.OpenForms.Cast(Of Form)().ToArray()
                                    If fm.Modal AndAlso fm.Visible AndAlso Not done.Contains(fm) AndAlso 0 < q.Count Then
                                        done.Add(fm)
-                                       fm.DialogResult = q.Dequeue()
+                                       Dim a As Object = q.Dequeue()
+                                       If TypeOf a Is String Then
+                                           AllControls(fm).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = CStr(a)
+                                           CType(fm.AcceptButton, Button).PerformClick()
+                                       Else
+                                           fm.DialogResult = CType(a, DialogResult)
+                                       End If
                                    End If
                                Next
                                If 0 = q.Count Then t.Stop()
@@ -86,38 +88,40 @@ Public Class JobsTests
         t.Start()
     End Sub
 
-    ''' <summary>Teams, players and the tournament of the sample, as the tests use them.</summary>
-    Private Shared Function Teams(db As String) As String()
-        Return Sql(db, "SELECT チーム番号, チーム名 FROM チーム ORDER BY チーム番号;")
+    Private Shared Function AllControls(c As Control) As List(Of Control)
+        Dim l As New List(Of Control)
+        For Each x As Control In c.Controls
+            l.Add(x)
+            l.AddRange(AllControls(x))
+        Next
+        Return l
     End Function
 
-    Private Shared Function Players(db As String, team As String) As String()
-        Return Sql(db, "SELECT 背番号, 選手名 FROM 選手 WHERE チーム番号=" & team & " ORDER BY CAST(背番号 AS INTEGER);")
-    End Function
+    ''' <summary>Shows the tab and clicks the button, answering its dialogs.</summary>
+    Private Shared Sub Click(f As Object, tab As String, button As String, ParamArray answers() As Object)
+        Ctl(Of TabControl)(f, "TabControl1").SelectedTab = Ctl(Of TabPage)(f, tab)
+        Dialogs(answers)
+        Ctl(Of Button)(f, button).PerformClick()
+    End Sub
 
-    ''' <summary>An order file as the phone writes it (OrderListS1): the first nine players start.</summary>
-    Private Shared Function OrderFile(db As String, game As Integer, team As String, Optional jdl As String = "0", Optional title As String = Nothing) As String
-        If title Is Nothing Then title = Sql(db, "SELECT 大会名 FROM 大会名;")(0)
-        Dim pl = Players(db, team).Select(Function(l) l.Split(","c)).ToArray()
-        Dim fName As String = Path.Combine(TestDir, "Order" & game.ToString("000") & "_" & CInt(team).ToString("000") & ".csv")
-        Dim lines As New List(Of String) From {
-            "SmartOrder,1.0,OrderListS1,0," & Path.GetFileName(fName),
-            title & ",8," & game.ToString() & "," & jdl,
-            "T" & team & ",0,監督" & team & ",コーチ" & team & "A,コーチ" & team & "B,代表" & team & ",,,,,,スコアラー" & team,
-            String.Join(",", pl.Select(Function(p) p(1))),
-            String.Join(",", pl.Select(Function(p) "")),
-            String.Join(",", pl.Select(Function(p) p(0))),
-            "1,2,3,4,5,6,7,8,9"}
-        File.WriteAllLines(fName, lines, New UTF8Encoding(False))
-        Return fName
+    Private Shared Function PdfText(pdf As String) As String
+        Dim psi As New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {
+            .UseShellExecute = False, .RedirectStandardOutput = True, .StandardOutputEncoding = Encoding.UTF8}
+        Using p As Process = Process.Start(psi)
+            Dim out As String = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return out
+        End Using
     End Function
 
     ''' <summary>Every text of the used cells of every sheet of a workbook.</summary>
-    Private Shared Function BookText(crt As Creator, book As String) As String
+    Private Shared Function BookText(book As String) As String
+        Dim crt As New Creator()
         Dim sb As New StringBuilder
-        crt.ReadBook(book)
+        Assert.True(0 <= crt.ReadBook(book))
         For s As Integer = 0 To crt.SheetCount - 1
             crt.SheetNo = s
+            sb.Append("[" & crt.SheetName & "]")
             Dim m As XYPoint = crt.GetMaxData(MaxEndPoint.Cell)
             For y As Integer = 0 To m.Y
                 For x As Integer = 0 To m.X
@@ -129,55 +133,85 @@ Public Class JobsTests
         Return sb.ToString()
     End Function
 
+    Private Shared Function Teams() As String()()
+        Return Sql(WorkDB, "SELECT チーム番号, チーム名 FROM チーム ORDER BY チーム番号;").Select(Function(l) l.Split(","c)).ToArray()
+    End Function
+
+    Private Shared Function Players(team As String) As String()()
+        Return Sql(WorkDB, "SELECT 背番号, 選手名 FROM 選手 WHERE チーム番号=" & team & " ORDER BY CAST(背番号 AS INTEGER);").Select(Function(l) l.Split(","c)).ToArray()
+    End Function
+
+    Private Shared Function Title() As String
+        Return Sql(WorkDB, "SELECT 大会名 FROM 大会名;")(0)
+    End Function
+
+    ''' <summary>An order file as the phone writes it (OrderListS1); the first nine players start.</summary>
+    Private Shared Function OrderFile(game As Integer, team As String, Optional jdl As String = "0", Optional cup As String = Nothing) As String
+        Dim pl = Players(team)
+        Dim fName As String = Path.Combine(TestDir, "Order" & game.ToString("000") & "_" & CInt(team).ToString("000") & ".csv")
+        File.WriteAllLines(fName, {
+            "SmartOrder,1.0,OrderListS1,0," & Path.GetFileName(fName),
+            If(cup, Title()) & ",8," & game.ToString() & "," & jdl,
+            "T" & team & ",0,監督" & team & ",コーチ" & team & ",,代表" & team & ",,,,,,スコアラー" & team,
+            String.Join(",", pl.Select(Function(p) p(1))),
+            String.Join(",", pl.Select(Function(p) "")),
+            String.Join(",", pl.Select(Function(p) p(0))),
+            "1,2,3,4,5,6,7,8,9"}, New UTF8Encoding(False))
+        Return fName
+    End Function
+
     '--- データ tab ------------------------------------------------------------------------------------------------
     <Fact>
-    Public Sub Button13_WritesTheTeamList()
+    Public Sub Button4_CopiesTheRosterToDB()
         Using f = OpenForm()
-            Dim db As String = Path.Combine(BinDir, "DB", "Work.mdb")
-            Dim team = Teams(db)(0).Split(","c)
-            Assert.True(Ctl(Of Button)(f, "Button13").Enabled)
-            Dim teamList(1, 0) As String
-            teamList(0, 0) = team(0)
-            teamList(1, 0) = team(1)
-            Dim csv As String = Path.Combine(TestDir, "TeamList.csv")
-            Assert.True(CBool(Run(f, "CreateAceDataT", teamList, csv, 1)))
+            File.WriteAllText(Path.Combine(BinDir, "DB", "Staff.xls"), "old")
+            Dim roster As String = Path.Combine(TestDir, "名簿.xlsx")
+            File.WriteAllText(roster, "new")
+            Click(f, "TabPage1", "Button4", roster, DialogResult.OK)
+            ' only the new one stays, since Main_Load would take an .xls first
+            Assert.False(File.Exists(Path.Combine(BinDir, "DB", "Staff.xls")))
+            Assert.Equal("new", File.ReadAllText(Path.Combine(BinDir, "DB", "Staff.xlsx")))
+        End Using
+    End Sub
 
+    <Fact>
+    Public Sub Button13_WritesTheTeamListOfEveryTeam()
+        Using f = OpenForm()
+            Dim csv As String = Path.Combine(TestDir, "TeamList.csv")
+            Click(f, "TabPage1", "Button13", csv, DialogResult.OK)
             Dim lines = File.ReadAllLines(csv)
-            Assert.Equal("TeamList,1", String.Join(",", lines(0).Split(","c).Skip(2)))
-            Assert.Equal(Sql(db, "SELECT 大会名 FROM 大会名;")(0), lines(1).Split(","c)(0))
-            Assert.Equal("1," & team(0) & "," & team(1), String.Join(",", lines(2).Split(","c).Take(3)))
-            ' names, kana, then the numbers in numeric order
-            Dim pl = Players(db, team(0))
-            Assert.Equal(String.Join(",", pl.Select(Function(l) l.Split(","c)(1))), lines(3))
-            Assert.Equal(String.Join(",", pl.Select(Function(l) l.Split(","c)(0))), lines(5))
+            Dim tm = Teams()
+            Assert.EndsWith(",TeamList,0", lines(0))
+            Assert.Equal({Title(), tm.Length.ToString()}, {lines(1).Split(","c)(0), lines(1).Split(","c)(2)})
+            Assert.Equal(2 + 4 * tm.Length, lines.Length)
+            Assert.Equal("1," & tm(0)(0) & "," & tm(0)(1), String.Join(",", lines(2).Split(","c).Take(3)))
+            ' names, kana, then the numbers, in numeric order
+            Assert.Equal(String.Join(",", Players(tm(0)(0)).Select(Function(p) p(1))), lines(3))
+            Assert.Equal(String.Join(",", Players(tm(0)(0)).Select(Function(p) p(0))), lines(5))
         End Using
     End Sub
 
     <Fact>
     Public Sub CreateButton_WritesTheOrderListOfTheChosenGame()
         Using f = OpenForm()
-            Dim db As String = Path.Combine(BinDir, "DB", "Work.mdb")
             Dim lb = Ctl(Of ListBox)(f, "ListBox1")
             Assert.False(Ctl(Of Button)(f, "CreateButton").Enabled)
             lb.SelectedIndex = 0
-            Assert.True(Ctl(Of Button)(f, "CreateButton").Enabled)
             Dim game As String = lb.SelectedItem.ToString()
             Dim csv As String = Path.Combine(TestDir, "OrderList" & game & ".csv")
-            Assert.True(CBool(Run(f, "GetOrderList1", csv, game, 0)))
-            Assert.True(CBool(Run(f, "GetOrderList1", csv, game, 1)))
-
+            Click(f, "TabPage1", "CreateButton", csv, DialogResult.OK)
             Dim lines = File.ReadAllLines(csv)
             Assert.Equal(12, lines.Length)
             Assert.EndsWith(",OrderList,0", lines(0))
             Assert.Equal(game, lines(1).Split(","c)(2))
-            Dim teams = Sql(db, "SELECT 先攻チーム番号, 後攻チーム番号 FROM Ｔ打順表 WHERE 試合番号=" & game & ";")(0).Split(","c)
+            Dim teams = Sql(WorkDB, "SELECT 先攻チーム番号, 後攻チーム番号 FROM Ｔ打順表 WHERE 試合番号=" & game & ";")(0).Split(","c)
             Assert.Equal("0," & teams(0), String.Join(",", lines(2).Split(","c).Take(2)))
             Assert.Equal("1," & teams(1), String.Join(",", lines(7).Split(","c).Take(2)))
         End Using
     End Sub
 
     <Fact>
-    Public Sub ByTeam_EnablesTheTeamListForChosenTeamsOnly_AndJDLMarksTheFiles()
+    Public Sub ByTeam_TheTeamListNeedsAChosenTeam_AndJDLMarksTheFiles()
         Using f = OpenForm()
             Ctl(Of RadioButton)(f, "RadioButton4").Checked = True
             Dim lb2 = Ctl(Of ListBox)(f, "ListBox2")
@@ -185,130 +219,131 @@ Public Class JobsTests
             Assert.False(Ctl(Of Button)(f, "Button13").Enabled)
             Assert.False(Ctl(Of Button)(f, "CreateButton").Enabled)
             Assert.False(Ctl(Of ListBox)(f, "ListBox1").Enabled)
-            lb2.SetSelected(0, True)
+            lb2.SetSelected(1, True)
             Assert.True(Ctl(Of Button)(f, "Button13").Enabled)
+
+            Ctl(Of CheckBox)(f, "CheckBox1").Checked = True
+            Dim csv As String = Path.Combine(TestDir, "TeamList.csv")
+            Click(f, "TabPage1", "Button13", csv, DialogResult.OK)
+            Dim lines = File.ReadAllLines(csv)
+            Assert.EndsWith(",TeamList,1", lines(0))
+            Assert.EndsWith(",1", lines(1))
+            Assert.Equal(6, lines.Length)
+            Assert.Equal("1," & Teams()(1)(0), String.Join(",", lines(2).Split(","c).Take(2)))
 
             Ctl(Of RadioButton)(f, "RadioButton3").Checked = True
             Assert.True(Ctl(Of Button)(f, "Button13").Enabled)
             Assert.False(Ctl(Of ListBox)(f, "ListBox2").Enabled)
-
-            Ctl(Of CheckBox)(f, "CheckBox1").Checked = True
-            Assert.Equal("1", Fld(f, "JDL"))
-            Ctl(Of CheckBox)(f, "CheckBox1").Checked = False
-            Assert.Equal("0", Fld(f, "JDL"))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub Button4_KeepsOneRosterInDB()
-        Using f = OpenForm()
-            Dim old As String = Path.Combine(BinDir, "DB", "Staff.xls")
-            File.WriteAllText(old, "old")
-            Dim roster As String = Path.Combine(TestDir, "名簿.xlsx")
-            File.WriteAllText(roster, "new")
-            Answer(DialogResult.OK)
-            Run(f, "SetStaffFile", roster)
-            Assert.False(File.Exists(old))
-            Assert.Equal("new", File.ReadAllText(Path.Combine(BinDir, "DB", "Staff.xlsx")))
-            Assert.Equal(Path.Combine(BinDir, "DB", "Staff.xlsx"), Fld(f, "StaffPath"))
         End Using
     End Sub
 
     '--- 印刷１ tab -----------------------------------------------------------------------------------------------
     <Fact>
-    Public Sub Button1_ReadsOneOrderFile_AndButton6_MakesTheLineUpCard()
+    Public Sub Button6_PrintsTheLineUpCard_AndSavesItAsPdf()
         Using f = OpenForm()
-            Dim db As String = Path.Combine(BinDir, "DB", "Work.mdb")
-            Dim team = Teams(db)(0).Split(","c)
-            Run(f, "ReadOrderA", OrderFile(db, 7, team(0)))
-            Assert.Equal("7", Ctl(Of Label)(f, "Label6").Text)
-            Assert.Equal(team(0), Ctl(Of Label)(f, "Label8").Text)
-            Assert.Equal(team(1), Ctl(Of Label)(f, "Label9").Text)
-            Assert.True(File.Exists(Path.Combine(WorkFolder, "OrderA.csv")))
-            Assert.True(Ctl(Of Button)(f, "Button6").Enabled)
+            Dim tm = Teams()(0)
+            Click(f, "TabPage2", "Button1", OrderFile(7, tm(0)))
+            Assert.Equal({"7", tm(0), tm(1)}, {Ctl(Of Label)(f, "Label6").Text, Ctl(Of Label)(f, "Label8").Text, Ctl(Of Label)(f, "Label9").Text})
 
-            Run(f, "Print_Order", 1, 0)
-            Dim card As String = Path.Combine(WorkFolder, "LineUpCard007_" & CInt(team(0)).ToString("000") & ".xls")
-            Dim crt As New Creator()
-            Assert.Equal(1, If(crt.ReadBook(card) >= 0, crt.SheetCount, -1))
-            Assert.Equal("STD", crt.SheetName2(0))
-            crt.CloseBook(False)
-            Dim text As String = BookText(crt, card)
-            Assert.Contains(team(1), text)
-            Assert.Contains("監督" & team(0), text)
-            Assert.Contains(Players(db, team(0))(0).Split(","c)(1), text)
+            Dim pdf As String = Path.Combine(TestDir, "LineUpCard.pdf")
+            Dim log As String = Path.Combine(BinDir, "PrintLog.txt")
+            If File.Exists(log) Then File.Delete(log)
+            Click(f, "TabPage2", "Button6", DialogResult.OK, pdf)
+            Assert.Contains("LineUpCard007_" & CInt(tm(0)).ToString("000") & ".xls" & vbTab & "STD", File.ReadAllText(log))
+            Dim text As String = BookText(Path.ChangeExtension(pdf, ".xls"))
+            Assert.StartsWith("[STD]", text)
+            Assert.DoesNotContain("[JDL]", text)
+            Assert.Contains(tm(1), text)
+            Assert.Contains("監督" & tm(0), text)
+            Assert.Contains(Players(tm(0))(0)(1), PdfText(pdf))
         End Using
     End Sub
 
     <Fact>
     Public Sub Button11_MakesTheScoreCardOfOneTeam()
         Using f = OpenForm()
-            Dim db As String = Path.Combine(BinDir, "DB", "Work.mdb")
-            Dim team = Teams(db)(1).Split(","c)
-            Run(f, "ReadOrderA", OrderFile(db, 7, team(0)))
-            ' 先攻ですか？ → いいえ, 両面に印刷しますか？ → はい
-            Answer(DialogResult.No, DialogResult.Yes)
-            Run(f, "Print_Score1", 0)
-            Dim text As String = BookText(New Creator(), Path.Combine(WorkFolder, "ScoreCard007_B.xls"))
-            Assert.Contains(team(1), text)
-            Assert.Contains(Players(db, team(0))(0).Split(","c)(1), text)
+            Dim tm = Teams()(1)
+            Click(f, "TabPage2", "Button1", OrderFile(7, tm(0)))
+            Dim pdf As String = Path.Combine(TestDir, "ScoreCard.pdf")
+            ' 先攻ですか？ いいえ、両面に印刷しますか？ はい、印刷はキャンセル
+            Click(f, "TabPage2", "Button11", DialogResult.No, DialogResult.Yes, DialogResult.Cancel, pdf)
+            Dim text As String = BookText(Path.ChangeExtension(pdf, ".xls"))
+            Assert.Contains(tm(1), text)
+            Assert.Contains(Players(tm(0))(0)(1), text)
+            Assert.Contains(tm(1), PdfText(pdf))
         End Using
     End Sub
 
     '--- 印刷２ tab -----------------------------------------------------------------------------------------------
-    ''' <summary>What ReadOrder leaves after the two files of one game are chosen (Order0 is the older file).</summary>
-    Private Shared Sub TwoOrders(f As Object, db As String, game As Integer, t0() As String, t1() As String)
-        File.Copy(OrderFile(db, game, t0(0)), Path.Combine(WorkFolder, "Order0.csv"), True)
-        File.Copy(OrderFile(db, game, t1(0)), Path.Combine(WorkFolder, "Order1.csv"), True)
-        Ctl(Of Label)(f, "GameNoLabel").Text = game.ToString()
-        Ctl(Of Label)(f, "TeamNoLabel0").Text = t0(0)
-        Ctl(Of Label)(f, "TeamNoLabel1").Text = t1(0)
-        Ctl(Of Label)(f, "TeamNameLabel0").Text = t0(1)
-        Ctl(Of Label)(f, "TeamNameLabel1").Text = t1(1)
-    End Sub
+    Private Shared Function ReadTwoOrders(f As Object, game As Integer) As String()()
+        Dim tm = Teams()
+        Dim a As String = OrderFile(game, tm(0)(0))
+        Dim b As String = OrderFile(game, tm(1)(0))
+        File.SetLastWriteTime(a, Now.AddMinutes(-1))
+        Click(f, "TabPage3", "Button0", """" & b & """ """ & a & """")
+        Return tm
+    End Function
 
     <Fact>
     Public Sub Button10_MakesTheStartList()
         Using f = OpenForm()
-            Dim db As String = Path.Combine(BinDir, "DB", "Work.mdb")
-            Dim tm = Teams(db)
-            TwoOrders(f, db, 9, tm(0).Split(","c), tm(1).Split(","c))
-            Run(f, "Print_Order", 0, 0)
-            Dim text As String = BookText(New Creator(), Path.Combine(WorkFolder, "StartList009.xls"))
-            Assert.Contains(tm(0).Split(","c)(1), text)
-            Assert.Contains(tm(1).Split(","c)(1), text)
-            Assert.Contains(Sql(db, "SELECT 大会名 FROM 大会名;")(0), text)
+            Dim tm = ReadTwoOrders(f, 9)
+            Assert.Equal({"9", tm(0)(0), tm(1)(0)}, {Ctl(Of Label)(f, "GameNoLabel").Text, Ctl(Of Label)(f, "TeamNoLabel0").Text, Ctl(Of Label)(f, "TeamNoLabel1").Text})
+            Dim pdf As String = Path.Combine(TestDir, "StartList.pdf")
+            Click(f, "TabPage3", "Button10", DialogResult.Cancel, pdf)
+            Dim text As String = BookText(Path.ChangeExtension(pdf, ".xls"))
+            Assert.Contains(Title(), text)
+            Assert.Contains(tm(0)(1), text)
+            Assert.Contains(tm(1)(1), text)
+            Assert.Contains(Players(tm(1)(0))(0)(1), PdfText(pdf))
         End Using
     End Sub
 
     <Fact>
     Public Sub Button7_MakesTheScoreCard_AndWritesTheOrdersToTheDatabase()
         Using f = OpenForm()
-            Dim db As String = Path.Combine(BinDir, "DB", "Work.mdb")
-            Dim tm = Teams(db)
-            TwoOrders(f, db, 9, tm(0).Split(","c), tm(1).Split(","c))
-            ' 両面に印刷しますか？ → いいえ
-            Answer(DialogResult.No)
-            Run(f, "Print_Score", True, 0)
-            Dim text As String = BookText(New Creator(), Path.Combine(WorkFolder, "ScoreCard009.xls"))
-            Assert.Contains(tm(0).Split(","c)(1), text)
-            Dim first = Players(db, tm(0).Split(","c)(0))(0).Split(","c)
-            Assert.Equal(first(1) & "," & first(0), Sql(db, "SELECT 先氏名１, 先背番号１ FROM Ｔ打順表 WHERE 試合番号=9;")(0))
-            Assert.Single(Sql(db, "SELECT 試合番号 FROM 試合情報 WHERE 試合番号=9;"))
+            Dim tm = ReadTwoOrders(f, 9)
+            Dim pdf As String = Path.Combine(TestDir, "ScoreCard.pdf")
+            ' 両面に印刷しますか？ いいえ、印刷はキャンセル
+            Click(f, "TabPage3", "Button7", DialogResult.No, DialogResult.Cancel, pdf)
+            Dim text As String = BookText(Path.ChangeExtension(pdf, ".xls"))
+            Assert.Contains(tm(0)(1), text)
+            Assert.Contains(tm(1)(1), text)
+            Dim first = Players(tm(1)(0))(0)
+            Assert.Equal(first(1) & "," & first(0), Sql(WorkDB, "SELECT 後氏名１, 後背番号１ FROM Ｔ打順表 WHERE 試合番号=9;")(0))
+            Assert.Equal(tm(0)(0) & "," & tm(1)(0), Sql(WorkDB, "SELECT 先攻チーム番号, 後攻チーム番号 FROM 試合情報 WHERE 試合番号=9;")(0))
         End Using
     End Sub
 
     '--- rules ----------------------------------------------------------------------------------------------------
     <Fact>
+    Public Sub OrderFiles_TwoMustBeOfOneGame_AndOneMustBeNamedAsAnOrderFile()
+        Using f = OpenForm()
+            Dim tm = Teams()
+            Dim a As String = OrderFile(9, tm(0)(0))
+            Dim b As String = OrderFile(10, tm(1)(0))
+            ' 同じ試合番号のファイルを選択してください。 → キャンセル
+            Click(f, "TabPage3", "Button0", """" & a & """ """ & b & """", DialogResult.Cancel)
+            Assert.Equal("", Ctl(Of Label)(f, "GameNoLabel").Text)
+            Assert.False(Ctl(Of Button)(f, "Button10").Enabled)
+
+            Dim c As String = Path.Combine(TestDir, "Order9_1.csv")
+            File.Copy(a, c)
+            ' 打順ファイルを選択してください。 → キャンセル
+            Click(f, "TabPage2", "Button1", c, DialogResult.Cancel)
+            Assert.Equal("", Ctl(Of Label)(f, "Label6").Text)
+            Assert.False(Ctl(Of Button)(f, "Button6").Enabled)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub OrderFileChecks_RefuseOtherFilesAndOtherTournaments()
         Using f = OpenForm()
-            Dim db As String = Path.Combine(BinDir, "DB", "Work.mdb")
-            Dim team = Teams(db)(0).Split(","c)
-            Run(f, "ReadOrderA", OrderFile(db, 7, team(0), title:="別の大会"))
-            Answer(DialogResult.OK)
+            Click(f, "TabPage2", "Button1", OrderFile(7, Teams()(0)(0), cup:="別の大会"))
+            Dialogs(DialogResult.OK)
             Assert.Equal(0, Run(f, "PutOrder", 0, 16))       ' 大会名が違います。
             File.WriteAllText(Path.Combine(WorkFolder, "OrderA.csv"), "a,b,TeamList,0" & vbLf)
-            Answer(DialogResult.OK)
+            Dialogs(DialogResult.OK)
             Assert.Equal(0, Run(f, "PutOrder", 0, 16))       ' 読込みできません。
         End Using
     End Sub
@@ -316,8 +351,7 @@ Public Class JobsTests
     <Fact>
     Public Sub OrderFileOfAnUnknownTeam_LeavesPrintingOff()
         Using f = OpenForm()
-            Dim db As String = Path.Combine(BinDir, "DB", "Work.mdb")
-            Run(f, "ReadOrderA", OrderFile(db, 7, "998"))
+            Click(f, "TabPage2", "Button1", OrderFile(7, "998"))
             Assert.Equal("", Ctl(Of Label)(f, "Label6").Text)
             Assert.False(Ctl(Of Button)(f, "Button6").Enabled)
             Assert.False(Ctl(Of Button)(f, "Button11").Enabled)
@@ -334,10 +368,10 @@ Public Class JobsTests
     <InlineData("R1C257", False, False)>
     <InlineData("B2.5", False, False)>
     Public Sub CellAddressChecks(cell As String, a1 As Boolean, r1c1 As Boolean)
-        Dim f As New SmartOrderPC.OrderMain()
-        Assert.Equal(a1, Run(f, "CellCheckA1", cell))
-        Assert.Equal(r1c1, Run(f, "CellCheckR1C1", cell))
-        If r1c1 Then Assert.Equal("AB5", Run(f, "ConvertR1C1ToA1", cell))
-        f.Dispose()
+        Using f As New SmartOrderPC.OrderMain()
+            Assert.Equal(a1, Run(f, "CellCheckA1", cell))
+            Assert.Equal(r1c1, Run(f, "CellCheckR1C1", cell))
+            If r1c1 Then Assert.Equal("AB5", Run(f, "ConvertR1C1ToA1", cell))
+        End Using
     End Sub
 End Class
