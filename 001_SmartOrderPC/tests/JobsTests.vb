@@ -16,7 +16,7 @@ Public Class JobsTests
 
     '--- helpers -------------------------------------------------------------------------------------------------
     Private Shared Function RepoRoot() As String
-        Dim d As String = BinDir
+        Dim d As String = AppDomain.CurrentDomain.BaseDirectory
         Do Until Directory.Exists(Path.Combine(d, "stubs"))
             d = Path.GetDirectoryName(d)
         Loop
@@ -64,28 +64,42 @@ Public Class JobsTests
         Return f.GetType().GetField(name, Flags).GetValue(f)
     End Function
 
+    Private Shared ReadOnly Answers As New Queue(Of Object)
+    Private Shared ReadOnly Unexpected As New List(Of String)
+    Private Shared Answerer As Windows.Forms.Timer
+
     ''' <summary>Answers the next modal dialogs in order: a DialogResult closes a message box or dialog with it;
-    ''' a path (or several, each in quotes) is typed into a file dialog, which is then accepted.</summary>
+    ''' a path (or several, each in quotes) is typed into a file dialog, which is then accepted.
+    ''' A dialog beyond them is cancelled and its text kept in Unexpected.</summary>
     Private Shared Sub Dialogs(ParamArray answers() As Object)
-        Dim q As New Queue(Of Object)(answers)
+        JobsTests.Answers.Clear()
+        For Each a As Object In answers
+            JobsTests.Answers.Enqueue(a)
+        Next
+        Unexpected.Clear()
+        If Answerer IsNot Nothing Then Return
         Dim done As New HashSet(Of Form)
-        Dim t As New Windows.Forms.Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               For Each fm As Form In Application.OpenForms.Cast(Of Form)().ToArray()
-                                   If fm.Modal AndAlso fm.Visible AndAlso Not done.Contains(fm) AndAlso 0 < q.Count Then
-                                       done.Add(fm)
-                                       Dim a As Object = q.Dequeue()
-                                       If TypeOf a Is String Then
-                                           AllControls(fm).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = CStr(a)
-                                           CType(fm.AcceptButton, Button).PerformClick()
-                                       Else
-                                           fm.DialogResult = CType(a, DialogResult)
-                                       End If
-                                   End If
-                               Next
-                               If 0 = q.Count Then t.Stop()
-                           End Sub
-        t.Start()
+        Answerer = New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler Answerer.Tick, Sub()
+                                      For Each fm As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                                          If Not fm.Modal OrElse Not fm.Visible OrElse done.Contains(fm) Then Continue For
+                                          Dim a As Object = If(0 < JobsTests.Answers.Count, JobsTests.Answers.Peek(), Nothing)
+                                          If TypeOf a Is String Then
+                                              Dim box = AllControls(fm).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                                              If box Is Nothing OrElse fm.AcceptButton Is Nothing Then Continue For
+                                              box.Text = CStr(a)
+                                              CType(fm.AcceptButton, Button).PerformClick()
+                                          ElseIf a Is Nothing Then
+                                              Unexpected.Add(fm.Text & ": " & CStr(fm.GetType().GetField("msgbox_text", Flags)?.GetValue(fm)))
+                                              fm.DialogResult = DialogResult.Cancel
+                                          Else
+                                              fm.DialogResult = CType(a, DialogResult)
+                                          End If
+                                          done.Add(fm)
+                                          If a IsNot Nothing Then JobsTests.Answers.Dequeue()
+                                      Next
+                                  End Sub
+        Answerer.Start()
     End Sub
 
     Private Shared Function AllControls(c As Control) As List(Of Control)
@@ -102,6 +116,7 @@ Public Class JobsTests
         Ctl(Of TabControl)(f, "TabControl1").SelectedTab = Ctl(Of TabPage)(f, tab)
         Dialogs(answers)
         Ctl(Of Button)(f, button).PerformClick()
+        Assert.Empty(Unexpected)
     End Sub
 
     Private Shared Function PdfText(pdf As String) As String
