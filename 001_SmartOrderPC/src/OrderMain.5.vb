@@ -389,7 +389,6 @@ Partial Public Class OrderMain
     End Sub
 
     Private Sub OrderMain_Closed(sender As Object, e As EventArgs) Handles Me.Closed
-        If Not IsNothing(capt) Then capt.Dispose()
         If Not (objXlApp Is Nothing) Then
             objXlApp.GetType.InvokeMember("Quit", System.Reflection.BindingFlags.InvokeMethod, Nothing, objXlApp, Nothing)
             objXlApp = Nothing

@@ -1,67 +1,44 @@
 Imports System.Diagnostics
+Imports System.IO.Compression
 Imports System.Reflection
 Imports System.Text
+Imports Mono.Data.Sqlite
 Imports JalvoRia.ExcelCreator
-
-' The form keeps its work folders beside the program, so its tests run one at a time.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>The jobs of the データ, 印刷１, 印刷２ and Windmill転送 tabs, through the form as the program joins them.</summary>
 Public Class JobsTests
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
-    Private Shared ReadOnly BinDir As String = Path.GetDirectoryName(GetType(SmartOrderPC.OrderMain).Assembly.Location)
+    Private Shared ReadOnly BinDir As String = Path.GetDirectoryName(GetType(OrderMain).Assembly.Location)
     Private Shared ReadOnly WorkFolder As String = Path.Combine(BinDir, "SmartOrderWork")
     Private Shared ReadOnly WorkDB As String = Path.Combine(BinDir, "DB", "Work.mdb")
     Private Shared ReadOnly TestDir As String = Path.Combine(Path.GetTempPath(), "SmartOrderJobsTests")
 
     '--- helpers -------------------------------------------------------------------------------------------------
-    Private Shared Function RepoRoot() As String
-        Dim d As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until Directory.Exists(Path.Combine(d, "stubs"))
-            d = Path.GetDirectoryName(d)
-        Loop
-        Return d
-    End Function
-
-    ''' <summary>Runs sqlite3 on a database with the given input and returns its output lines.</summary>
-    Private Shared Function Sql(db As String, input As String) As String()
-        Dim psi As New ProcessStartInfo("sqlite3", "-batch -separator , """ & db & """") With {
-            .UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True,
-            .StandardOutputEncoding = Encoding.UTF8}
-        Using p As Process = Process.Start(psi)
-            Dim w As New StreamWriter(p.StandardInput.BaseStream, New UTF8Encoding(False))
-            w.Write(input & vbLf)
-            w.Close()
-            Dim out As String = p.StandardOutput.ReadToEnd()
-            p.WaitForExit()
-            Return out.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+    ''' <summary>The rows of a query on a Windmill file, each as its values joined by commas.</summary>
+    Private Shared Function Sql(db As String, query As String) As String()
+        Dim rows As New List(Of String)
+        Using cn As New SqliteConnection("Data Source=" & db & ";Version=3"), cmd As New SqliteCommand(query, cn)
+            cn.Open()
+            Using r As SqliteDataReader = cmd.ExecuteReader()
+                While r.Read()
+                    rows.Add(String.Join(",", Enumerable.Range(0, r.FieldCount).Select(Function(i) r(i).ToString())))
+                End While
+            End Using
         End Using
+        Return rows.ToArray()
     End Function
 
     ''' <summary>Starts the form as the program does, on a Windmill file made from the stubs' schema and sample.</summary>
-    Private Shared Function OpenForm() As SmartOrderPC.OrderMain
+    Private Shared Function OpenForm() As OrderMain
         Dim dbDir As String = Path.Combine(BinDir, "DB")
         If Directory.Exists(dbDir) Then Directory.Delete(dbDir, True)
         Directory.CreateDirectory(dbDir)
-        Sql(WorkDB, ".read '" & Path.Combine(RepoRoot(), "stubs", "windmill-schema.sql") & "'" & vbLf &
-                    ".read '" & Path.Combine(RepoRoot(), "stubs", "windmill-sample.sql") & "'")
+        File.Copy(DatabaseTests.MakeWindmill("Jobs.mdb"), WorkDB)
         If Directory.Exists(TestDir) Then Directory.Delete(TestDir, True)
         Directory.CreateDirectory(TestDir)
-        Dim f As New SmartOrderPC.OrderMain()
+        Dim f As New OrderMain()
         f.Show()
         Return f
-    End Function
-
-    Private Shared Function Run(f As Object, name As String, ParamArray args() As Object) As Object
-        Return f.GetType().GetMethod(name, Flags).Invoke(f, args)
-    End Function
-
-    Private Shared Function Ctl(Of T)(f As Object, name As String) As T
-        Return CType(f.GetType().GetProperty(name, Flags).GetValue(f), T)
-    End Function
-
-    Private Shared Function Fld(f As Object, name As String) As Object
-        Return f.GetType().GetField(name, Flags).GetValue(f)
     End Function
 
     Private Shared ReadOnly Answers As New Queue(Of Object)
@@ -112,20 +89,21 @@ Public Class JobsTests
     End Function
 
     ''' <summary>Shows the tab and clicks the button, answering its dialogs.</summary>
-    Private Shared Sub Click(f As Object, tab As String, button As String, ParamArray answers() As Object)
-        Ctl(Of TabControl)(f, "TabControl1").SelectedTab = Ctl(Of TabPage)(f, tab)
+    Private Shared Sub Click(f As OrderMain, tab As TabPage, button As Button, ParamArray answers() As Object)
+        f.TabControl1.SelectedTab = tab
         Dialogs(answers)
-        Ctl(Of Button)(f, button).PerformClick()
+        button.PerformClick()
         Assert.Empty(Unexpected)
     End Sub
 
+    ''' <summary>The text of a PDF (pdftotext), without its spaces and line breaks.</summary>
     Private Shared Function PdfText(pdf As String) As String
         Dim psi As New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {
             .UseShellExecute = False, .RedirectStandardOutput = True, .StandardOutputEncoding = Encoding.UTF8}
         Using p As Process = Process.Start(psi)
             Dim out As String = p.StandardOutput.ReadToEnd()
             p.WaitForExit()
-            Return out
+            Return Text.RegularExpressions.Regex.Replace(out, "\s", "")
         End Using
     End Function
 
@@ -182,7 +160,7 @@ Public Class JobsTests
             File.WriteAllText(Path.Combine(BinDir, "DB", "Staff.xls"), "old")
             Dim roster As String = Path.Combine(TestDir, "名簿.xlsx")
             File.WriteAllText(roster, "new")
-            Click(f, "TabPage1", "Button4", roster, DialogResult.OK)
+            Click(f, f.TabPage1, f.Button4, roster, DialogResult.OK)
             ' only the new one stays, since Main_Load would take an .xls first
             Assert.False(File.Exists(Path.Combine(BinDir, "DB", "Staff.xls")))
             Assert.Equal("new", File.ReadAllText(Path.Combine(BinDir, "DB", "Staff.xlsx")))
@@ -193,7 +171,7 @@ Public Class JobsTests
     Public Sub Button13_WritesTheTeamListOfEveryTeam()
         Using f = OpenForm()
             Dim csv As String = Path.Combine(TestDir, "TeamList.csv")
-            Click(f, "TabPage1", "Button13", csv, DialogResult.OK)
+            Click(f, f.TabPage1, f.Button13, csv, DialogResult.OK)
             Dim lines = File.ReadAllLines(csv)
             Dim tm = Teams()
             Assert.EndsWith(",TeamList,0", lines(0))
@@ -209,12 +187,12 @@ Public Class JobsTests
     <Fact>
     Public Sub CreateButton_WritesTheOrderListOfTheChosenGame()
         Using f = OpenForm()
-            Dim lb = Ctl(Of ListBox)(f, "ListBox1")
-            Assert.False(Ctl(Of Button)(f, "CreateButton").Enabled)
+            Dim lb = f.ListBox1
+            Assert.False(f.CreateButton.Enabled)
             lb.SelectedIndex = 0
             Dim game As String = lb.SelectedItem.ToString()
             Dim csv As String = Path.Combine(TestDir, "OrderList" & game & ".csv")
-            Click(f, "TabPage1", "CreateButton", csv, DialogResult.OK)
+            Click(f, f.TabPage1, f.CreateButton, csv, DialogResult.OK)
             Dim lines = File.ReadAllLines(csv)
             Assert.Equal(12, lines.Length)
             Assert.EndsWith(",OrderList,0", lines(0))
@@ -228,27 +206,27 @@ Public Class JobsTests
     <Fact>
     Public Sub ByTeam_TheTeamListNeedsAChosenTeam_AndJDLMarksTheFiles()
         Using f = OpenForm()
-            Ctl(Of RadioButton)(f, "RadioButton4").Checked = True
-            Dim lb2 = Ctl(Of ListBox)(f, "ListBox2")
+            f.RadioButton4.Checked = True
+            Dim lb2 = f.ListBox2
             lb2.ClearSelected()
-            Assert.False(Ctl(Of Button)(f, "Button13").Enabled)
-            Assert.False(Ctl(Of Button)(f, "CreateButton").Enabled)
-            Assert.False(Ctl(Of ListBox)(f, "ListBox1").Enabled)
+            Assert.False(f.Button13.Enabled)
+            Assert.False(f.CreateButton.Enabled)
+            Assert.False(f.ListBox1.Enabled)
             lb2.SetSelected(1, True)
-            Assert.True(Ctl(Of Button)(f, "Button13").Enabled)
+            Assert.True(f.Button13.Enabled)
 
-            Ctl(Of CheckBox)(f, "CheckBox1").Checked = True
+            f.CheckBox1.Checked = True
             Dim csv As String = Path.Combine(TestDir, "TeamList.csv")
-            Click(f, "TabPage1", "Button13", csv, DialogResult.OK)
+            Click(f, f.TabPage1, f.Button13, csv, DialogResult.OK)
             Dim lines = File.ReadAllLines(csv)
             Assert.EndsWith(",TeamList,1", lines(0))
             Assert.EndsWith(",1", lines(1))
             Assert.Equal(6, lines.Length)
             Assert.Equal("1," & Teams()(1)(0), String.Join(",", lines(2).Split(","c).Take(2)))
 
-            Ctl(Of RadioButton)(f, "RadioButton3").Checked = True
-            Assert.True(Ctl(Of Button)(f, "Button13").Enabled)
-            Assert.False(Ctl(Of ListBox)(f, "ListBox2").Enabled)
+            f.RadioButton3.Checked = True
+            Assert.True(f.Button13.Enabled)
+            Assert.False(f.ListBox2.Enabled)
         End Using
     End Sub
 
@@ -257,20 +235,20 @@ Public Class JobsTests
     Public Sub Button6_PrintsTheLineUpCard_AndSavesItAsPdf()
         Using f = OpenForm()
             Dim tm = Teams()(0)
-            Click(f, "TabPage2", "Button1", OrderFile(7, tm(0)))
-            Assert.Equal({"7", tm(0), tm(1)}, {Ctl(Of Label)(f, "Label6").Text, Ctl(Of Label)(f, "Label8").Text, Ctl(Of Label)(f, "Label9").Text})
+            Click(f, f.TabPage2, f.Button1, OrderFile(7, tm(0)))
+            Assert.Equal({"7", tm(0), tm(1)}, {f.Label6.Text, f.Label8.Text, f.Label9.Text})
 
             Dim pdf As String = Path.Combine(TestDir, "LineUpCard.pdf")
             Dim log As String = Path.Combine(BinDir, "PrintLog.txt")
             If File.Exists(log) Then File.Delete(log)
-            Click(f, "TabPage2", "Button6", DialogResult.OK, pdf)
+            Click(f, f.TabPage2, f.Button6, DialogResult.OK, pdf)
             Assert.Contains("LineUpCard007_" & CInt(tm(0)).ToString("000") & ".xls" & vbTab & "STD", File.ReadAllText(log))
             Dim text As String = BookText(Path.ChangeExtension(pdf, ".xls"))
             Assert.StartsWith("[STD]", text)
             Assert.DoesNotContain("[JDL]", text)
             Assert.Contains(tm(1), text)
             Assert.Contains("監督" & tm(0), text)
-            Assert.Contains(Players(tm(0))(0)(1), PdfText(pdf))
+            Assert.Contains(Players(tm(0))(0)(1).Replace("　", ""), PdfText(pdf))
         End Using
     End Sub
 
@@ -278,10 +256,10 @@ Public Class JobsTests
     Public Sub Button11_MakesTheScoreCardOfOneTeam()
         Using f = OpenForm()
             Dim tm = Teams()(1)
-            Click(f, "TabPage2", "Button1", OrderFile(7, tm(0)))
+            Click(f, f.TabPage2, f.Button1, OrderFile(7, tm(0)))
             Dim pdf As String = Path.Combine(TestDir, "ScoreCard.pdf")
             ' 先攻ですか？ いいえ、両面に印刷しますか？ はい、印刷はキャンセル
-            Click(f, "TabPage2", "Button11", DialogResult.No, DialogResult.Yes, DialogResult.Cancel, pdf)
+            Click(f, f.TabPage2, f.Button11, DialogResult.No, DialogResult.Yes, DialogResult.Cancel, pdf)
             Dim text As String = BookText(Path.ChangeExtension(pdf, ".xls"))
             Assert.Contains(tm(1), text)
             Assert.Contains(Players(tm(0))(0)(1), text)
@@ -290,12 +268,12 @@ Public Class JobsTests
     End Sub
 
     '--- 印刷２ tab -----------------------------------------------------------------------------------------------
-    Private Shared Function ReadTwoOrders(f As Object, game As Integer) As String()()
+    Private Shared Function ReadTwoOrders(f As OrderMain, game As Integer) As String()()
         Dim tm = Teams()
         Dim a As String = OrderFile(game, tm(0)(0))
         Dim b As String = OrderFile(game, tm(1)(0))
         File.SetLastWriteTime(a, Now.AddMinutes(-1))
-        Click(f, "TabPage3", "Button0", """" & b & """ """ & a & """")
+        Click(f, f.TabPage3, f.Button0, """" & b & """ """ & a & """")
         Return tm
     End Function
 
@@ -303,14 +281,14 @@ Public Class JobsTests
     Public Sub Button10_MakesTheStartList()
         Using f = OpenForm()
             Dim tm = ReadTwoOrders(f, 9)
-            Assert.Equal({"9", tm(0)(0), tm(1)(0)}, {Ctl(Of Label)(f, "GameNoLabel").Text, Ctl(Of Label)(f, "TeamNoLabel0").Text, Ctl(Of Label)(f, "TeamNoLabel1").Text})
+            Assert.Equal({"9", tm(0)(0), tm(1)(0)}, {f.GameNoLabel.Text, f.TeamNoLabel0.Text, f.TeamNoLabel1.Text})
             Dim pdf As String = Path.Combine(TestDir, "StartList.pdf")
-            Click(f, "TabPage3", "Button10", DialogResult.Cancel, pdf)
+            Click(f, f.TabPage3, f.Button10, DialogResult.Cancel, pdf)
             Dim text As String = BookText(Path.ChangeExtension(pdf, ".xls"))
             Assert.Contains(Title(), text)
             Assert.Contains(tm(0)(1), text)
             Assert.Contains(tm(1)(1), text)
-            Assert.Contains(Players(tm(1)(0))(0)(1), PdfText(pdf))
+            Assert.Contains(tm(1)(1), PdfText(pdf))
         End Using
     End Sub
 
@@ -320,7 +298,7 @@ Public Class JobsTests
             Dim tm = ReadTwoOrders(f, 9)
             Dim pdf As String = Path.Combine(TestDir, "ScoreCard.pdf")
             ' 両面に印刷しますか？ いいえ、印刷はキャンセル
-            Click(f, "TabPage3", "Button7", DialogResult.No, DialogResult.Cancel, pdf)
+            Click(f, f.TabPage3, f.Button7, DialogResult.No, DialogResult.Cancel, pdf)
             Dim text As String = BookText(Path.ChangeExtension(pdf, ".xls"))
             Assert.Contains(tm(0)(1), text)
             Assert.Contains(tm(1)(1), text)
@@ -338,38 +316,38 @@ Public Class JobsTests
             Dim a As String = OrderFile(9, tm(0)(0))
             Dim b As String = OrderFile(10, tm(1)(0))
             ' 同じ試合番号のファイルを選択してください。 → キャンセル
-            Click(f, "TabPage3", "Button0", """" & a & """ """ & b & """", DialogResult.Cancel)
-            Assert.Equal("", Ctl(Of Label)(f, "GameNoLabel").Text)
-            Assert.False(Ctl(Of Button)(f, "Button10").Enabled)
+            Click(f, f.TabPage3, f.Button0, """" & a & """ """ & b & """", DialogResult.Cancel)
+            Assert.Equal("", f.GameNoLabel.Text)
+            Assert.False(f.Button10.Enabled)
 
             Dim c As String = Path.Combine(TestDir, "Order9_1.csv")
             File.Copy(a, c)
             ' 打順ファイルを選択してください。 → キャンセル
-            Click(f, "TabPage2", "Button1", c, DialogResult.Cancel)
-            Assert.Equal("", Ctl(Of Label)(f, "Label6").Text)
-            Assert.False(Ctl(Of Button)(f, "Button6").Enabled)
+            Click(f, f.TabPage2, f.Button1, c, DialogResult.Cancel)
+            Assert.Equal("", f.Label6.Text)
+            Assert.False(f.Button6.Enabled)
         End Using
     End Sub
 
     <Fact>
     Public Sub OrderFileChecks_RefuseOtherFilesAndOtherTournaments()
         Using f = OpenForm()
-            Click(f, "TabPage2", "Button1", OrderFile(7, Teams()(0)(0), cup:="別の大会"))
+            Click(f, f.TabPage2, f.Button1, OrderFile(7, Teams()(0)(0), cup:="別の大会"))
             Dialogs(DialogResult.OK)
-            Assert.Equal(0, Run(f, "PutOrder", 0, 16))       ' 大会名が違います。
+            Assert.Equal(0, DatabaseTests.Invoke(f, "PutOrder", 0, 16))       ' 大会名が違います。
             File.WriteAllText(Path.Combine(WorkFolder, "OrderA.csv"), "a,b,TeamList,0" & vbLf)
             Dialogs(DialogResult.OK)
-            Assert.Equal(0, Run(f, "PutOrder", 0, 16))       ' 読込みできません。
+            Assert.Equal(0, DatabaseTests.Invoke(f, "PutOrder", 0, 16))       ' 読込みできません。
         End Using
     End Sub
 
     <Fact>
     Public Sub OrderFileOfAnUnknownTeam_LeavesPrintingOff()
         Using f = OpenForm()
-            Click(f, "TabPage2", "Button1", OrderFile(7, "998"))
-            Assert.Equal("", Ctl(Of Label)(f, "Label6").Text)
-            Assert.False(Ctl(Of Button)(f, "Button6").Enabled)
-            Assert.False(Ctl(Of Button)(f, "Button11").Enabled)
+            Click(f, f.TabPage2, f.Button1, OrderFile(7, "998"))
+            Assert.Equal("", f.Label6.Text)
+            Assert.False(f.Button6.Enabled)
+            Assert.False(f.Button11.Enabled)
         End Using
     End Sub
 
@@ -383,10 +361,10 @@ Public Class JobsTests
     <InlineData("R1C257", False, False)>
     <InlineData("B2.5", False, False)>
     Public Sub CellAddressChecks(cell As String, a1 As Boolean, r1c1 As Boolean)
-        Using f As New SmartOrderPC.OrderMain()
-            Assert.Equal(a1, Run(f, "CellCheckA1", cell))
-            Assert.Equal(r1c1, Run(f, "CellCheckR1C1", cell))
-            If r1c1 Then Assert.Equal("AB5", Run(f, "ConvertR1C1ToA1", cell))
+        Using f As New OrderMain()
+            Assert.Equal(a1, DatabaseTests.Invoke(f, "CellCheckA1", cell))
+            Assert.Equal(r1c1, DatabaseTests.Invoke(f, "CellCheckR1C1", cell))
+            If r1c1 Then Assert.Equal("AB5", DatabaseTests.Invoke(f, "ConvertR1C1ToA1", cell))
         End Using
     End Sub
 End Class
