@@ -308,6 +308,51 @@ Public Class JobsTests
         End Using
     End Sub
 
+    '--- Windmill転送 tab -------------------------------------------------------------------------------------------
+    ''' <summary>A batting (打撃守備) row: batting order, 区分, team, game, name, team name, -, -, position, number,
+    ''' the 19 counts from 補殺 to 二塁打, date, kana, tournament.</summary>
+    Private Shared Function Batting(order As Integer, team As String, player() As String, hits As Integer, day As String) As String
+        Return String.Join(",", {order.ToString(), "1", team, "1", player(1), "", "", "", "8", player(0), "0,2,4,3," & hits & ",1,1,0,0,1,0,0,0,0,1,0,1,0,0", day, "", Title()})
+    End Function
+
+    <Fact>
+    Public Sub Button9_ReadsAGamesFiles_AndButton14_WritesThemIntoTheWindmillFile()
+        Using f = OpenForm()
+            Dim game As String = Path.Combine(TestDir, "game")
+            Directory.CreateDirectory(game)
+            f.ListBox1.SelectedIndex = 0
+            Click(f, f.TabPage1, f.CreateButton, Path.Combine(game, "OrderList1.csv"), DialogResult.OK)
+            File.Copy(DatabaseTests.MakeWindmill("Transfer.mdb"), Path.Combine(game, "WindmillData.mdb"))
+            Dim day As String = New Date(2024, 5, 3).ToShortDateString()
+            Dim tm = Teams()
+            Dim p0 = Players(tm(0)(0))(0)
+            Dim p1 = Players(tm(1)(0))(0)
+            Dim battingHead As String = "打順,区分,チーム番号,試合番号,選手名,チーム名,備考１,備考２,守備,背番号,補殺,刺殺,打席数,打数,安打,得点,打点,犠牲打バント,犠牲打フライ,四球,死球,三振,本塁打,失策,残塁,打撃妨,盗塁,三塁打,二塁打,試合日,仮名,大会名"
+            Dim pitchingHead As String = "背番号,選手名,補殺,刺殺,打席数,打数,安打,得点,打点,犠牲打バント,犠牲打フライ,四球,死球,三振,本塁打,失策,残塁,打撃妨,盗塁,三塁打,二塁打,区分,チーム番号,試合番号,試合日,チーム名,大会名"
+            File.WriteAllLines(Path.Combine(game, "試合情報1.csv"), {"試合番号,試合日,球場名,風力,先攻チーム番号,後攻チーム番号,先合計,先攻勝ち,後攻勝ち,先安打,後安打,後合計",
+                                                                 "1,#" & day & "#,'第２球場','第１試合'," & tm(0)(0) & "," & tm(1)(0) & ",3,1,0,5,4,2"})
+            File.WriteAllLines(Path.Combine(game, "先打撃守備1.csv"), {battingHead, Batting(1, tm(0)(0), p0, 2, day)})
+            File.WriteAllLines(Path.Combine(game, "後打撃守備1.csv"), {battingHead, Batting(1, tm(1)(0), p1, 1, day)})
+            File.WriteAllLines(Path.Combine(game, "先投手1.csv"), {pitchingHead, "10,投手,0,0,25,22,4,2,2,0,0,3,0,5,0,0,0,0,0,0,0,2," & tm(0)(0) & ",1," & day & ",," & Title()})
+            File.WriteAllLines(Path.Combine(game, "後投手1.csv"), {pitchingHead, "10,投手,0,0,27,24,5,3,3,0,0,2,0,4,0,0,0,0,0,0,0,2," & tm(1)(0) & ",1," & day & ",," & Title()})
+            File.WriteAllLines(Path.Combine(game, "速報1.csv"), {"試合番号,戦評タイトル,戦評内容", "1,'先制逃げ切り','初回の先制点を守る'"})
+            Dim zip As String = Path.Combine(TestDir, "game1.zip")
+            ZipFile.CreateFromDirectory(game, zip)
+
+            Click(f, f.TabPage4, f.Button9, zip)
+            Assert.Equal({Title(), "1", zip}, {f.Label13.Text, f.Label15.Text, f.Label17.Text})
+            Assert.True(f.Button14.Enabled)
+
+            Dim saved As String = Path.Combine(TestDir, "Windmill1.mdb")
+            Click(f, f.TabPage4, f.Button14, saved)
+            Assert.Equal("2,2,第２球場", Sql(saved, "SELECT 後合計, 後合計表示, 球場名 FROM 試合情報 WHERE 試合番号=1")(0))
+            Assert.Equal({p0(1) & ",2,1", p1(1) & ",1,1", ",4,2", ",5,2"},
+                         Sql(saved, "SELECT 選手名, 安打, 区分 FROM 選手成績 WHERE 試合番号=1 ORDER BY 区分, チーム番号"))
+            Assert.Equal(p0(1) & "," & p1(1), Sql(saved, "SELECT 先氏名１, 後氏名１ FROM Ｔ打順表 WHERE 試合番号=1")(0))
+            Assert.Equal("先制逃げ切り", Sql(saved, "SELECT 戦評タイトル FROM 速報 WHERE 試合番号=1")(0))
+        End Using
+    End Sub
+
     '--- rules ----------------------------------------------------------------------------------------------------
     <Fact>
     Public Sub OrderFiles_TwoMustBeOfOneGame_AndOneMustBeNamedAsAnOrderFile()
@@ -348,6 +393,23 @@ Public Class JobsTests
             Assert.Equal("", f.Label6.Text)
             Assert.False(f.Button6.Enabled)
             Assert.False(f.Button11.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub JDLOrder_UsesTheJDLCard_WithEveryStaffRoleUpToTheScorer()
+        Using f = OpenForm()
+            Dim tm = Teams()(0)
+            Click(f, f.TabPage2, f.Button1, OrderFile(7, tm(0), jdl:="1"))
+            Dim pdf As String = Path.Combine(TestDir, "LineUpCard.pdf")
+            Click(f, f.TabPage2, f.Button6, DialogResult.Cancel, pdf)
+            Dim text As String = BookText(Path.ChangeExtension(pdf, ".xls"))
+            Assert.StartsWith("[JDL]", text)
+            Assert.DoesNotContain("[STD]", text)
+            Assert.Contains("代表者|", text)
+            Assert.Contains("代表" & tm(0), text)
+            Assert.Contains("スコアラー|", text)
+            Assert.Contains("スコアラー" & tm(0), text)
         End Using
     End Sub
 
