@@ -46,7 +46,7 @@ Public Class JobsTests
     Private Shared Answerer As Windows.Forms.Timer
 
     ''' <summary>Answers the next modal dialogs in order: a DialogResult closes a message box or dialog with it;
-    ''' a path (or several, each in quotes) is typed into a file dialog, which is then accepted.
+    ''' a path (or several, each in quotes) is typed into a file dialog, which is then accepted; an action works the dialog.
     ''' A dialog beyond them is cancelled and its text kept in Unexpected.</summary>
     Private Shared Sub Dialogs(ParamArray answers() As Object)
         JobsTests.Answers.Clear()
@@ -61,11 +61,14 @@ Public Class JobsTests
                                       For Each fm As Form In Application.OpenForms.Cast(Of Form)().ToArray()
                                           If Not fm.Modal OrElse Not fm.Visible OrElse done.Contains(fm) Then Continue For
                                           Dim a As Object = If(0 < JobsTests.Answers.Count, JobsTests.Answers.Peek(), Nothing)
-                                          If TypeOf a Is String Then
+                                          If TypeOf a Is Action(Of Form) Then
+                                              CType(a, Action(Of Form))(fm)
+                                          ElseIf TypeOf a Is String Then
                                               Dim box = AllControls(fm).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
                                               If box Is Nothing OrElse fm.AcceptButton Is Nothing Then Continue For
                                               box.Text = CStr(a)
-                                              CType(fm.AcceptButton, Button).PerformClick()
+                                              ' clicked after this tick, so that a dialog it opens (overwrite?) is answered too
+                                              fm.BeginInvoke(New Action(AddressOf CType(fm.AcceptButton, Button).PerformClick))
                                           ElseIf a Is Nothing Then
                                               Unexpected.Add(fm.Text & ": " & CStr(fm.GetType().GetField("msgbox_text", Flags)?.GetValue(fm)))
                                               fm.DialogResult = DialogResult.Cancel
@@ -350,6 +353,52 @@ Public Class JobsTests
                          Sql(saved, "SELECT 選手名, 安打, 区分 FROM 選手成績 WHERE 試合番号=1 ORDER BY 区分, チーム番号"))
             Assert.Equal(p0(1) & "," & p1(1), Sql(saved, "SELECT 先氏名１, 後氏名１ FROM Ｔ打順表 WHERE 試合番号=1")(0))
             Assert.Equal("先制逃げ切り", Sql(saved, "SELECT 戦評タイトル FROM 速報 WHERE 試合番号=1")(0))
+        End Using
+    End Sub
+
+    '--- 名簿 tab -----------------------------------------------------------------------------------------------------
+    ''' <summary>An entry form (参加申込書): C2 team number, C3 team name, C4.. the staff.</summary>
+    Private Shared Function EntryForm(team() As String) As String
+        Dim fName As String = Path.Combine(TestDir, "form" & team(0) & ".xls")
+        Dim crt As New Creator()
+        crt.CreateBook(fName, 1, xlsVersion.ver2003)
+        crt.Cell("A1").Str = "参加申込書"
+        For i As Integer = 0 To team.GetUpperBound(0)
+            crt.Cell("C2", 0, i).Str = team(i)
+        Next
+        crt.CloseBook(True)
+        Return fName
+    End Function
+
+    <Fact>
+    Public Sub OKButton_MakesARosterOfTwoEntryForms_AndAddsThemAsASheetOfIt()
+        Using f = OpenForm()
+            Dim forms As String = """" & EntryForm({"1", "青空クラブ", "青空　監督", "青空　コーチ"}) & """ """ &
+                                  EntryForm({"2", "若葉ソフト", "若葉　監督", "", "", "", "", "", "", "", "", "若葉　記録"}) & """"
+            Dim boxes() As TextBox = {f.CellText0, f.CellText1, f.CellText2, f.CellText3, f.CellText4, f.CellText5, f.CellText6,
+                                      f.CellText7, f.CellText8, f.CellText9, f.CellText10, f.CellText11, f.CellText12}
+            f.CellText0.Text = "1"
+            For i As Integer = 1 To 12
+                boxes(i).Text = "R" & (i + 1).ToString() & "C3"
+            Next
+            Dim roster As String = Path.Combine(TestDir, "Roster.xls")
+            ' 出力するデータが２チームあります。, save as, ファイルを保存しました。
+            Click(f, f.TabPage6, f.OK_Button, forms, DialogResult.OK, roster, DialogResult.OK)
+            f.RadioAdd.Checked = True
+            Dim addSheet As Action(Of Form) = Sub(d)
+                                                  CType(d, SheetSelect).TextBox1.Text = "二日目"
+                                                  CType(d, SheetSelect).Button1.PerformClick()
+                                                  CType(d, SheetSelect).OK_Button.PerformClick()
+                                              End Sub
+            ' the roster to add to, the sheet, save onto itself (overwrite: OK), ファイルを保存しました。
+            Click(f, f.TabPage6, f.OK_Button, forms, DialogResult.OK, roster, addSheet, roster, DialogResult.OK, DialogResult.OK)
+
+            Dim text As String = BookText(roster)
+            Dim rows As String = "チーム番号|チーム名|監督名|コーチ名31|コーチ名32|代表者|トレーナー|トレーナー|ドクター|通訳|通訳|スコアラー|" &
+                                 "1|青空クラブ|青空　監督|青空　コーチ|||||||||" & "2|若葉ソフト|若葉　監督|||||||||若葉　記録|"
+            Assert.Equal("[Sheet1]" & rows & "[二日目]" & rows, text)
+            ' the settings keep the A1 addresses, the roster and the forms' folder
+            Assert.Contains("|C13|" & roster & "|" & TestDir & "|", BookText(Path.Combine(BinDir, "DB", "StaffSetting.xls")))
         End Using
     End Sub
 
