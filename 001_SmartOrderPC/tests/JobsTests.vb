@@ -58,6 +58,7 @@ Public Class JobsTests
         Dim done As New HashSet(Of Form)
         Answerer = New Windows.Forms.Timer With {.Interval = 50}
         AddHandler Answerer.Tick, Sub()
+                                      done.RemoveWhere(Function(x) Not x.Visible)
                                       For Each fm As Form In Application.OpenForms.Cast(Of Form)().ToArray()
                                           If Not fm.Modal OrElse Not fm.Visible OrElse done.Contains(fm) Then Continue For
                                           Dim a As Object = If(0 < JobsTests.Answers.Count, JobsTests.Answers.Peek(), Nothing)
