@@ -8,6 +8,19 @@ Imports System.Reflection
 ''' The forms are reached as the program reaches them (its default instances).
 ''' </summary>
 Public Class ModesTests
+    Implements IDisposable
+
+    ' The program's forms as these tests leave them are thrown away, so the next test starts anew.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        ModeDialogs.Answer(True)
+        With SlingShot.My.MyProject.Forms
+            If .SlingShotMain.Visible Then .SlingShotMain.Close()
+            .SlingShotMain.Dispose()
+            .SubForm.Dispose()
+            .GameInfo.Dispose()
+        End With
+        ModeDialogs.Answer(False)
+    End Sub
 
     Friend Shared Function Invoke(target As Object, name As String, ParamArray args() As Object) As Object
         Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, args)
@@ -27,6 +40,110 @@ Public Class ModesTests
         Assert.True(SlingShot.My.MyProject.Forms.SlingShotMain.Get_DataSet(connection, sql, "T", ds), sql)
         Return ds.Tables("T")
     End Function
+
+    ' A game of the sample (game 1): a home run, the next batter, a single, the next batter.
+    Private Shared Function ScoredGame() As SlingShot.SlingShotMain
+        Dim f As SlingShot.SlingShotMain = GameStart.NewGame()
+        For Each k As Keys In {Keys.F5, Keys.N, Keys.F2, Keys.N}
+            GameStart.Press(k)
+        Next
+        Return f
+    End Function
+
+    ' 試合終了 with the game's data saved as a ZIP (no game info, no Windmill copy, no restart).
+    Private Shared Function FinishedGame() As String
+        Dim zip As String = Path.Combine(Path.GetTempPath(), "ModesGame1.zip")
+        File.Delete(zip)
+        Dim f As SlingShot.SlingShotMain = ScoredGame()
+        For Each a As DialogResult In {DialogResult.OK, DialogResult.No, DialogResult.No, DialogResult.Yes, DialogResult.OK, DialogResult.No}
+            GameStart.Answers.Enqueue(a)
+        Next
+        ModeDialogs.Files.Enqueue(zip)
+        ModeDialogs.Answer(True, False)
+        f.GameEnd.PerformClick()
+        GameStart.EndGame()
+        ModeDialogs.Answer(False)
+        GameStart.Answers.Clear()
+        Assert.True(File.Exists(zip), String.Join(" / ", GameStart.Boxes))
+        Return zip
+    End Function
+
+    ' The program started anew, StartUp answered with start.
+    Private Shared Function Restart(start As DialogResult, ParamArray files() As String) As SlingShot.SlingShotMain
+        ModeDialogs.Start = start
+        For Each f As String In files
+            ModeDialogs.Files.Enqueue(f)
+        Next
+        ModeDialogs.Answer(True)
+        Dim main As SlingShot.SlingShotMain = SlingShot.My.MyProject.Forms.SlingShotMain
+        main.Show()
+        Return main
+    End Function
+
+    ' サスペンド saves the paused game as a ZIP and closes; StartUp's サスペンド再開 reads it back,
+    ' replays its click log and play goes on from the same score and runners.
+    <Fact>
+    Public Sub SuspendAndResume()
+        Dim zip As String = Path.Combine(Path.GetTempPath(), "ModesSuspend.zip")
+        File.Delete(zip)
+        Dim f As SlingShot.SlingShotMain = ScoredGame()
+        f.GameStop.PerformClick()
+        f.MnuRecord.ShowDropDown()
+        f.MnuRecord.HideDropDown()
+        ModeDialogs.Files.Enqueue(zip)
+        ModeDialogs.Answer(True, False)
+        f.MnuSuspend.PerformClick()
+        Assert.False(f.Visible)
+        GameStart.EndGame()
+        Using z As IO.Compression.ZipArchive = IO.Compression.ZipFile.OpenRead(zip)
+            Assert.Equal({"ClickLog.xls", "StartData1.xls", "SuspendData1.xls", "WindmillData.mdb"}, z.Entries.Select(Function(e) e.Name).OrderBy(Function(n) n, StringComparer.Ordinal))
+        End Using
+
+        Dim main As SlingShot.SlingShotMain = Restart(DialogResult.Yes, zip)
+        Assert.Equal("1", main.Label47.Text)
+        Assert.Equal("2", main.Runner01.Text)
+        main.GameStop.PerformClick()
+        GameStart.Press(Keys.F3)
+        Assert.Equal("2", main.Runner03.Text)
+        Assert.Equal("3", main.Runner02.Text)
+    End Sub
+
+    ' リプレー: a finished game's click log is replayed step by step (Ctrl+.) to its end, and back
+    ' one step (Ctrl+,).
+    <Fact>
+    Public Sub ReplayToTheEnd()
+        Dim zip As String = FinishedGame()
+        Dim main As SlingShot.SlingShotMain = Restart(DialogResult.Retry, zip)
+        main.GameStart.PerformClick()
+        GameStart.Press(Keys.Control Or Keys.OemPeriod)
+        Assert.Equal("1", main.Label47.Text)
+        GameStart.Press(Keys.Control Or Keys.Oemcomma)
+        Assert.Equal("0", main.Label47.Text)
+        For i As Integer = 1 To 4
+            GameStart.Press(Keys.Control Or Keys.OemPeriod)
+        Next
+        Assert.Equal("1", main.Label47.Text)
+        Assert.Equal("2", main.Runner01.Text)
+    End Sub
+
+    ' データ転送: a finished game's ZIP goes into a second Windmill file (its 大会名 confirmed).
+    <Fact>
+    Public Sub TransferIntoSecondWindmill()
+        Dim zip As String = FinishedGame()
+        Dim second As String = DatabaseTests.MakeWindmill("ModesSecond.mdb")
+        Dim main As SlingShot.SlingShotMain = SlingShot.My.MyProject.Forms.SlingShotMain
+        Directory.CreateDirectory(GameStart.LogPath)
+        SetField(main, "LogPath", GameStart.LogPath)
+        ModeDialogs.Files.Enqueue(second)
+        ModeDialogs.Files.Enqueue(zip)
+        GameStart.Answers.Enqueue(DialogResult.OK)    ' 大会名
+        GameStart.Answers.Enqueue(DialogResult.No)    ' 次のデータを転送しますか？
+        ModeDialogs.Answer(True)
+        Invoke(main, "XDataTransfer")
+        Dim rows As DataTable = Query("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & second, "SELECT 試合番号 FROM 選手成績 WHERE 試合番号=1")
+        Assert.True(0 < rows.Rows.Count)
+        Assert.Equal("1", Query("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & second, "SELECT 先合計 FROM 試合情報 WHERE 試合番号=1").Rows(0)(0).ToString)
+    End Sub
 
     ' 試合情報入力: the lists come from the Windmill file (OpenDB), OK writes ＭＴ１ (情報ＩＤ 61),
     ' Cancel throws the edits away and reads the saved row back.
@@ -165,3 +282,48 @@ Public Class ModesTests
     End Sub
 
 End Class
+
+''' <summary>
+''' Answers the dialogs of the modes on the form's thread: StartUp with Start, FileModeSelect with
+''' ZIP, a file dialog with the next name of Files, and (when GameStart's answerer is off) a
+''' message box with the next of GameStart.Answers or else its first button.
+''' </summary>
+Friend Module ModeDialogs
+
+    Friend Start As DialogResult = DialogResult.OK
+    Friend ReadOnly Files As New Queue(Of String)
+    Private WithEvents Answerer As New Timer With {.Interval = 30}
+    Private Boxes As Boolean
+    Private Answered As String = ""    ' the name given last, while its dialog is still open
+
+    Friend Sub Answer(enable As Boolean, Optional messageBoxes As Boolean = True)
+        Boxes = messageBoxes
+        Answerer.Enabled = enable
+    End Sub
+
+    Private Sub Answerer_Tick(sender As Object, e As EventArgs) Handles Answerer.Tick
+        Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+            If Not f.Modal OrElse Not f.Visible Then Continue For
+            If TypeOf f Is SlingShot.StartUp Then
+                f.DialogResult = Start
+            ElseIf TypeOf f Is SlingShot.FileModeSelect Then
+                f.DialogResult = DialogResult.Yes
+            ElseIf f.GetType.Name = "DialogForm" AndAlso 0 < Files.Count Then
+                Dim dlg As Object = f.GetType.GetField("owner", Hidden).GetValue(f)
+                Dim name As ComboBox = DirectCast(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(dlg), ComboBox)
+                If name.Text = Answered Then Continue For
+                Answered = Files.Dequeue()
+                name.Text = Answered
+                DirectCast(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(dlg), Button).PerformClick()
+            ElseIf Boxes AndAlso f.GetType.Name = "MessageBoxForm" Then
+                If 0 < GameStart.Answers.Count Then
+                    f.DialogResult = GameStart.Answers.Dequeue()
+                Else
+                    f.Controls.OfType(Of Button).OrderBy(Function(b) b.Left).First().PerformClick()
+                End If
+            End If
+        Next
+    End Sub
+
+End Module
