@@ -275,9 +275,11 @@ Public Class ModesTests
     Public Sub VersionShowsAssemblyInfo()
         Using panel As New SlingShot.UserPanel()
             panel.Show()
-            Assert.Equal("SlingShot", panel.LabelProductName.Text)
-            Assert.Equal("バージョン 1.0.0.0", panel.LabelVersion.Text)
-            Assert.StartsWith("Copyright", panel.LabelCopyright.Text)
+            With SlingShot.My.MyProject.Application.Info
+                Assert.Equal(.ProductName, panel.LabelProductName.Text)
+                Assert.Equal("バージョン " & .Version.ToString, panel.LabelVersion.Text)
+                Assert.Equal(.Copyright, panel.LabelCopyright.Text)
+            End With
         End Using
     End Sub
 
