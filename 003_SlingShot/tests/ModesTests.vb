@@ -18,6 +18,7 @@ Public Class ModesTests
             .SlingShotMain.Dispose()
             .SubForm.Dispose()
             .GameInfo.Dispose()
+            .FTPForm.Dispose()
         End With
         ModeDialogs.Answer(False)
     End Sub
@@ -145,6 +146,28 @@ Public Class ModesTests
         Assert.Equal("1", Query("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & second, "SELECT 先合計 FROM 試合情報 WHERE 試合番号=1").Rows(0)(0).ToString)
     End Sub
 
+    ' 打者・走者設定 (Dialog2) moves the runner from first to second; a double-click on an inning
+    ' label makes it the tie-break inning. Both go to the click log.
+    <Fact>
+    Public Sub BatterRunnerSettingAndTieBreakInning()
+        Dim f As SlingShot.SlingShotMain = ScoredGame()
+        Assert.Equal("2", f.Runner01.Text)
+        ModeDialogs.Runners = {"3", "", "2", ""}
+        ModeDialogs.Answer(True, False)
+        f.MenuBatterRunner.ShowDropDown()
+        f.MenuBatterRunner.HideDropDown()
+        f.MnuBRSetting.PerformClick()
+        Assert.Equal("", f.Runner01.Text)
+        Assert.Equal("2", f.Runner02.Text)
+        Assert.Equal("打・走者変更", GameStart.BookRows(3, 0).Last())
+
+        Raise({f.Label15, f.Label16, f.Label17, f.Label18, f.Label19, f.Label20, f.Label21}.First(Function(l) "6" = l.Text), "OnDoubleClick")
+        Assert.Equal("6", f.BreakIn.Text)
+        Assert.Equal(6, f.Tie_Break(1))
+        Assert.Equal("タイブレークインニング(6回)", GameStart.BookRows(3, 0).Last())
+        GameStart.EndGame()
+    End Sub
+
     ' 試合情報入力: the lists come from the Windmill file (OpenDB), OK writes ＭＴ１ (情報ＩＤ 61),
     ' Cancel throws the edits away and reads the saved row back.
     <Fact>
@@ -212,30 +235,43 @@ Public Class ModesTests
                                                            If(main.MnuPaperA4V.Checked And Not main.MnuPaperA4H.Checked, "A4V", "A4H")}))
     End Sub
 
-    ' FTP設定: the chosen report goes to the FTP server named in the settings. The server is the
-    ' local vsftpd that .ci/run starts (.ci/ftp.conf); SLINGSHOT_FTP gives its address.
+    ' 記録速報 and Play By Play 作成 write Excel and PDF into the chosen folders; with FTP設定 shown
+    ' the report's PDF is the one to send, and 転送 puts it on the FTP server of the settings (the
+    ' local vsftpd that .ci/run starts with .ci/ftp.conf; SLINGSHOT_FTP gives its host:port).
     <Fact>
-    Public Sub FtpUploadsChosenReport()
+    Public Sub ReportsToFoldersAndFtp()
         Dim server As String = Environment.GetEnvironmentVariable("SLINGSHOT_FTP")
         Assert.False(String.IsNullOrEmpty(server), "SLINGSHOT_FTP (the FTP server's host:port) is not set")
-        Dim report As String = Path.Combine(Path.GetTempPath(), "ModesLive.pdf")
-        File.WriteAllText(report, "%PDF-1.4 " & Guid.NewGuid().ToString)
-        Using f As New SlingShot.FTPForm()
-            f.TextBox1.Text = server
-            f.TextBox2.Text = "anonymous"
-            f.TextBox3.Text = ""
-            f.CheckBox4.Checked = True
-            f.CheckBox1.Checked = True
-            f.CheckBox2.Checked = False
-            f.TextBox4.Text = "live"
-            f.TextBox5.Text = "ModesLive.pdf"
-            f.TextBox9.Text = report
-            Assert.Equal(1, f.Upload_Files())
-        End Using
+        Dim folders() As String = {Path.Combine(Path.GetTempPath(), "ModesLive"), Path.Combine(Path.GetTempPath(), "ModesPbP")}
+        For Each d As String In folders
+            If Directory.Exists(d) Then Directory.Delete(d, True)
+            Directory.CreateDirectory(d)
+        Next
+        Dim f As SlingShot.SlingShotMain = ScoredGame()
+        f.LivePath(0) = folders(0) : f.LivePath(1) = folders(1)
+        f.MnuExcel0.Checked = True : f.MnuPDF0.Checked = True : f.MnuNeedL.Checked = True
+        f.MnuExcel1.Checked = True : f.MnuPDF1.Checked = True : f.MnuNeedP.Checked = True
+        Dim ftp As SlingShot.FTPForm = SlingShot.My.MyProject.Forms.FTPForm
+        ftp.TextBox1.Text = server : ftp.TextBox2.Text = "anonymous" : ftp.TextBox3.Text = ""
+        ftp.CheckBox4.Checked = True : ftp.CheckBox1.Checked = True : ftp.CheckBox2.Checked = False
+        ftp.TextBox4.Text = "live" : ftp.TextBox5.Text = "ModesLive.pdf"
+        f.displayFTP(True)
+
+        f.MnuCreateL.PerformClick()
+        f.MnuCreateP.PerformClick()
+        For Each d As String In folders
+            Assert.Single(Directory.GetFiles(d, "*.xls"))
+            Assert.Single(Directory.GetFiles(d, "*.pdf"))
+        Next
+        Dim report As String = Directory.GetFiles(folders(0), "*.pdf")(0)
+        Assert.Equal(report, ftp.TextBox9.Text)
+        Assert.Equal(1, ftp.Upload_Files())
         Using wc As New WebClient()
             wc.Credentials = New NetworkCredential("anonymous", "")
             Assert.Equal(File.ReadAllBytes(report), wc.DownloadData("ftp://" & server & "/live/ModesLive.pdf"))
         End Using
+        ftp.Hide()
+        GameStart.EndGame()
     End Sub
 
     ' Main window: JD.LEAGUE, click mode and mouse-button radios, bench-side swap, 守備・操作表示.
@@ -286,7 +322,7 @@ Public Class ModesTests
 End Class
 
 ''' <summary>
-''' Answers the dialogs of the modes on the form's thread: StartUp with Start, FileModeSelect with
+''' Answers the dialogs of the modes on the form's thread: StartUp with Start, Dialog2 with Runners, FileModeSelect with
 ''' ZIP, a file dialog with the next name of Files, and (when GameStart's answerer is off) a
 ''' message box with the next of GameStart.Answers or else its first button.
 ''' </summary>
@@ -294,6 +330,7 @@ Friend Module ModeDialogs
 
     Friend Start As DialogResult = DialogResult.OK
     Friend ReadOnly Files As New Queue(Of String)
+    Friend Runners() As String    ' Dialog2: batter and runners on first, second, third
     Private WithEvents Answerer As New Timer With {.Interval = 30}
     Private Boxes As Boolean
     Private Answered As String = ""    ' the name given last, while its dialog is still open
@@ -309,6 +346,10 @@ Friend Module ModeDialogs
             If Not f.Modal OrElse Not f.Visible Then Continue For
             If TypeOf f Is SlingShot.StartUp Then
                 f.DialogResult = Start
+            ElseIf TypeOf f Is SlingShot.Dialog2 Then
+                Dim d As SlingShot.Dialog2 = DirectCast(f, SlingShot.Dialog2)
+                d.ComboBox1.Text = Runners(0) : d.ComboBox2.Text = Runners(1) : d.ComboBox3.Text = Runners(2) : d.ComboBox4.Text = Runners(3)
+                d.OK_Button.PerformClick()
             ElseIf TypeOf f Is SlingShot.FileModeSelect Then
                 f.DialogResult = DialogResult.Yes
             ElseIf f.GetType.Name = "DialogForm" AndAlso 0 < Files.Count Then
