@@ -237,7 +237,8 @@ Public Class ModesTests
 
     ' 記録速報 and Play By Play 作成 write Excel and PDF into the chosen folders; with FTP設定 shown
     ' the report's PDF is the one to send, and 転送 puts it on the FTP server of the settings (the
-    ' local vsftpd that .ci/run starts with .ci/ftp.conf; SLINGSHOT_FTP gives its host:port).
+    ' local vsftpd that .ci/run starts with .ci/ftp.conf; SLINGSHOT_FTP gives its host:port), after
+    ' 作成 and at game end.
     <Fact>
     Public Sub ReportsToFoldersAndFtp()
         Dim server As String = Environment.GetEnvironmentVariable("SLINGSHOT_FTP")
@@ -269,8 +270,19 @@ Public Class ModesTests
         Using wc As New WebClient()
             wc.Credentials = New NetworkCredential("anonymous", "")
             Assert.Equal(File.ReadAllBytes(report), wc.DownloadData("ftp://" & server & "/live/ModesLive.pdf"))
+
+            ' At game end the page update waits for 転送 and 閉じる of FTP設定, then the game end goes on.
+            For Each a As DialogResult In {DialogResult.OK, DialogResult.Yes, DialogResult.No, DialogResult.No, DialogResult.No, DialogResult.No}
+                GameStart.Answers.Enqueue(a)
+            Next
+            f.GameEnd.PerformClick()
+            Assert.False(f.Visible)
+            Assert.NotEqual(report, ftp.TextBox9.Text)
+            Assert.Equal(1, ftp.Upload_Files())
+            Assert.Equal(File.ReadAllBytes(ftp.TextBox9.Text), wc.DownloadData("ftp://" & server & "/live/ModesLive.pdf"))
         End Using
-        ftp.Hide()
+        ftp.Button4.PerformClick()
+        Assert.EndsWith("プログラムを再起動しますか？" & vbTab, GameStart.Boxes.Last())
         GameStart.EndGame()
     End Sub
 
