@@ -168,24 +168,17 @@ Public Class ModesTests
         GameStart.EndGame()
     End Sub
 
-    ' 試合情報入力: the lists come from the Windmill file (OpenDB), OK writes ＭＴ１ (情報ＩＤ 61),
-    ' Cancel throws the edits away and reads the saved row back.
+    ' 試合情報入力 for the chosen game: the lists come from the Windmill file, OK writes ＭＴ１
+    ' (情報ＩＤ 61), Cancel throws the edits away and reads the saved row back.
     <Fact>
     Public Sub GameInfoSavesToMT1AndCancelReloads()
-        Dim main As SlingShot.SlingShotMain = SlingShot.My.MyProject.Forms.SlingShotMain
-        Dim logPath As String = Path.Combine(Path.GetTempPath(), "ModesLog")
-        Directory.CreateDirectory(logPath)
-        SetField(main, "LogPath", logPath)
-        SetField(main, "TeamC", New ComboBox() {main.TeamCombo0, main.TeamCombo1})   ' as Load sets it
-        Dim windmill As String = DatabaseTests.MakeWindmill("ModesGameInfo.mdb")
-        Dim args() As Object = {windmill}
-        Assert.True(CBool(Invoke(main, "OpenDB", args)))
+        Dim main As SlingShot.SlingShotMain = GameStart.NewGame(start:=False)
         Dim info As SlingShot.GameInfo = SlingShot.My.MyProject.Forms.GameInfo
         info.Show()
+        Assert.Equal("1", info.TextBox1.Text)
         Assert.True(info.ComboBox3.Items.Count > 1)      ' 球審: 審判記録員 区分 1
         Assert.True(info.ComboBox10.Items.Count > 1)     ' 天候: 区分 3
 
-        info.TextBox1.Text = "1"
         info.TextBox2.Text = "2"
         info.ComboBox3.Text = info.ComboBox3.Items(1).ToString
         info.ComboBox10.Text = info.ComboBox10.Items(1).ToString
@@ -207,6 +200,7 @@ Public Class ModesTests
         Assert.Equal("It's a 戦評", info.TextBox00.Text)
         Assert.Equal(90D, info.NumericUpDown1.Value)
         info.Close()
+        GameStart.EndGame()
     End Sub
 
     ' 出力設定: the dialog shows the menus' settings and OK writes the changed ones back.
