@@ -4,6 +4,9 @@
 ' PrintOut adds one line to PrintLog.txt beside the program (AppDomain base directory):
 '   time <TAB> workbook file <TAB> sheet name, or * for the whole book <TAB> copies <TAB> colour|mono
 ' ExportAsFixedFormat writes the sheet, or the whole book, as a PDF through the workbook library.
+' Cells(row, col).Value reads the book's cells; HPageBreaks holds the manual row breaks (Add, Count,
+' Item(i).Location.Row, ResetAllPageBreaks) and Save writes them into the file. It lays out no
+' pages, so it reports no automatic breaks.
 Imports System.IO
 Imports System.Runtime.InteropServices
 
@@ -22,6 +25,7 @@ Namespace ExcelStandIn
         Public Property DisplayAlerts As Boolean = True
         Public Property Visible As Boolean = False
         Public ReadOnly Property Workbooks As New Workbooks()
+        Public ReadOnly Property ActiveWindow As New Window()
 
         Public Sub Quit()
             Workbooks.Items.Clear()
@@ -33,6 +37,10 @@ Namespace ExcelStandIn
             File.AppendAllText(PrintLog, String.Join(vbTab, Date.Now.ToString("yyyy/MM/dd HH:mm:ss"), fileName, sheetName, n.ToString(), If(blackAndWhite, "mono", "colour")) & vbLf)
         End Sub
 
+    End Class
+
+    Public Class Window
+        Public Property View As Integer = 1
     End Class
 
     Public Class Workbooks
@@ -58,16 +66,30 @@ Namespace ExcelStandIn
         Private ReadOnly Owner As Workbooks
         Public ReadOnly Property FullName As String
         Private ReadOnly SheetList As New List(Of Worksheet)
-        Private ReadOnly ActiveIndex As Integer
+        Private ActiveIndex As Integer
+        Friend ReadOnly Book As NPOI.SS.UserModel.IWorkbook
 
         Friend Sub New(owner As Workbooks, fileName As String)
             Me.Owner = owner
             FullName = fileName
-            Using book As NPOI.SS.UserModel.IWorkbook = NPOI.SS.UserModel.WorkbookFactory.Create(fileName, Nothing, True)
-                For i As Integer = 0 To book.NumberOfSheets - 1
-                    SheetList.Add(New Worksheet(Me, book.GetSheetName(i), i))
-                Next
-                ActiveIndex = book.ActiveSheetIndex
+            Using stream As New FileStream(fileName, FileMode.Open, FileAccess.Read)
+                Book = NPOI.SS.UserModel.WorkbookFactory.Create(stream)
+            End Using
+            For i As Integer = 0 To Book.NumberOfSheets - 1
+                SheetList.Add(New Worksheet(Me, Book.GetSheetName(i), i))
+            Next
+            ActiveIndex = Book.ActiveSheetIndex
+        End Sub
+
+        Friend Sub Activate(index As Integer)
+            ActiveIndex = index
+            Book.SetActiveSheet(index)
+        End Sub
+
+        ''' <summary>Writes the book, with its page breaks, back to its file.</summary>
+        Public Sub Save()
+            Using stream As New FileStream(FullName, FileMode.Create, FileAccess.Write)
+                Book.Write(stream)
             End Using
         End Sub
 
@@ -165,6 +187,115 @@ Namespace ExcelStandIn
             Book.ExportPdf(CStr(Filename), Index)
         End Sub
 
+        Friend ReadOnly Property Sheet As NPOI.SS.UserModel.ISheet
+            Get
+                Return Book.Book.GetSheetAt(Index)
+            End Get
+        End Property
+
+        Public Sub Activate()
+            Book.Activate(Index)
+        End Sub
+
+        ''' <summary>Cells(row, column), both 1-based.</summary>
+        Public ReadOnly Property Cells(RowIndex As Integer, ColumnIndex As Integer) As Range
+            Get
+                Return New Range(Me, RowIndex, ColumnIndex)
+            End Get
+        End Property
+
+        Public ReadOnly Property Rows(RowIndex As Integer) As Range
+            Get
+                Return New Range(Me, RowIndex, 1)
+            End Get
+        End Property
+
+        Public ReadOnly Property HPageBreaks As HPageBreaks
+            Get
+                Return New HPageBreaks(Me)
+            End Get
+        End Property
+
+        ''' <summary>HPageBreaks(i): the i-th break (1-based), as Excel's collection default.</summary>
+        Public ReadOnly Property HPageBreaks(Index As Integer) As HPageBreak
+            Get
+                Return New HPageBreaks(Me).Item(Index)
+            End Get
+        End Property
+
+        Public Sub ResetAllPageBreaks()
+            For Each row As Integer In Sheet.RowBreaks
+                Sheet.RemoveRowBreak(row)
+            Next
+        End Sub
+
+    End Class
+
+    Public Class Range
+        Private ReadOnly Owner As Worksheet
+        Public ReadOnly Property Row As Integer
+        Public ReadOnly Property Column As Integer
+
+        Friend Sub New(owner As Worksheet, row As Integer, column As Integer)
+            Me.Owner = owner
+            Me.Row = row
+            Me.Column = column
+        End Sub
+
+        ''' <summary>The cell's number or text; Nothing when it is empty.</summary>
+        Public ReadOnly Property Value As Object
+            Get
+                Dim cell As NPOI.SS.UserModel.ICell = Owner.Sheet.GetRow(Row - 1)?.GetCell(Column - 1)
+                If cell Is Nothing Then Return Nothing
+                Select Case If(cell.CellType = NPOI.SS.UserModel.CellType.Formula, cell.CachedFormulaResultType, cell.CellType)
+                    Case NPOI.SS.UserModel.CellType.Numeric
+                        Return cell.NumericCellValue
+                    Case NPOI.SS.UserModel.CellType.Boolean
+                        Return cell.BooleanCellValue
+                    Case NPOI.SS.UserModel.CellType.String
+                        Return If("" = cell.StringCellValue, Nothing, cell.StringCellValue)
+                End Select
+                Return Nothing
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>The sheet's manual breaks above rows, in row order.</summary>
+    Public Class HPageBreaks
+        Private ReadOnly Owner As Worksheet
+
+        Friend Sub New(owner As Worksheet)
+            Me.Owner = owner
+        End Sub
+
+        Public ReadOnly Property Count As Integer
+            Get
+                Return Owner.Sheet.RowBreaks.Length
+            End Get
+        End Property
+
+        Public ReadOnly Property Item(Index As Integer) As HPageBreak
+            Get
+                Dim rows() As Integer = Owner.Sheet.RowBreaks
+                Array.Sort(rows)
+                ' NPOI keeps the break after a 0-based row r; the 1-based row below it is r + 2.
+                Return New HPageBreak(New Range(Owner, rows(Index - 1) + 2, 1))
+            End Get
+        End Property
+
+        ''' <summary>Add(Before): a break above the range's row.</summary>
+        Public Function Add(Before As Range) As HPageBreak
+            Owner.Sheet.SetRowBreak(Before.Row - 2)
+            Return New HPageBreak(Before)
+        End Function
+    End Class
+
+    Public Class HPageBreak
+        Public ReadOnly Property Location As Range
+
+        Friend Sub New(location As Range)
+            Me.Location = location
+        End Sub
     End Class
 
     Public Class PageSetup

@@ -473,7 +473,8 @@ Partial Public Class SlingShotMain
         Dim BukVal As Object
 
         xlBuffObject = objSheet.GetType.InvokeMember("HPageBreaks", BindingFlags.GetProperty, Nothing, objSheet, Nothing)
-        BukVal = objSheet.GetType.InvokeMember("Count", BindingFlags.GetProperty, Nothing, xlBuffObject, Nothing)
+        ' The collection's own type is asked for Count (a COM object's type answers any member by name).
+        BukVal = xlBuffObject.GetType.InvokeMember("Count", BindingFlags.GetProperty, Nothing, xlBuffObject, Nothing)
         If CInt(BukVal) < bkNum Then Return -1
 
         Dim BuffObject = New Object() {bkNum} ' ブレイクナンバー

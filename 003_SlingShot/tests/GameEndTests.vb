@@ -10,22 +10,6 @@ Public Class GameEndTests
 
     Private Shared ReadOnly Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
 
-    ''' <summary>A Windmill file from the schema and sample in stubs/.</summary>
-    Friend Shared Function MakeWindmill(name As String) As String
-        Dim stubs As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "stubs"))
-        Dim mdb As String = Path.Combine(Path.GetTempPath(), name & "_" & Process.GetCurrentProcess().Id & ".mdb")
-        If File.Exists(mdb) Then File.Delete(mdb)
-        For Each sql As String In {"windmill-schema.sql", "windmill-sample.sql"}
-            Dim psi As New ProcessStartInfo("sqlite3", """" & mdb & """") With {.UseShellExecute = False, .RedirectStandardInput = True}
-            Using p As Process = Process.Start(psi)
-                p.StandardInput.Write(File.ReadAllText(Path.Combine(stubs, sql)))
-                p.StandardInput.Close()
-                p.WaitForExit()
-            End Using
-        Next
-        Return mdb
-    End Function
-
     ''' <summary>
     ''' Answers the program's dialogs while it runs: each rule is a piece of the message (or the
     ''' dialog's type name) and the answer; StartUp, GameInfo and file dialogs get theirs too.
@@ -33,7 +17,7 @@ Public Class GameEndTests
     Friend Class DialogAnswers
         Public ReadOnly Seen As New List(Of String)
         Public Answers As New Dictionary(Of String, DialogResult)
-        Public SaveName As String = ""
+        Public SaveNames As New Queue(Of String)
         Private WithEvents Tick As New Timer With {.Interval = 50}
         Public Sub New()
             Tick.Start()
@@ -43,32 +27,23 @@ Public Class GameEndTests
         End Sub
         Private Sub Tick_Tick(sender As Object, e As EventArgs) Handles Tick.Tick
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                File.AppendAllText("/tmp/ge/dlg.log", f.GetType().FullName & " " & f.Modal & " " & f.Visible & vbLf)
-                If Not f.Modal OrElse Not f.Visible Then Continue For
+                If Not f.Modal OrElse Not f.Visible OrElse f.DialogResult <> DialogResult.None Then Continue For
                 Dim text As String = f.GetType().Name
                 Dim msg As FieldInfo = f.GetType().GetField("msgbox_text", Flags)
                 If msg IsNot Nothing Then text = CStr(msg.GetValue(f))
+                If 0 = Seen.Count OrElse Seen.Last() <> text Then File.AppendAllText("/tmp/ge/dlg.log", text & vbLf)
                 Seen.Add(text)
-                File.AppendAllText("/tmp/ge/dlg.log", "[" & text & "]" & vbLf)
-                Select Case f.GetType().Name
-                    Case "StartUp"
-                        f.DialogResult = DialogResult.OK
-                        Continue For
-                    Case "GameInfo"
-                        DirectCast(f.GetType().GetField("_OK_Button", Flags).GetValue(f), Button).PerformClick()
-                        Continue For
-                End Select
-                If f.GetType().Name.Contains("FileDialog") OrElse f.GetType().FullName.Contains("FileDialog") Then
-                    Dim combo As Control = FindControl(f, GetType(ComboBox))
-                    combo.Text = SaveName
-                    For Each b As Button In AllControls(f).OfType(Of Button)()
-                        If b.Text = "Save" OrElse b.Text = "Open" Then b.PerformClick() : Exit For
+                If "GameInfo" = text Then
+                    DirectCast(f, SlingShot.GameInfo).OK_Button.PerformClick()
+                ElseIf "DialogForm" = text Then
+                    Dim boxes = AllControls(f).OfType(Of ComboBox)().Where(Function(c) c.Parent Is f AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
+                    boxes.First().Text = SaveNames.Dequeue()
+                    AllControls(f).OfType(Of Button)().First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
+                Else
+                    For Each kv In Answers
+                        If text.Contains(kv.Key) Then f.DialogResult = kv.Value : Exit For
                     Next
-                    Continue For
                 End If
-                For Each kv In Answers
-                    If text.Contains(kv.Key) Then f.DialogResult = kv.Value : File.AppendAllText("/tmp/ge/dlg.log", "set " & f.DialogResult.ToString & vbLf) : Exit For
-                Next
             Next
         End Sub
         Private Shared Function AllControls(c As Control) As IEnumerable(Of Control)
@@ -148,38 +123,59 @@ Public Class GameEndTests
 
     <Fact>
     Public Sub GameEndWritesReportsAndWindmillRows()
-        Dim mdb As String = MakeWindmill("gameend")
+        Dim mdb As String = DatabaseTests.MakeWindmill("SlingShotGameEnd.mdb")
         Microsoft.Win32.Registry.SetValue("HKEY_CURRENT_USER\Software\VB and VBA Program Settings\SlingShot\WindmillDB", "open", mdb)
+        Dim report As String = Path.Combine(Path.GetTempPath(), "試合速報1.xls")
+        Dim zip As String = Path.Combine(Path.GetTempPath(), "試合データ1.zip")
+        For Each f As String In {report, Path.ChangeExtension(report, ".pdf"), zip}
+            File.Delete(f)
+        Next
         Dim answers As New DialogAnswers()
-        answers.Answers("試用期間中") = DialogResult.OK
-        answers.Answers("打順表データがあります") = DialogResult.No
-        answers.Answers("試合開始です") = DialogResult.OK
+        For Each kv In {"試用期間中", "StartUp", "試合開始です", "試合終了です"}
+            answers.Answers(kv) = DialogResult.OK
+        Next
+        For Each kv In {"試合情報・記録４号を編集しますか", "試合速報を作成しますか", "試合データを保存しますか", "FileModeSelect"}
+            answers.Answers(kv) = DialogResult.Yes
+        Next
+        For Each kv In {"打順表データがあります", "印刷しますか", "Windmillデータを保存しますか", "再起動しますか"}
+            answers.Answers(kv) = DialogResult.No
+        Next
+        answers.SaveNames.Enqueue(report)
+        answers.SaveNames.Enqueue(zip)
+
         Dim main As SlingShot.SlingShotMain = SlingShot.My.MyProject.Forms.SlingShotMain
         main.Show()
-        Application.DoEvents()
         main.GameNoCombo.SelectedIndex = 0
-        Application.DoEvents()
         SetLineUps(main)
         main.TableLayoutPanel7.Enabled = True
         main.GameStart.Enabled = True
         main.GameStart.PerformClick()
-        Application.DoEvents()
-        ' 1回表: ボール、ストライク、安打、三つのアウト; 1回裏: 三つのアウト
+        ' 1回表: ボール、ストライク、左前安打、中飛三つ; 1回裏: 中飛三つ
         Press(main.BallButtonA)
         Press(main.StrikeButtonA)
         Press(main.Hit1BA)
-        File.AppendAllText("/tmp/ge/dlg.log", "--- outs" & vbLf)
-        For i As Integer = 1 To 3
+        Press(main.Label7)
+        For i As Integer = 1 To 6
+            Press(main.Label8, MouseButtons.Right)
             Press(main.Out0A, y:=1)
+            If main.BNextA.Enabled Then Press(main.BNextA)
+            If 3 = i Then Press(main.INextA)
         Next
-        File.AppendAllText("/tmp/ge/dlg.log", "--- next" & vbLf)
-        Press(main.INextA)
-        For i As Integer = 1 To 3
-            Press(main.Out0A, y:=1)
-        Next
-        File.AppendAllText("/tmp/ge/dlg.log", "--- end" & vbLf)
         main.GameEnd.PerformClick()
-        Console.WriteLine(String.Join(" | ", answers.Seen))
+        answers.Stop()
+        Console.WriteLine(String.Join(" | ", answers.Seen.Distinct()))
+
+        Dim logPath As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SlingShotLog")
+        Console.WriteLine(String.Join(" ", Directory.GetFiles(logPath).Select(Function(f) Path.GetFileName(f))))
+        Dim text As String = PdfText(Path.ChangeExtension(report, ".pdf"))
+        Console.WriteLine(text)
     End Sub
+
+    Friend Shared Function PdfText(pdf As String) As String
+        Dim psi As New ProcessStartInfo("pdftotext", "-layout """ & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using p As Process = Process.Start(psi)
+            Return p.StandardOutput.ReadToEnd()
+        End Using
+    End Function
 
 End Class
