@@ -528,7 +528,7 @@ Partial Public Class SlingShotMain
     End Function
 
 
-    Private Sub TeamCombo0_TextChanged(sender As Object, e As EventArgs) Handles TeamCombo0.TextChanged
+    Private Sub TeamCombo0_TextChanged(sender As Object, e As EventArgs) Handles TeamCombo0.TextChanged, TeamCombo0.SelectedIndexChanged
         Label98.Text = TeamCombo0.Text
         Label118.Text = TeamCombo0.Text
     End Sub

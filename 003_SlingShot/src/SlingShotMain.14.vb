@@ -597,7 +597,7 @@ Partial Public Class SlingShotMain
         Next
     End Sub
 
-    Private Sub TeamCombo1_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TeamCombo1.TextChanged
+    Private Sub TeamCombo1_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TeamCombo1.TextChanged, TeamCombo1.SelectedIndexChanged
         Label114.Text = TeamCombo1.Text
         Label119.Text = TeamCombo1.Text
     End Sub

@@ -487,7 +487,8 @@ Partial Public Class SlingShotMain
         Next
         For ix As Integer = 0 To Tables.GetUpperBound(0)
             Dim strSQL As String = "INSERT INTO " & Tables(ix) & " (" & Fields(ix) & ") VALUES (" & String.Join(",", Enumerable.Repeat("?", Cols(ix).Length)) & ")"
-            For Row As Integer = 1 To RowNo(ix)
+            ' 速報 は試合に 1 行：シートの 1 行目（2 行目からは投手・捕手・長打の一覧で、戦評は持たない）
+            For Row As Integer = 1 To If(5 = ix, Math.Min(1, RowNo(ix)), RowNo(ix))
                 XlsCrt.SheetNo = SheetNo(ix)
                 Dim Values As New List(Of Object)
                 For Each Col As Integer In Cols(ix)

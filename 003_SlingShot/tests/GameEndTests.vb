@@ -31,7 +31,6 @@ Public Class GameEndTests
                 Dim text As String = f.GetType().Name
                 Dim msg As FieldInfo = f.GetType().GetField("msgbox_text", Flags)
                 If msg IsNot Nothing Then text = CStr(msg.GetValue(f))
-                If 0 = Seen.Count OrElse Seen.Last() <> text Then File.AppendAllText("/tmp/ge/dlg.log", text & vbLf)
                 Seen.Add(text)
                 If "GameInfo" = text Then
                     DirectCast(f, SlingShot.GameInfo).OK_Button.PerformClick()
@@ -163,13 +162,50 @@ Public Class GameEndTests
         Next
         main.GameEnd.PerformClick()
         answers.Stop()
-        Console.WriteLine(String.Join(" | ", answers.Seen.Distinct()))
 
+        ' 試合データと、その写しのイニング連続記録・守備位置別記録（チームごと）
         Dim logPath As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SlingShotLog")
-        Console.WriteLine(String.Join(" ", Directory.GetFiles(logPath).Select(Function(f) Path.GetFileName(f))))
+        For Each book As String In {"GameData1.xls", "イニング連続記録1.xls", "守備位置別記録_青空クラブ1.xls", "守備位置別記録_若葉ソフト1.xls"}
+            Assert.True(File.Exists(Path.Combine(logPath, book)), book)
+        Next
+        Dim xls As New JalvoRia.ExcelCreator.Xls.XlsCreator()
+        Assert.True(0 <= xls.ReadBook(Path.Combine(logPath, "守備位置別記録_青空クラブ1.xls")))
+        Assert.Equal(1, xls.SheetCount)
+        Assert.Equal("先守備位置別", xls.SheetName)
+        xls.CloseBook(False)
+        Assert.True(0 <= xls.ReadBook(Path.Combine(logPath, "イニング連続記録1.xls")))
+        Assert.True(0 > xls.SheetNo2("先打撃守備"))
+        Assert.True(0 <= xls.SheetNo2("イニング記録"))
+        xls.CloseBook(False)
+
+        ' 試合速報（xls と PDF）: チーム名、安打 1、投手
+        Assert.True(File.Exists(report))
         Dim text As String = PdfText(Path.ChangeExtension(report, ".pdf"))
-        Console.WriteLine(text)
+        For Each s As String In {"試合速報", "青空クラブ", "若葉ソフト", "山田", "中央公園球場", "第１日目"}
+            Assert.Contains(s, text)
+        Next
+
+        ' ZIP: 試合データ、クリックログ、Windmill の写し
+        Using z As IO.Compression.ZipArchive = IO.Compression.ZipFile.OpenRead(zip)
+            Dim names = z.Entries.Select(Function(en) en.Name).ToList()
+            For Each n As String In {"GameData1.xls", "ClickLog.xls", "WindmillData.mdb", "StartData1.xls"}
+                Assert.Contains(n, names)
+            Next
+        End Using
+
+        ' Windmill: 試合情報、選手成績（打者 4+3 打席、安打 1）、速報 1 行
+        Dim db As String = Path.Combine(logPath, "WindmillData.mdb")
+        Assert.Equal("1|0|0|1|0", Scalar(db, "SELECT 先攻チーム番号||'|'||先合計||'|'||後合計||'|'||先安打||'|'||後安打 FROM 試合情報 WHERE 試合番号=1"))
+        Assert.Equal("7|1", Scalar(db, "SELECT SUM(打席数)||'|'||SUM(安打) FROM 選手成績 WHERE 試合番号=1 AND 区分=1"))
+        Assert.Equal("1", Scalar(db, "SELECT COUNT(*) FROM 速報 WHERE 試合番号=1"))
     End Sub
+
+    Friend Shared Function Scalar(mdb As String, sql As String) As String
+        Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & mdb & ";Version=3")
+            cn.Open()
+            Return Convert.ToString(New Mono.Data.Sqlite.SqliteCommand(sql, cn).ExecuteScalar())
+        End Using
+    End Function
 
     Friend Shared Function PdfText(pdf As String) As String
         Dim psi As New ProcessStartInfo("pdftotext", "-layout """ & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}
