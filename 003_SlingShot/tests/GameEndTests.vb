@@ -1,6 +1,5 @@
 Imports System.Reflection
 Imports System.Diagnostics
-Imports System.Data
 
 ''' <summary>
 ''' Game end: a short game is started and scored through SlingShotMain, then 試合終了 writes the
@@ -8,113 +7,40 @@ Imports System.Data
 ''' </summary>
 Public Class GameEndTests
 
-    Private Shared ReadOnly Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
-
     ''' <summary>
-    ''' Answers the program's dialogs while it runs: each rule is a piece of the message (or the
-    ''' dialog's type name) and the answer; StartUp, GameInfo and file dialogs get theirs too.
+    ''' Answers the dialogs that are no message boxes (GameStart's timer answers those): GameInfo
+    ''' with OK, FileModeSelect with ZIP, a file dialog with the next name of SaveNames.
     ''' </summary>
     Friend Class DialogAnswers
-        Public ReadOnly Seen As New List(Of String)
-        Public Answers As New Dictionary(Of String, DialogResult)
-        Public SaveNames As New Queue(Of String)
-        Private WithEvents Tick As New Timer With {.Interval = 50}
-        Public Sub New()
-            Tick.Start()
-        End Sub
+        Public ReadOnly SaveNames As New Queue(Of String)
+        Private WithEvents Tick As New Timer With {.Interval = 50, .Enabled = True}
         Public Sub [Stop]()
             Tick.Stop()
         End Sub
         Private Sub Tick_Tick(sender As Object, e As EventArgs) Handles Tick.Tick
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
                 If Not f.Modal OrElse Not f.Visible OrElse f.DialogResult <> DialogResult.None Then Continue For
-                Dim text As String = f.GetType().Name
-                Dim msg As FieldInfo = f.GetType().GetField("msgbox_text", Flags)
-                If msg IsNot Nothing Then text = CStr(msg.GetValue(f))
-                Seen.Add(text)
-                If "GameInfo" = text Then
+                If TypeOf f Is SlingShot.GameInfo Then
                     DirectCast(f, SlingShot.GameInfo).OK_Button.PerformClick()
-                ElseIf "DialogForm" = text Then
-                    Dim boxes = AllControls(f).OfType(Of ComboBox)().Where(Function(c) c.Parent Is f AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
-                    boxes.First().Text = SaveNames.Dequeue()
-                    AllControls(f).OfType(Of Button)().First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
-                Else
-                    For Each kv In Answers
-                        If text.Contains(kv.Key) Then f.DialogResult = kv.Value : Exit For
-                    Next
+                ElseIf TypeOf f Is SlingShot.FileModeSelect Then
+                    f.DialogResult = DialogResult.Yes
+                ElseIf "DialogForm" = f.GetType().Name Then
+                    Dim all As IEnumerable(Of Control) = AllControls(f)
+                    all.OfType(Of ComboBox)().First(Function(c) c.Parent Is f AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = SaveNames.Dequeue()
+                    all.OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick()
                 End If
             Next
         End Sub
         Private Shared Function AllControls(c As Control) As IEnumerable(Of Control)
-            Dim list As New List(Of Control)
-            For Each ch As Control In c.Controls
-                list.Add(ch)
-                list.AddRange(AllControls(ch))
-            Next
-            Return list
-        End Function
-        Private Shared Function FindControl(c As Control, t As Type) As Control
-            Return AllControls(c).First(Function(x) t.IsInstanceOfType(x))
+            Return c.Controls.Cast(Of Control)().SelectMany(Function(ch) {ch}.Concat(AllControls(ch)))
         End Function
     End Class
-
-    Friend Shared Function Field(f As Object, name As String) As Object
-        Return f.GetType().GetField(name, Flags).GetValue(f)
-    End Function
-
-    Friend Shared Function Invoke(f As Object, name As String, ParamArray args() As Object) As Object
-        Return f.GetType().GetMethods(Flags).First(Function(m) m.Name = name AndAlso m.GetParameters().Length = args.Length).Invoke(f, args)
-    End Function
-
-    Friend Shared Sub Click(f As Object, name As String)
-        DirectCast(Field(f, "_" & name), Button).PerformClick()
-        Application.DoEvents()
-    End Sub
-
-    ''' <summary>
-    ''' The line-ups of both teams from the Windmill file's 選手 rows: players in PName/Batting,
-    ''' numbers 1-9 in the order combos, positions 1-9.
-    ''' </summary>
-    Friend Shared Sub SetLineUps(main As SlingShot.SlingShotMain)
-        Dim teams() As ComboBox = {main.TeamCombo0, main.TeamCombo1}
-        Dim pname As String()(,) = DirectCast(Field(main, "PName"), String()(,))
-        Dim batting As Integer()(,) = DirectCast(Field(main, "Batting"), Integer()(,))
-        Dim teamNo() As Integer = DirectCast(Field(main, "TeamNo"), Integer())
-        Dim un(,) As ComboBox = DirectCast(Field(main, "UNCombo"), ComboBox(,))
-        Dim pc(,) As ComboBox = DirectCast(Field(main, "PlayerC"), ComboBox(,))
-        Dim pos(,) As ComboBox = DirectCast(Field(main, "PositionT"), ComboBox(,))
-        For t As Integer = 0 To 1
-            Dim ds As New DataSet
-            main.Get_DataSet(main.Tag.ToString(), "SELECT 選手名,通算成績番号,背番号,仮名,FirstName,LastName FROM 選手 WHERE チーム番号=" & teamNo(teams(t).SelectedIndex) & " ORDER BY ＩＤ", "P", ds)
-            Dim rows As DataRowCollection = ds.Tables("P").Rows
-            pname(t) = New String(rows.Count - 1, 4) {}
-            batting(t) = New Integer(rows.Count - 1, 4) {}
-            For r As Integer = 0 To rows.Count - 1
-                For c As Integer = 0 To 3
-                    pname(t)(r, c) = rows(r)(c).ToString()
-                Next
-                pname(t)(r, 4) = rows(r)(4).ToString() & " " & rows(r)(5).ToString()
-            Next
-            For j As Integer = 0 To 9
-                un(t, j).Items.Clear()
-                pc(t, j).Items.Clear()
-                For r As Integer = 0 To rows.Count - 1
-                    un(t, j).Items.Add(pname(t)(r, 2))
-                    pc(t, j).Items.Add(pname(t)(r, 0))
-                Next
-                If j < 9 Then
-                    un(t, j).SelectedIndex = j
-                    pos(t, j).Text = (j + 1).ToString()
-                End If
-            Next
-        Next
-    End Sub
 
     ''' <summary>A mouse click on a control: down, click, mouse click and up, as Windows raises them.</summary>
     Friend Shared Sub Press(c As Control, Optional button As MouseButtons = MouseButtons.Left, Optional y As Integer = -1)
         Dim e As New MouseEventArgs(button, 1, c.Width \ 2, If(0 > y, c.Height \ 2, y), 0)
         For Each name As String In {"OnMouseDown", "OnClick", "OnMouseClick", "OnMouseUp"}
-            Dim m As MethodInfo = GetType(Control).GetMethod(name, Flags)
+            Dim m As MethodInfo = GetType(Control).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic)
             m.Invoke(c, {If("OnClick" = name, EventArgs.Empty, CType(e, EventArgs))})
         Next
         Application.DoEvents()
@@ -122,33 +48,21 @@ Public Class GameEndTests
 
     <Fact>
     Public Sub GameEndWritesReportsAndWindmillRows()
-        Dim mdb As String = DatabaseTests.MakeWindmill("SlingShotGameEnd.mdb")
-        Microsoft.Win32.Registry.SetValue("HKEY_CURRENT_USER\Software\VB and VBA Program Settings\SlingShot\WindmillDB", "open", mdb)
         Dim report As String = Path.Combine(Path.GetTempPath(), "試合速報1.xls")
         Dim zip As String = Path.Combine(Path.GetTempPath(), "試合データ1.zip")
         For Each f As String In {report, Path.ChangeExtension(report, ".pdf"), zip}
             File.Delete(f)
         Next
+        Dim main As SlingShot.SlingShotMain = GameStart.NewGame()
+        ' 試合終了です, 試合情報・記録４号を編集, 試合速報を作成, Windmillデータを保存 (No), 試合データを保存, 再起動 (No)
+        For Each a As DialogResult In {DialogResult.OK, DialogResult.Yes, DialogResult.Yes, DialogResult.No, DialogResult.Yes, DialogResult.No}
+            GameStart.Answers.Enqueue(a)
+        Next
+        ' GameInfo (OK), the file dialogs and FileModeSelect (ZIP)
         Dim answers As New DialogAnswers()
-        For Each kv In {"試用期間中", "StartUp", "試合開始です", "試合終了です"}
-            answers.Answers(kv) = DialogResult.OK
-        Next
-        For Each kv In {"試合情報・記録４号を編集しますか", "試合速報を作成しますか", "試合データを保存しますか", "FileModeSelect"}
-            answers.Answers(kv) = DialogResult.Yes
-        Next
-        For Each kv In {"打順表データがあります", "印刷しますか", "Windmillデータを保存しますか", "再起動しますか"}
-            answers.Answers(kv) = DialogResult.No
-        Next
         answers.SaveNames.Enqueue(report)
         answers.SaveNames.Enqueue(zip)
 
-        Dim main As SlingShot.SlingShotMain = SlingShot.My.MyProject.Forms.SlingShotMain
-        main.Show()
-        main.GameNoCombo.SelectedIndex = 0
-        SetLineUps(main)
-        main.TableLayoutPanel7.Enabled = True
-        main.GameStart.Enabled = True
-        main.GameStart.PerformClick()
         ' 1回表: ボール、ストライク、左前安打、中飛三つ; 1回裏: 中飛三つ
         Press(main.BallButtonA)
         Press(main.StrikeButtonA)
@@ -162,6 +76,7 @@ Public Class GameEndTests
         Next
         main.GameEnd.PerformClick()
         answers.Stop()
+        GameStart.EndGame()
 
         ' 試合データと、その写しのイニング連続記録・守備位置別記録（チームごと）
         Dim logPath As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SlingShotLog")
@@ -181,7 +96,7 @@ Public Class GameEndTests
         ' 試合速報（xls と PDF）: チーム名、安打 1、投手
         Assert.True(File.Exists(report))
         Dim text As String = PdfText(Path.ChangeExtension(report, ".pdf"))
-        For Each s As String In {"試合速報", "青空クラブ", "若葉ソフト", "山田", "中央公園球場", "第１日目"}
+        For Each s As String In {"試合速報", "青空クラブ", "若葉ソフト", "小林", "中央公園球場", "第１日目"}
             Assert.Contains(s, text)
         Next
 
