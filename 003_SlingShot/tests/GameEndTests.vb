@@ -13,6 +13,8 @@ Public Class GameEndTests
     ''' </summary>
     Friend Class DialogAnswers
         Public ReadOnly SaveNames As New Queue(Of String)
+        ' When set, message boxes are closed too and their texts kept.
+        Public Boxes As List(Of String)
         Private WithEvents Tick As New Timer With {.Interval = 50, .Enabled = True}
         Public Sub [Stop]()
             Tick.Stop()
@@ -24,6 +26,9 @@ Public Class GameEndTests
                     DirectCast(f, SlingShot.GameInfo).OK_Button.PerformClick()
                 ElseIf TypeOf f Is SlingShot.FileModeSelect Then
                     f.DialogResult = DialogResult.Yes
+                ElseIf Boxes IsNot Nothing AndAlso "MessageBoxForm" = f.GetType().Name Then
+                    Boxes.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
+                    f.DialogResult = DialogResult.OK
                 ElseIf "DialogForm" = f.GetType().Name Then
                     Dim all As IEnumerable(Of Control) = AllControls(f)
                     all.OfType(Of ComboBox)().First(Function(c) c.Parent Is f AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = SaveNames.Dequeue()
@@ -113,6 +118,41 @@ Public Class GameEndTests
         Assert.Equal("1|0|0|1|0", Scalar(db, "SELECT 先攻チーム番号||'|'||先合計||'|'||後合計||'|'||先安打||'|'||後安打 FROM 試合情報 WHERE 試合番号=1"))
         Assert.Equal("7|1", Scalar(db, "SELECT SUM(打席数)||'|'||SUM(安打) FROM 選手成績 WHERE 試合番号=1 AND 区分=1"))
         Assert.Equal("1", Scalar(db, "SELECT COUNT(*) FROM 速報 WHERE 試合番号=1"))
+    End Sub
+
+    ''' <summary>
+    ''' Saving the Windmill file into a file of the other version: dbClear empties the tables that
+    ''' TableData.xls lists and dbCopy fills them from the game's Windmill file, table by table with
+    ''' the listed fields (FROM t IN 'file'); with dbMode the 出場試合 flags are set by 区分.
+    ''' </summary>
+    <Fact>
+    Public Sub DbCopyFillsTheSavedFileFromTheTableList()
+        Dim source As String = DatabaseTests.MakeWindmill("SlingShotCopySource.mdb")
+        Dim target As String = DatabaseTests.MakeWindmill("SlingShotCopyTarget.mdb")
+        Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & source), cmd As New Mono.Data.Sqlite.SqliteCommand(
+            "INSERT INTO 選手成績 (選手名,打席数,盗塁,区分,試合番号) VALUES ('山田　花子',3,0,1,1),('佐藤　花子',0,0,1,1),('小林　花子',0,1,2,1)", cn)
+            cn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & target), cmd As New Mono.Data.Sqlite.SqliteCommand(
+            "INSERT INTO チーム (チーム番号,チーム名) VALUES (9,'前の大会')", cn)
+            cn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim answers As New DialogAnswers With {.Boxes = New List(Of String)}
+        Using form As New SlingShot.SlingShotMain()
+            Dim t As Type = GetType(SlingShot.SlingShotMain)
+            Dim f As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+            t.GetField("LogPath", f).SetValue(form, Path.GetTempPath())
+            t.GetField("Windmill", f).SetValue(form, source)
+            Assert.True(CBool(t.GetMethod("dbClear", f).Invoke(form, {target, True})))
+            Assert.True(CBool(t.GetMethod("dbCopy", f).Invoke(form, {target, True})), String.Join(vbLf, answers.Boxes))
+        End Using
+        answers.Stop()
+        Assert.Equal("2|24|1|1", Scalar(target, "SELECT (SELECT COUNT(*) FROM チーム)||'|'||(SELECT COUNT(*) FROM 選手)||'|'||(SELECT COUNT(*) FROM 試合情報)||'|'||(SELECT COUNT(*) FROM Ｔ打順表)"))
+        Assert.Equal("青空クラブ", Scalar(target, "SELECT チーム名 FROM チーム WHERE チーム番号=1"))
+        ' 出場試合: 打者 (区分 1) は打席があれば、投手 (区分 2) は盗塁・補殺・刺殺があれば
+        Assert.Equal("山田　花子,小林　花子", Scalar(target, "SELECT GROUP_CONCAT(選手名) FROM (SELECT 選手名 FROM 選手成績 WHERE 出場試合=1 ORDER BY 区分)"))
     End Sub
 
     Friend Shared Function Scalar(mdb As String, sql As String) As String
