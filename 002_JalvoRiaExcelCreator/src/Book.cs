@@ -356,6 +356,15 @@ namespace JalvoRia.ExcelCreator
 				if (r.FirstRow >= row && r.LastRow <= last)
 					sheet.RemoveMergedRegion(i);
 			}
+			// 下の行の結合は ShiftRows (xls) で失われるので、外して移した位置に付け直す
+			var moved = new List<CellRangeAddress>();
+			for (int i = sheet.NumMergedRegions - 1; i >= 0; i--) {
+				CellRangeAddress r = sheet.GetMergedRegion(i);
+				if (r.FirstRow > last) {
+					moved.Add(r);
+					sheet.RemoveMergedRegion(i);
+				}
+			}
 			for (int y = row; y <= last; y++) {
 				IRow r = sheet.GetRow(y);
 				if (r != null)
@@ -363,6 +372,8 @@ namespace JalvoRia.ExcelCreator
 			}
 			if (last < sheet.LastRowNum)
 				sheet.ShiftRows(last + 1, sheet.LastRowNum, -count, true, false);
+			foreach (CellRangeAddress r in moved)
+				sheet.AddMergedRegion(new CellRangeAddress(r.FirstRow - count, r.LastRow - count, r.FirstColumn, r.LastColumn));
 		}
 
 		/// <summary>column から count 列を削除する (右の列は左へずれる、列幅と結合も)</summary>

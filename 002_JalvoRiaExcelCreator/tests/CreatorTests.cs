@@ -202,6 +202,10 @@ namespace JalvoRia.ExcelCreator.Tests
 			xls.DeleteSheet(xls.SheetNo2("sheet2"), 1);
 			Assert.Equal(2, xls.SheetCount);
 			Assert.Equal("r4", xls.Pos(1, 4).Str);
+			// the merged cells below deleted rows move up with their rows
+			xls.Pos(1, 3, 2, 3).Attr.MergeCells = true;
+			xls.RowDelete(1);
+			Assert.True(xls.Pos(2, 2).Attr.MergeCells);
 			xls.CloseBook(true);
 			using (var wb = WorkbookFactory.Create(F("rows.xls"))) {
 				Assert.Equal(new[] { "試合記録先攻", "試合記録後攻" }, new[] { wb.GetSheetName(0), wb.GetSheetName(1) });
