@@ -79,6 +79,13 @@ Public Class GameEndTests
             If main.BNextA.Enabled Then Press(main.BNextA)
             If 3 = i Then Press(main.INextA)
         Next
+        ' 記録速報 and Play By Play as PDF into a folder (as its menu item does once a folder is chosen)
+        Dim live As String = Path.Combine(Path.GetTempPath(), "SlingShotLive")
+        If Directory.Exists(live) Then Directory.Delete(live, True)
+        Directory.CreateDirectory(live)
+        main.LivePath = {live, live}
+        main.MnuPDF0.Checked = True
+        main.MnuPDF1.Checked = True
         main.GameEnd.PerformClick()
         answers.Stop()
         GameStart.EndGame()
@@ -104,6 +111,12 @@ Public Class GameEndTests
         For Each s As String In {"試合速報", "青空クラブ", "若葉ソフト", "小林", "中央公園球場", "第１日目"}
             Assert.Contains(s, text)
         Next
+
+        ' 最終の記録速報と Play By Play
+        Assert.Contains("青空クラブ", PdfText(Path.Combine(live, "記録速報J1.pdf")))
+        Dim pbp As String = PdfText(Path.Combine(live, "PlayByPlayJ1.pdf"))
+        Assert.Contains("試合終了", pbp)
+        Assert.Contains("安打", pbp)
 
         ' ZIP: 試合データ、クリックログ、Windmill の写し
         Using z As IO.Compression.ZipArchive = IO.Compression.ZipFile.OpenRead(zip)
