@@ -4,9 +4,9 @@
 ' PrintOut adds one line to PrintLog.txt beside the program (AppDomain base directory):
 '   time <TAB> workbook file <TAB> sheet name, or * for the whole book <TAB> copies <TAB> colour|mono
 ' ExportAsFixedFormat writes the sheet, or the whole book, as a PDF through the workbook library.
-' Cells(row, column).Value reads the book; HPageBreaks lists the row breaks as Excel's page break preview
-' does (the manual ones and the automatic ones from the row heights and the A4 page) and Add sets one;
-' Save writes the book back.
+' Cells(row, col).Value reads the book's cells; HPageBreaks holds the manual row breaks (Add, Count,
+' Item(i).Location.Row, ResetAllPageBreaks) and Save writes them into the file. It lays out no
+' pages, so it reports no automatic breaks.
 Imports System.IO
 Imports System.Runtime.InteropServices
 
@@ -40,7 +40,6 @@ Namespace ExcelStandIn
     End Class
 
     Public Class Window
-        ' 1 normal view, 2 page break preview; the stand-in lists the same breaks in both.
         Public Property View As Integer = 1
     End Class
 
@@ -68,25 +67,29 @@ Namespace ExcelStandIn
         Public ReadOnly Property FullName As String
         Private ReadOnly SheetList As New List(Of Worksheet)
         Private ActiveIndex As Integer
+        Friend ReadOnly Book As NPOI.SS.UserModel.IWorkbook
 
         Friend Sub New(owner As Workbooks, fileName As String)
             Me.Owner = owner
             FullName = fileName
-            Using fs As New FileStream(fileName, FileMode.Open, FileAccess.Read)
-                Data = NPOI.SS.UserModel.WorkbookFactory.Create(fs)
+            Using stream As New FileStream(fileName, FileMode.Open, FileAccess.Read)
+                Book = NPOI.SS.UserModel.WorkbookFactory.Create(stream)
             End Using
-            For i As Integer = 0 To Data.NumberOfSheets - 1
-                SheetList.Add(New Worksheet(Me, Data.GetSheetName(i), i))
+            For i As Integer = 0 To Book.NumberOfSheets - 1
+                SheetList.Add(New Worksheet(Me, Book.GetSheetName(i), i))
             Next
-            ActiveIndex = Data.ActiveSheetIndex
+            ActiveIndex = Book.ActiveSheetIndex
         End Sub
 
-        ' The book as read, with the changes made through the stand-in (page breaks).
-        Friend ReadOnly Data As NPOI.SS.UserModel.IWorkbook
+        Friend Sub Activate(index As Integer)
+            ActiveIndex = index
+            Book.SetActiveSheet(index)
+        End Sub
 
+        ''' <summary>Writes the book, with its page breaks, back to its file.</summary>
         Public Sub Save()
-            Using fs As New FileStream(FullName, FileMode.Create, FileAccess.Write)
-                Data.Write(fs)
+            Using stream As New FileStream(FullName, FileMode.Create, FileAccess.Write)
+                Book.Write(stream)
             End Using
         End Sub
 
@@ -135,10 +138,7 @@ Namespace ExcelStandIn
             Dim crt As New JalvoRia.ExcelCreator.Creator()
             If ".xlsx" = Path.GetExtension(FullName).ToLowerInvariant() Then crt.ExcelFileType = JalvoRia.ExcelCreator.ExcelFileType.xlsx
             Dim work As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & Path.GetExtension(FullName))
-            Using fs As New FileStream(work, FileMode.Create, FileAccess.Write)
-                Data.Write(fs)   ' the book as it stands, unsaved changes included
-            End Using
-            crt.OpenBook(work, "")
+            crt.OpenBook(work, FullName)
             If 0 <= sheetIndex Then crt.SheetNo = sheetIndex
             crt.CloseBook(True, pdfName, 0 <= sheetIndex)
             File.Delete(work)
@@ -179,48 +179,6 @@ Namespace ExcelStandIn
             Me.Index = index
         End Sub
 
-        Friend ReadOnly Property Sheet As NPOI.SS.UserModel.ISheet
-            Get
-                Return Book.Data.GetSheetAt(Index)
-            End Get
-        End Property
-
-        Public Sub Activate()
-            Book.Data.SetActiveSheet(Index)
-        End Sub
-
-        ''' <summary>Cells(row, column), both 1-based.</summary>
-        Public ReadOnly Property Cells(Row As Object, Column As Object) As Range
-            Get
-                Return New Range(Me, CInt(Row), CInt(Column))
-            End Get
-        End Property
-
-        Public ReadOnly Property Rows(Row As Object) As Range
-            Get
-                Return New Range(Me, CInt(Row), 1)
-            End Get
-        End Property
-
-        Public Sub ResetAllPageBreaks()
-            For Each r As Integer In Sheet.RowBreaks
-                Sheet.RemoveRowBreak(r)
-            Next
-        End Sub
-
-        Public ReadOnly Property HPageBreaks As HPageBreaks
-            Get
-                Return New HPageBreaks(Me)
-            End Get
-        End Property
-
-        ''' <summary>HPageBreaks(i), 1-based.</summary>
-        Public ReadOnly Property HPageBreaks(Index As Object) As HPageBreak
-            Get
-                Return New HPageBreak(New Range(Me, New HPageBreaks(Me).Rows()(CInt(Index) - 1), 1))
-            End Get
-        End Property
-
         Public Sub PrintOut(ParamArray args() As Object)
             Application.WritePrint(Book.FullName, Name, args, PageSetup.BlackAndWhite)
         End Sub
@@ -229,14 +187,51 @@ Namespace ExcelStandIn
             Book.ExportPdf(CStr(Filename), Index)
         End Sub
 
-    End Class
+        Friend ReadOnly Property Sheet As NPOI.SS.UserModel.ISheet
+            Get
+                Return Book.Book.GetSheetAt(Index)
+            End Get
+        End Property
 
-    Public Class PageSetup
-        Public Property BlackAndWhite As Boolean
+        Public Sub Activate()
+            Book.Activate(Index)
+        End Sub
+
+        ''' <summary>Cells(row, column), both 1-based.</summary>
+        Public ReadOnly Property Cells(RowIndex As Integer, ColumnIndex As Integer) As Range
+            Get
+                Return New Range(Me, RowIndex, ColumnIndex)
+            End Get
+        End Property
+
+        Public ReadOnly Property Rows(RowIndex As Integer) As Range
+            Get
+                Return New Range(Me, RowIndex, 1)
+            End Get
+        End Property
+
+        Public ReadOnly Property HPageBreaks As HPageBreaks
+            Get
+                Return New HPageBreaks(Me)
+            End Get
+        End Property
+
+        ''' <summary>HPageBreaks(i): the i-th break (1-based), as Excel's collection default.</summary>
+        Public ReadOnly Property HPageBreaks(Index As Integer) As HPageBreak
+            Get
+                Return New HPageBreaks(Me).Item(Index)
+            End Get
+        End Property
+
+        Public Sub ResetAllPageBreaks()
+            For Each row As Integer In Sheet.RowBreaks
+                Sheet.RemoveRowBreak(row)
+            Next
+        End Sub
+
     End Class
 
     Public Class Range
-
         Private ReadOnly Owner As Worksheet
         Public ReadOnly Property Row As Integer
         Public ReadOnly Property Column As Integer
@@ -247,84 +242,52 @@ Namespace ExcelStandIn
             Me.Column = column
         End Sub
 
-        ''' <summary>The cell's value: text, number or Boolean; Nothing when empty.</summary>
+        ''' <summary>The cell's number or text; Nothing when it is empty.</summary>
         Public ReadOnly Property Value As Object
             Get
-                Dim c As NPOI.SS.UserModel.ICell = Owner.Sheet.GetRow(Row - 1)?.GetCell(Column - 1)
-                If c Is Nothing Then Return Nothing
-                Dim t As NPOI.SS.UserModel.CellType = If(c.CellType = NPOI.SS.UserModel.CellType.Formula, c.CachedFormulaResultType, c.CellType)
-                Select Case t
-                    Case NPOI.SS.UserModel.CellType.Numeric : Return c.NumericCellValue
-                    Case NPOI.SS.UserModel.CellType.Boolean : Return c.BooleanCellValue
+                Dim cell As NPOI.SS.UserModel.ICell = Owner.Sheet.GetRow(Row - 1)?.GetCell(Column - 1)
+                If cell Is Nothing Then Return Nothing
+                Select Case If(cell.CellType = NPOI.SS.UserModel.CellType.Formula, cell.CachedFormulaResultType, cell.CellType)
+                    Case NPOI.SS.UserModel.CellType.Numeric
+                        Return cell.NumericCellValue
+                    Case NPOI.SS.UserModel.CellType.Boolean
+                        Return cell.BooleanCellValue
                     Case NPOI.SS.UserModel.CellType.String
-                        Return If("" = c.StringCellValue, Nothing, c.StringCellValue)
-                    Case Else : Return Nothing
+                        Return If("" = cell.StringCellValue, Nothing, cell.StringCellValue)
                 End Select
+                Return Nothing
             End Get
         End Property
-
     End Class
 
-    ''' <summary>
-    ''' The row breaks of a sheet as page break preview shows them: the manual ones, and an automatic one
-    ''' wherever the rows after the last break no longer fit on the page (A4 in the sheet's orientation,
-    ''' less the top and bottom margins and the repeated title rows, at the sheet's print scale).
-    ''' </summary>
+    ''' <summary>The sheet's manual breaks above rows, in row order.</summary>
     Public Class HPageBreaks
-
         Private ReadOnly Owner As Worksheet
 
         Friend Sub New(owner As Worksheet)
             Me.Owner = owner
         End Sub
 
-        ' The first row (1-based) of each page after the first.
-        Friend Function Rows() As List(Of Integer)
-            Dim sheet As NPOI.SS.UserModel.ISheet = Owner.Sheet
-            Dim setup As NPOI.SS.UserModel.IPrintSetup = sheet.PrintSetup
-            Dim scale As Double = If(sheet.FitToPage OrElse setup.Scale <= 0, 100, setup.Scale) / 100
-            Dim page As Double = (If(setup.Landscape, 595, 842) - 72 * (sheet.GetMargin(NPOI.SS.UserModel.MarginType.TopMargin) + sheet.GetMargin(NPOI.SS.UserModel.MarginType.BottomMargin))) / scale
-            Dim titles As Double = 0
-            If sheet.RepeatingRows IsNot Nothing Then
-                For r As Integer = sheet.RepeatingRows.FirstRow To sheet.RepeatingRows.LastRow
-                    titles += Height(sheet, r)
-                Next
-            End If
-            Dim manual As New HashSet(Of Integer)(sheet.RowBreaks)
-            Dim result As New List(Of Integer)
-            Dim used As Double = 0
-            For r As Integer = 0 To sheet.LastRowNum
-                Dim h As Double = Height(sheet, r)
-                If 0 < used AndAlso page < used + h Then
-                    result.Add(r + 1)
-                    used = titles
-                End If
-                used += h
-                If manual.Contains(r) Then
-                    result.Add(r + 2)
-                    used = titles
-                End If
-            Next
-            Return result
-        End Function
-
-        Private Shared Function Height(sheet As NPOI.SS.UserModel.ISheet, r As Integer) As Double
-            Dim row As NPOI.SS.UserModel.IRow = sheet.GetRow(r)
-            If row Is Nothing Then Return sheet.DefaultRowHeightInPoints
-            Return If(row.ZeroHeight, 0, row.HeightInPoints)
-        End Function
-
         Public ReadOnly Property Count As Integer
             Get
-                Return Rows().Count
+                Return Owner.Sheet.RowBreaks.Length
             End Get
         End Property
 
-        ''' <summary>Add(Before): a manual break above the row Before.</summary>
-        Public Sub Add(Before As Range)
-            Owner.Sheet.SetRowBreak(Before.Row - 2)
-        End Sub
+        Public ReadOnly Property Item(Index As Integer) As HPageBreak
+            Get
+                Dim rows() As Integer = Owner.Sheet.RowBreaks
+                Array.Sort(rows)
+                ' NPOI keeps the break after a 0-based row r; the 1-based row below it is r + 2.
+                Return New HPageBreak(New Range(Owner, rows(Index - 1) + 2, 1))
+            End Get
+        End Property
 
+        ''' <summary>Add(Before): a break above the range's row.</summary>
+        Public Function Add(Before As Range) As HPageBreak
+            Owner.Sheet.SetRowBreak(Before.Row - 2)
+            Return New HPageBreak(Before)
+        End Function
     End Class
 
     Public Class HPageBreak
@@ -333,6 +296,10 @@ Namespace ExcelStandIn
         Friend Sub New(location As Range)
             Me.Location = location
         End Sub
+    End Class
+
+    Public Class PageSetup
+        Public Property BlackAndWhite As Boolean
     End Class
 
 End Namespace
