@@ -4,7 +4,8 @@ Imports System.Net
 Imports System.Reflection
 
 ''' <summary>
-''' SlingShot's other windows and modes: game info, output settings, FTP upload, version.
+''' SlingShot's other windows and modes: suspend and resume, replay, data transfer, game info,
+''' reports and their FTP upload, output settings, the main window's settings, Dialog2, version.
 ''' The forms are reached as the program reaches them (its default instances).
 ''' </summary>
 Public Class ModesTests
