@@ -20,6 +20,9 @@ Public Class ModesTests
             .SubForm.Dispose()
             .GameInfo.Dispose()
             .FTPForm.Dispose()
+            .FileModeSelect.Dispose()
+            .StartUp.Dispose()
+            .Dialog2.Dispose()
         End With
         ModeDialogs.Answer(False)
     End Sub
