@@ -7,6 +7,10 @@
 ' Cells(row, col).Value reads the book's cells; HPageBreaks holds the manual row breaks (Add, Count,
 ' Item(i).Location.Row, ResetAllPageBreaks) and Save writes them into the file. It lays out no
 ' pages, so it reports no automatic breaks.
+' For a league's standings table: Worksheets can be looped over (For Each), Cells(row, col).Value can
+' be set (Save writes it), Cells.Find(What, After, LookIn, LookAt, ...) searches the sheet row by row
+' after a cell and wraps around, and a cell gives its Row, Column, Address and MergeArea (Rows.Count,
+' Columns.Count). ActiveWindow keeps ScrollRow and ScrollColumn; there is no window to scroll.
 Imports System.IO
 Imports System.Runtime.InteropServices
 
@@ -41,6 +45,8 @@ Namespace ExcelStandIn
 
     Public Class Window
         Public Property View As Integer = 1
+        Public Property ScrollRow As Integer = 1
+        Public Property ScrollColumn As Integer = 1
     End Class
 
     Public Class Workbooks
@@ -151,6 +157,7 @@ Namespace ExcelStandIn
     End Class
 
     Public Class Sheets
+        Implements IEnumerable
 
         Private ReadOnly Items As List(Of Worksheet)
 
@@ -163,6 +170,10 @@ Namespace ExcelStandIn
                 Return Items.Count
             End Get
         End Property
+
+        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+            Return Items.GetEnumerator()
+        End Function
 
     End Class
 
@@ -196,6 +207,14 @@ Namespace ExcelStandIn
         Public Sub Activate()
             Book.Activate(Index)
         End Sub
+
+        ''' <summary>Cells: all the cells of the sheet.</summary>
+        Public ReadOnly Property Cells As Range
+            Get
+                Dim version As NPOI.SS.SpreadsheetVersion = Book.Book.SpreadsheetVersion
+                Return New Range(Me, 1, 1, version.MaxRows, version.MaxColumns)
+            End Get
+        End Property
 
         ''' <summary>Cells(row, column), both 1-based.</summary>
         Public ReadOnly Property Cells(RowIndex As Integer, ColumnIndex As Integer) As Range
@@ -231,19 +250,102 @@ Namespace ExcelStandIn
 
     End Class
 
+    ''' <summary>A block of cells from (Row, Column), Height rows by Width columns; one cell by default.</summary>
     Public Class Range
         Private ReadOnly Owner As Worksheet
         Public ReadOnly Property Row As Integer
         Public ReadOnly Property Column As Integer
+        Private ReadOnly Height As Integer
+        Private ReadOnly Width As Integer
+        ' What Count counts: the cells, or the rows or columns of a range's Rows or Columns.
+        Private ReadOnly CountOf As String
 
-        Friend Sub New(owner As Worksheet, row As Integer, column As Integer)
+        Friend Sub New(owner As Worksheet, row As Integer, column As Integer, Optional height As Integer = 1, Optional width As Integer = 1, Optional countOf As String = "cells")
             Me.Owner = owner
             Me.Row = row
             Me.Column = column
+            Me.Height = height
+            Me.Width = width
+            Me.CountOf = countOf
         End Sub
 
-        ''' <summary>The cell's number or text; Nothing when it is empty.</summary>
-        Public ReadOnly Property Value As Object
+        Public ReadOnly Property Rows As Range
+            Get
+                Return New Range(Owner, Row, Column, Height, Width, "rows")
+            End Get
+        End Property
+
+        Public ReadOnly Property Columns As Range
+            Get
+                Return New Range(Owner, Row, Column, Height, Width, "columns")
+            End Get
+        End Property
+
+        Public ReadOnly Property Count As Long
+            Get
+                Select Case CountOf
+                    Case "rows"
+                        Return Height
+                    Case "columns"
+                        Return Width
+                End Select
+                Return CLng(Height) * Width
+            End Get
+        End Property
+
+        ''' <summary>Address as Excel gives it by default: absolute, e.g. $H$10 or $H$10:$K$11.</summary>
+        Public ReadOnly Property Address As String
+            Get
+                Dim first As String = New NPOI.SS.Util.CellReference(Row - 1, Column - 1, True, True).FormatAsString()
+                If 1 = Height AndAlso 1 = Width Then Return first
+                Return first & ":" & New NPOI.SS.Util.CellReference(Row + Height - 2, Column + Width - 2, True, True).FormatAsString()
+            End Get
+        End Property
+
+        ''' <summary>The merged block the cell lies in, or the cell itself.</summary>
+        Public ReadOnly Property MergeArea As Range
+            Get
+                For Each area As NPOI.SS.Util.CellRangeAddress In Owner.Sheet.MergedRegions
+                    If area.IsInRange(Row - 1, Column - 1) Then
+                        Return New Range(Owner, area.FirstRow + 1, area.FirstColumn + 1, area.LastRow - area.FirstRow + 1, area.LastColumn - area.FirstColumn + 1)
+                    End If
+                Next
+                Return Me
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Find(What, After, LookIn, LookAt, SearchOrder, SearchDirection, MatchCase, ...): the first
+        ''' cell of the range past After (row by row, left to right) whose value is What (LookAt 1,
+        ''' xlWhole) or holds it (LookAt 2, xlPart), going round to the range's start; After itself
+        ''' comes last. Nothing when no cell matches. It searches by rows and forwards only.
+        ''' </summary>
+        Public Function Find(What As Object, Optional After As Object = Nothing, Optional LookIn As Object = Nothing, Optional LookAt As Object = Nothing,
+                             Optional SearchOrder As Object = Nothing, Optional SearchDirection As Object = Nothing, Optional MatchCase As Object = Nothing,
+                             Optional MatchByte As Object = Nothing, Optional SearchFormat As Object = Nothing) As Range
+            Dim text As String = CStr(What)
+            Dim comparison As StringComparison = If(MatchCase IsNot Nothing AndAlso CBool(MatchCase), StringComparison.Ordinal, StringComparison.OrdinalIgnoreCase)
+            Dim whole As Boolean = LookAt IsNot Nothing AndAlso 1 = CInt(LookAt)
+            Dim start As Range = If(TryCast(After, Range), New Range(Owner, Row, Column))
+            Dim first As Range = Nothing
+            For Each sheetRow As NPOI.SS.UserModel.IRow In Owner.Sheet
+                If sheetRow.RowNum + 1 < Row OrElse sheetRow.RowNum + 1 >= Row + Height Then Continue For
+                For Each cell As NPOI.SS.UserModel.ICell In sheetRow.Cells
+                    If cell.ColumnIndex + 1 < Column OrElse cell.ColumnIndex + 1 >= Column + Width Then Continue For
+                    Dim found As New Range(Owner, cell.RowIndex + 1, cell.ColumnIndex + 1)
+                    Dim value As Object = found.Value
+                    If value Is Nothing Then Continue For
+                    If whole AndAlso Not String.Equals(value.ToString(), text, comparison) Then Continue For
+                    If Not whole AndAlso 0 > value.ToString().IndexOf(text, comparison) Then Continue For
+                    If found.Row > start.Row OrElse (found.Row = start.Row AndAlso found.Column > start.Column) Then Return found
+                    If first Is Nothing Then first = found
+                Next
+            Next
+            Return first
+        End Function
+
+        ''' <summary>The cell's number or text; Nothing when it is empty. Set writes a text, number or truth value.</summary>
+        Public Property Value As Object
             Get
                 Dim cell As NPOI.SS.UserModel.ICell = Owner.Sheet.GetRow(Row - 1)?.GetCell(Column - 1)
                 If cell Is Nothing Then Return Nothing
@@ -257,6 +359,19 @@ Namespace ExcelStandIn
                 End Select
                 Return Nothing
             End Get
+            Set(value As Object)
+                Dim sheetRow As NPOI.SS.UserModel.IRow = If(Owner.Sheet.GetRow(Row - 1), Owner.Sheet.CreateRow(Row - 1))
+                Dim cell As NPOI.SS.UserModel.ICell = If(sheetRow.GetCell(Column - 1), sheetRow.CreateCell(Column - 1))
+                If value Is Nothing Then
+                    cell.SetBlank()
+                ElseIf TypeOf value Is String Then
+                    cell.SetCellValue(CStr(value))
+                ElseIf TypeOf value Is Boolean Then
+                    cell.SetCellValue(CBool(value))
+                Else
+                    cell.SetCellValue(CDbl(value))
+                End If
+            End Set
         End Property
     End Class
 

@@ -343,7 +343,7 @@ Friend Module ModeDialogs
     Friend Runners() As String    ' Dialog2: batter and runners on first, second, third
     Private WithEvents Answerer As New Timer With {.Interval = 30}
     Private Boxes As Boolean
-    Private Answered As String = ""    ' the name given last, while its dialog is still open
+    Private Answered As String    ' the name given last, while its dialog is still open
 
     Friend Sub Answer(enable As Boolean, Optional messageBoxes As Boolean = True)
         Boxes = messageBoxes
@@ -365,7 +365,7 @@ Friend Module ModeDialogs
             ElseIf f.GetType.Name = "DialogForm" AndAlso 0 < Files.Count Then
                 Dim dlg As Object = f.GetType.GetField("owner", Hidden).GetValue(f)
                 Dim name As ComboBox = DirectCast(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(dlg), ComboBox)
-                If name.Text = Answered Then Continue For
+                If name.Text.Equals(Answered) Then Continue For
                 Answered = Files.Dequeue()
                 name.Text = Answered
                 DirectCast(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(dlg), Button).PerformClick()
