@@ -36,7 +36,7 @@ Public Class StandingsTests
         Dim main As SlingShot.SlingShotMain = GameStart.NewGame("UPDATE 大会名 SET 試合形式='1'; INSERT INTO チーム VALUES (3,'緑町ズ','Midori Z','東京都');")
         Dim info As SlingShot.GameInfo = SlingShot.My.MyProject.Forms.GameInfo
         Try
-            main.Label47.Text = "1"
+            main.Label47.Text = "1"               ' the run totals (合計), from which WinT takes the winner
             main.Label62.Text = "0"
             info.Show()
             ModesTests.Invoke(info, "OnActivated", EventArgs.Empty)
