@@ -59,9 +59,11 @@ Friend Module GameStart
         SlingShot.My.MyProject.Forms.GameInfo.Dispose()
     End Sub
 
-    ' A key pressed on the form (its KeyDown, as the keyboard reaches it).
-    Friend Sub Press(key As Keys)
-        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main, {New KeyEventArgs(key)})
+    ' Keys pressed on the form one after another (its KeyDown, as the keyboard reaches it).
+    Friend Sub Press(ParamArray keys() As Keys)
+        For Each key As Keys In keys
+            GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main, {New KeyEventArgs(key)})
+        Next
     End Sub
 
     ' A mouse button pressed on a control at height y (the scoring buttons act on MouseDown, the
@@ -92,14 +94,19 @@ Friend Module GameStart
             If TypeOf f Is StartUp Then
                 DirectCast(f, StartUp).OK_Button.PerformClick()
             ElseIf f.GetType.Name = "MessageBoxForm" Then
-                Boxes.Add(f.Text & ":" & CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f)))
-                If 0 < Answers.Count Then
-                    f.DialogResult = Answers.Dequeue()
-                Else
-                    f.Controls.OfType(Of Button).OrderBy(Function(b) b.Left).First().PerformClick()
-                End If
+                AnswerBox(f)
             End If
         Next
+    End Sub
+
+    ' A message box: its text kept in Boxes, answered with the next of Answers, else its first button.
+    Friend Sub AnswerBox(f As Form)
+        Boxes.Add(f.Text & ":" & CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f)))
+        If 0 < Answers.Count Then
+            f.DialogResult = Answers.Dequeue()
+        Else
+            f.Controls.OfType(Of Button).OrderBy(Function(b) b.Left).First().PerformClick()
+        End If
     End Sub
 
 End Module

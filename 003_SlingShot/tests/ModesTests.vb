@@ -49,9 +49,7 @@ Public Class ModesTests
     ' A game of the sample (game 1): a home run, the next batter, a single, the next batter.
     Private Shared Function ScoredGame() As SlingShot.SlingShotMain
         Dim f As SlingShot.SlingShotMain = GameStart.NewGame()
-        For Each k As Keys In {Keys.F5, Keys.N, Keys.F2, Keys.N}
-            GameStart.Press(k)
-        Next
+        GameStart.Press(Keys.F5, Keys.N, Keys.F2, Keys.N)
         Return f
     End Function
 
@@ -370,11 +368,7 @@ Friend Module ModeDialogs
                 name.Text = Answered
                 DirectCast(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(dlg), Button).PerformClick()
             ElseIf Boxes AndAlso f.GetType.Name = "MessageBoxForm" Then
-                If 0 < GameStart.Answers.Count Then
-                    f.DialogResult = GameStart.Answers.Dequeue()
-                Else
-                    f.Controls.OfType(Of Button).OrderBy(Function(b) b.Left).First().PerformClick()
-                End If
+                GameStart.AnswerBox(f)
             End If
         Next
     End Sub

@@ -11,12 +11,6 @@ Public Class ScoringRulesTests
         GameStart.EndGame()
     End Sub
 
-    Private Shared Sub Keys(ParamArray k() As Windows.Forms.Keys)
-        For Each key As Windows.Forms.Keys In k
-            GameStart.Press(key)
-        Next
-    End Sub
-
     Private Shared Function Logged() As String()
         Return GameStart.BookRows(3, 0).Skip(1).ToArray()
     End Function
@@ -39,9 +33,9 @@ Public Class ScoringRulesTests
     <Fact>
     Public Sub CountsStopAtThreeBallsAndTwoStrikes()
         Dim f As SlingShotMain = GameStart.NewGame()
-        Keys(Windows.Forms.Keys.S, Windows.Forms.Keys.S, Windows.Forms.Keys.S, Windows.Forms.Keys.F)
+        GameStart.Press(Windows.Forms.Keys.S, Windows.Forms.Keys.S, Windows.Forms.Keys.S, Windows.Forms.Keys.F)
         Assert.Equal(2, f.StrikeLabel.Text.Length)
-        Keys(Windows.Forms.Keys.B, Windows.Forms.Keys.B, Windows.Forms.Keys.B)
+        GameStart.Press(Windows.Forms.Keys.B, Windows.Forms.Keys.B, Windows.Forms.Keys.B)
         GameStart.Mouse(f.BallButtonA)
         Assert.Equal(3, f.BallLabel.Text.Length)
         ' Every pitch is logged and counted; the count shows at most 3-2.
@@ -55,7 +49,7 @@ Public Class ScoringRulesTests
         ' F1 mapped to 安打 (UserButton 1) instead of アウト.
         Dim map() As Integer = DirectCast(GetType(SlingShotMain).GetField("CmdCode", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Integer())
         map(0) = 1
-        Keys(Windows.Forms.Keys.F1)
+        GameStart.Press(Windows.Forms.Keys.F1)
         Assert.Equal("1", f.Runner01.Text)
         Assert.Equal({"安打"}, Logged())
     End Sub
@@ -64,7 +58,7 @@ Public Class ScoringRulesTests
     Public Sub ClickModeTwoTakesTheErrorWithItsThirdButton()
         Dim f As SlingShotMain = GameStart.NewGame()
         f.ClickModeCombo.SelectedIndex = 2
-        Keys(Windows.Forms.Keys.Control Or Windows.Forms.Keys.D6)
+        GameStart.Press(Windows.Forms.Keys.Control Or Windows.Forms.Keys.D6)
         f.RadioButton3.Checked = True
         GameStart.Mouse(f.Go0A)
         Assert.Equal({"失策(>6E)", "失策出塁"}, Logged())
@@ -92,18 +86,18 @@ Public Class ScoringRulesTests
         Dim f As SlingShotMain = GameStart.NewGame()
         Dim subForm As SubForm = SlingShot.My.MyProject.Forms.SubForm
         Assert.False(subForm.PUNDO.Enabled)
-        Keys(Windows.Forms.Keys.B)
+        GameStart.Press(Windows.Forms.Keys.B)
         Assert.True(subForm.PUNDO.Enabled)
-        Keys(Windows.Forms.Keys.Control Or Windows.Forms.Keys.Oemcomma)
+        GameStart.Press(Windows.Forms.Keys.Control Or Windows.Forms.Keys.Oemcomma)
         Assert.False(subForm.PUNDO.Enabled)
         Assert.Equal("ボール", subForm.Label80.Text)
         ' 挿入: a new step goes in before the undone one.
-        Keys(Windows.Forms.Keys.S)
+        GameStart.Press(Windows.Forms.Keys.S)
         Assert.Equal({"ストライク", "ボール"}, Logged())
         ' 上書き: it replaces the undone one.
-        Keys(Windows.Forms.Keys.Control Or Windows.Forms.Keys.Oemcomma)
+        GameStart.Press(Windows.Forms.Keys.Control Or Windows.Forms.Keys.Oemcomma)
         subForm.RadioButton3.Checked = True
-        Keys(Windows.Forms.Keys.F)
+        GameStart.Press(Windows.Forms.Keys.F)
         Assert.Equal({"ファウルボール", "ボール"}, Logged())
         Assert.Equal(0, f.BallLabel.Text.Length)
     End Sub

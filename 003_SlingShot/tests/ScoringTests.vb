@@ -15,12 +15,6 @@ Public Class ScoringTests
         GameStart.EndGame()
     End Sub
 
-    Private Shared Sub Keys(ParamArray k() As Windows.Forms.Keys)
-        For Each key As Windows.Forms.Keys In k
-            GameStart.Press(key)
-        Next
-    End Sub
-
     Private Shared Sub Undo()
         GameStart.Press(Windows.Forms.Keys.Control Or Windows.Forms.Keys.Oemcomma)
     End Sub
@@ -52,7 +46,7 @@ Public Class ScoringTests
     <Fact>
     Public Sub BallStrikeFoulAreCountedLoggedAndUndone()
         GameStart.Mouse(f.BallButtonA)
-        Keys(Windows.Forms.Keys.S, Windows.Forms.Keys.F, Windows.Forms.Keys.F)
+        GameStart.Press(Windows.Forms.Keys.S, Windows.Forms.Keys.F, Windows.Forms.Keys.F)
         Assert.Equal(1, f.BallLabel.Text.Length)
         Assert.Equal(2, f.StrikeLabel.Text.Length)
         Assert.Equal("4", f.BCountLabel.Text)
@@ -67,15 +61,15 @@ Public Class ScoringTests
 
     <Fact>
     Public Sub HitsMoveRunnersAndScore()
-        Keys(Windows.Forms.Keys.F2, Windows.Forms.Keys.N)
+        GameStart.Press(Windows.Forms.Keys.F2, Windows.Forms.Keys.N)
         Assert.Equal("1,,", Runners())
-        Keys(Windows.Forms.Keys.F3, Windows.Forms.Keys.N)
+        GameStart.Press(Windows.Forms.Keys.F3, Windows.Forms.Keys.N)
         Assert.Equal(",2,1", Runners())
         f.Hit3BA.PerformClick()
-        Keys(Windows.Forms.Keys.N)
+        GameStart.Press(Windows.Forms.Keys.N)
         Assert.Equal(",,3", Runners())
         Assert.Equal("2", f.Label33.Text)
-        Keys(Windows.Forms.Keys.F5)
+        GameStart.Press(Windows.Forms.Keys.F5)
         Assert.Equal(",,", Runners())
         Assert.Equal("4", f.Label33.Text)
         Assert.Equal("4", f.Label47.Text)
@@ -90,11 +84,11 @@ Public Class ScoringTests
 
     <Fact>
     Public Sub FlyLinerAndGroundOutsWithTheirFielders()
-        Keys(Windows.Forms.Keys.Shift Or Windows.Forms.Keys.D8)
+        GameStart.Press(Windows.Forms.Keys.Shift Or Windows.Forms.Keys.D8)
         OutBy(1)
-        Keys(Windows.Forms.Keys.N, Windows.Forms.Keys.Shift Or Windows.Forms.Keys.D6)
+        GameStart.Press(Windows.Forms.Keys.N, Windows.Forms.Keys.Shift Or Windows.Forms.Keys.D6)
         OutBy(3)
-        Keys(Windows.Forms.Keys.N, Windows.Forms.Keys.D6, Windows.Forms.Keys.Shift Or Windows.Forms.Keys.D3)
+        GameStart.Press(Windows.Forms.Keys.N, Windows.Forms.Keys.D6, Windows.Forms.Keys.Shift Or Windows.Forms.Keys.D3)
         OutBy(5)
         Assert.Equal({"アウト(>8)", "次の打者", "アウト(>6)", "次の打者", "アウト(6>3)"}, Logged())
         Dim pbp As String = PlayByPlay(True)
@@ -110,9 +104,9 @@ Public Class ScoringTests
 
     <Fact>
     Public Sub StealAndRunnerOut()
-        Keys(Windows.Forms.Keys.F2, Windows.Forms.Keys.N, Windows.Forms.Keys.Shift Or Windows.Forms.Keys.L)
+        GameStart.Press(Windows.Forms.Keys.F2, Windows.Forms.Keys.N, Windows.Forms.Keys.Shift Or Windows.Forms.Keys.L)
         Assert.Equal(",1,", Runners())
-        Keys(Windows.Forms.Keys.Shift Or Windows.Forms.Keys.D5, Windows.Forms.Keys.A)
+        GameStart.Press(Windows.Forms.Keys.Shift Or Windows.Forms.Keys.D5, Windows.Forms.Keys.A)
         Assert.Equal(",,", Runners())
         Assert.Equal("●", f.OutLabel.Text)
         Assert.Equal({"安打", "次の打者", "一走盗塁", "二走アウト(>5)"}, Logged())
@@ -124,9 +118,9 @@ Public Class ScoringTests
 
     <Fact>
     Public Sub ErrorAndFieldersChoice()
-        Keys(Windows.Forms.Keys.Control Or Windows.Forms.Keys.D6, Windows.Forms.Keys.Control Or Windows.Forms.Keys.F10)
+        GameStart.Press(Windows.Forms.Keys.Control Or Windows.Forms.Keys.D6, Windows.Forms.Keys.Control Or Windows.Forms.Keys.F10)
         Assert.Equal("1,,", Runners())
-        Keys(Windows.Forms.Keys.N, Windows.Forms.Keys.Shift Or Windows.Forms.Keys.F10)
+        GameStart.Press(Windows.Forms.Keys.N, Windows.Forms.Keys.Shift Or Windows.Forms.Keys.F10)
         Assert.Equal({"失策(>6E)", "失策出塁", "次の打者", "野手選択（出塁）"}, Logged())
         Assert.Equal("2,1,", Runners())
 
@@ -137,12 +131,12 @@ Public Class ScoringTests
     <Fact>
     Public Sub SacrificeBuntAndFly()
         ' Pitcher to first baseman: an assist (digit), then the putout (Shift+digit).
-        Keys(Windows.Forms.Keys.F2, Windows.Forms.Keys.N, Windows.Forms.Keys.D1, Windows.Forms.Keys.Shift Or Windows.Forms.Keys.D3, Windows.Forms.Keys.F6)
+        GameStart.Press(Windows.Forms.Keys.F2, Windows.Forms.Keys.N, Windows.Forms.Keys.D1, Windows.Forms.Keys.Shift Or Windows.Forms.Keys.D3, Windows.Forms.Keys.F6)
         Assert.Equal(",1,", Runners())
         Assert.Equal("●", f.OutLabel.Text)
-        Keys(Windows.Forms.Keys.N, Windows.Forms.Keys.Shift Or Windows.Forms.Keys.K)
+        GameStart.Press(Windows.Forms.Keys.N, Windows.Forms.Keys.Shift Or Windows.Forms.Keys.K)
         Assert.Equal(",,1", Runners())
-        Keys(Windows.Forms.Keys.Shift Or Windows.Forms.Keys.D8, Windows.Forms.Keys.F7)
+        GameStart.Press(Windows.Forms.Keys.Shift Or Windows.Forms.Keys.D8, Windows.Forms.Keys.F7)
         Assert.Equal("1", f.Label47.Text)
         Assert.Equal("●●", f.OutLabel.Text)
         Assert.Equal({"安打", "次の打者", "犠牲バント(1>3)", "次の打者", "二走盗塁", "犠牲フライ(>8)"}, Logged())
@@ -154,10 +148,10 @@ Public Class ScoringTests
 
     <Fact>
     Public Sub WalkHitByPitchAndStrikeout()
-        Keys(Windows.Forms.Keys.B, Windows.Forms.Keys.B, Windows.Forms.Keys.B, Windows.Forms.Keys.F11, Windows.Forms.Keys.N)
-        Keys(Windows.Forms.Keys.F8, Windows.Forms.Keys.N)
+        GameStart.Press(Windows.Forms.Keys.B, Windows.Forms.Keys.B, Windows.Forms.Keys.B, Windows.Forms.Keys.F11, Windows.Forms.Keys.N)
+        GameStart.Press(Windows.Forms.Keys.F8, Windows.Forms.Keys.N)
         Assert.Equal("2,1,", Runners())
-        Keys(Windows.Forms.Keys.S, Windows.Forms.Keys.S, Windows.Forms.Keys.F9)
+        GameStart.Press(Windows.Forms.Keys.S, Windows.Forms.Keys.S, Windows.Forms.Keys.F9)
         Assert.Equal("●", f.OutLabel.Text)
         Assert.Equal({"ボール", "ボール", "ボール", "四球", "次の打者", "死球", "次の打者", "ストライク", "ストライク", "空振り三振"}, Logged())
 
@@ -168,11 +162,11 @@ Public Class ScoringTests
 
     <Fact>
     Public Sub InterferenceIllegalPitchWildPitchPassedBall()
-        Keys(Windows.Forms.Keys.F12, Windows.Forms.Keys.N)
+        GameStart.Press(Windows.Forms.Keys.F12, Windows.Forms.Keys.N)
         Assert.Equal("1,,", Runners())
-        Keys(Windows.Forms.Keys.I)
+        GameStart.Press(Windows.Forms.Keys.I)
         Assert.Equal(",1,", Runners())
-        Keys(Windows.Forms.Keys.W, Windows.Forms.Keys.P)
+        GameStart.Press(Windows.Forms.Keys.W, Windows.Forms.Keys.P)
         Assert.Equal(3, f.BallLabel.Text.Length)
         Assert.Equal({"打撃妨害", "次の打者", "不正投球", "暴投(ボール)", "捕逸(ボール)"}, Logged())
 
@@ -183,13 +177,13 @@ Public Class ScoringTests
     <Fact>
     Public Sub TemporaryRunnerForTheCatcherWithTwoOut()
         For i As Integer = 1 To 2
-            Keys(Windows.Forms.Keys.Shift Or Windows.Forms.Keys.D8)
+            GameStart.Press(Windows.Forms.Keys.Shift Or Windows.Forms.Keys.D8)
             OutBy(1)
-            Keys(Windows.Forms.Keys.N)
+            GameStart.Press(Windows.Forms.Keys.N)
         Next
-        Keys(Windows.Forms.Keys.F2, Windows.Forms.Keys.N, Windows.Forms.Keys.F2, Windows.Forms.Keys.N, Windows.Forms.Keys.F2, Windows.Forms.Keys.N)
+        GameStart.Press(Windows.Forms.Keys.F2, Windows.Forms.Keys.N, Windows.Forms.Keys.F2, Windows.Forms.Keys.N, Windows.Forms.Keys.F2, Windows.Forms.Keys.N)
         Assert.True(f.TRButtonA1.Enabled)
-        Keys(Windows.Forms.Keys.T)
+        GameStart.Press(Windows.Forms.Keys.T)
         Assert.Equal("テンポラリーランナー", Logged().Last().Substring(0, 10))
 
         Undo()
@@ -204,7 +198,7 @@ Public Class ScoringTests
         Assert.Equal("0", f.Label33.Text)
         Assert.Equal("", f.OutLabel.Text)
         Assert.Contains("1回裏", PlayByPlay())
-        Keys(Windows.Forms.Keys.F2)
+        GameStart.Press(Windows.Forms.Keys.F2)
         Assert.Equal("1", f.Runner11.Text)
 
         Undo()
@@ -231,7 +225,7 @@ Public Class ScoringTests
     ' Three strikeouts, each put out by the catcher, and the change of sides.
     Private Shared Sub ThreeStrikeouts()
         For i As Integer = 1 To 3
-            Keys(Windows.Forms.Keys.S, Windows.Forms.Keys.S, Windows.Forms.Keys.Shift Or Windows.Forms.Keys.D2, Windows.Forms.Keys.F9, Windows.Forms.Keys.N)
+            GameStart.Press(Windows.Forms.Keys.S, Windows.Forms.Keys.S, Windows.Forms.Keys.Shift Or Windows.Forms.Keys.D2, Windows.Forms.Keys.F9, Windows.Forms.Keys.N)
         Next
     End Sub
 
@@ -244,7 +238,7 @@ Public Class ScoringTests
         ' The 2nd inning is the tie-break: the batter before the one due (the 4th) starts on second.
         Assert.Equal(",3,", Runners())
         Assert.Contains("タイブレーク走者 鈴木　花子", PlayByPlay())
-        Keys(Windows.Forms.Keys.F2)
+        GameStart.Press(Windows.Forms.Keys.F2)
         Assert.Equal("4,3,", Runners())
 
         Undo()
