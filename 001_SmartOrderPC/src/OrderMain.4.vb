@@ -257,8 +257,8 @@ Partial Public Class OrderMain
         Else
             For CardNo = 4 To 5
                 PutOrder(2, CardNo)
-                ' CardNo And 1 maps cards 4 and 5 to 0 and 1.
-                PutCard(CardNo And 1, 2)
+                ' Both cards are of the game that 印刷２ loaded (GameNoLabel).
+                PutCard(0, 2)
             Next
         End If
         Crt1.CloseBook(True)

@@ -282,8 +282,9 @@ Public Class JobsTests
     End Function
 
     <Fact>
-    Public Sub Button10_MakesTheStartList()
+    Public Sub Button10_MakesTheStartList_OfTheGameOf印刷２()
         Using f = OpenForm()
+            Click(f, f.TabPage2, f.Button1, OrderFile(7, Teams()(0)(0)))
             Dim tm = ReadTwoOrders(f, 9)
             Assert.Equal({"9", tm(0)(0), tm(1)(0)}, {f.GameNoLabel.Text, f.TeamNoLabel0.Text, f.TeamNoLabel1.Text})
             Dim pdf As String = Path.Combine(TestDir, "StartList.pdf")
@@ -293,6 +294,10 @@ Public Class JobsTests
             Assert.Contains(tm(0)(1), text)
             Assert.Contains(tm(1)(1), text)
             Assert.Contains(tm(1)(1), PdfText(pdf))
+            Dim crt As New Creator()
+            crt.ReadBook(Path.ChangeExtension(pdf, ".xls"))
+            Assert.Equal(9, crt.Cell("BB3").Long)
+            crt.CloseBook(False)
         End Using
     End Sub
 
