@@ -124,6 +124,9 @@ Partial Public Class SlingShotMain
             XlsCrt.Cell("A1", 1, 7).Long = IX
             PlayByPlayWr(-2, IX)
             XlsCrt.Cell("A1", 1, 10).Long = IX
+            ' Bits 0-1 the P language menus, bits 3-4 the L menus and (1, 9) A4縦, as RePlay reads them.
+            XlsCrt.Cell("A1", 1, 8).Long = If(MenuJapaneseP.Checked, 1, 0) Or If(MenuEnglishP.Checked, 2, 0) Or If(MenuJapaneseL.Checked, 8, 0) Or If(MenuEnglishL.Checked, 16, 0)
+            XlsCrt.Cell("A1", 1, 9).Long = If(MnuPaperA4V.Checked, 1, 0)
             ' Only intCode 7 to 9 carry ChangeCode and fcPos into the snapshot. Every other code
             ' clears them first.
             If intCode < 7 Or 9 < intCode Then

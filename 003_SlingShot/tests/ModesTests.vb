@@ -90,6 +90,8 @@ Public Class ModesTests
         Dim zip As String = Path.Combine(Path.GetTempPath(), "ModesSuspend.zip")
         File.Delete(zip)
         Dim f As SlingShot.SlingShotMain = ScoredGame()
+        f.MenuEnglishL.Checked = True
+        f.MnuPaperA4V.Checked = True
         f.GameStop.PerformClick()
         f.MnuRecord.ShowDropDown()
         f.MnuRecord.HideDropDown()
@@ -105,6 +107,7 @@ Public Class ModesTests
         Dim main As SlingShot.SlingShotMain = Restart(DialogResult.Yes, zip)
         Assert.Equal("1", main.Label47.Text)
         Assert.Equal("2", main.Runner01.Text)
+        Assert.Equal({True, False, True, True, True}, {main.MenuJapaneseP.Checked, main.MenuEnglishP.Checked, main.MenuJapaneseL.Checked, main.MenuEnglishL.Checked, main.MnuPaperA4V.Checked})
         main.GameStop.PerformClick()
         GameStart.Press(Keys.F3)
         Assert.Equal("2", main.Runner03.Text)
