@@ -29,6 +29,7 @@ CREATE TABLE 審判記録員 (
   区分 INT, 表示順 INT, 審判・記録員名 TEXT, 審判記録員英語表記 TEXT, 仮名 TEXT
 );
 
+-- 区分 '0' 第　回戦 names, '1' 第　試合 names
 CREATE TABLE Ｔｎ回戦 (
   区分 TEXT, 表示順 INT, ｎ回戦 TEXT
 );
