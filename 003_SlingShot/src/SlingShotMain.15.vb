@@ -309,13 +309,14 @@ Partial Public Class SlingShotMain
     End Function 'SUB: OpenDB 
 
 
-    Public Function Get_DataSet(ByVal CnStr As String, ByVal QStr As String, ByVal TblName As String, ByRef retData As DataSet) As Boolean
+    Public Function Get_DataSet(ByVal CnStr As String, ByVal QStr As String, ByVal TblName As String, ByRef retData As DataSet, ByVal ParamArray Values() As Object) As Boolean
         '----------------------------------------------------------------------------
         '   機能：   Dataset 処理
         '   引数：   CnStr      I   接続情報
         '          ： QStr       I   検索文字列
         '          ： TblName    I   テーブル名
         '          ： retData    O   処理結果を返すデータセット
+        '          ： Values     I   ? の位置に順に渡す値
         '   戻値：   True/False
         '   備考：   
         '----------------------------------------------------------------------------
@@ -338,6 +339,9 @@ Partial Public Class SlingShotMain
             '! Session DB接続子作成
             Cn.ConnectionString = CnStr
             Using SAd As New OleDb.OleDbDataAdapter(QStr, Cn)
+                For Each Value As Object In Values
+                    SAd.SelectCommand.Parameters.AddWithValue("?", Value)
+                Next
                 retData.Clear()
                 SAd.Fill(retData, TblName)
             End Using

@@ -503,22 +503,27 @@ Partial Public Class SlingShotMain
                                       XlsCrt.Cell("A1", 12, 1).Long, XlsCrt.Cell("A1", 13, 1).Long, XlsCrt.Cell("A1", 14, 1).Long, XlsCrt.Cell("A1", 15, 1).Long, gNo)
         If Not res Then Return False
 
-        ' 打順表：先攻・後攻の打撃守備シートから、打順ごとの先発（最初の行）と交代選手（11 番以降）
+        ' 打順表：この試合の行（無ければ作る）に、先攻・後攻の打撃守備シートから打順ごとの先発（最初の行）と交代選手
+        ' （11 番以降の、打順表にその背番号があればその欄、無ければ空いた欄）を書く。仮名・審判・ＩＤなどは打順表のまま
         XlsCrt.SheetNo = SheetNo(4)
         Dim gDate As String = XlsCrt.Cell("A1", 1, 1).Str
-        res = Cmd_Execute(Me, ConnStr & mdbPath, "DELETE FROM Ｔ打順表_SUB WHERE 試合番号=?", gNo) AndAlso
-              Cmd_Execute(Me, ConnStr & mdbPath, "DELETE FROM Ｔ打順表 WHERE 試合番号=?", gNo) AndAlso
-              Cmd_Execute(Me, ConnStr & mdbPath, "INSERT INTO Ｔ打順表 (試合番号,日付) VALUES (?,?)", gNo, gDate) AndAlso
-              Cmd_Execute(Me, ConnStr & mdbPath, "INSERT INTO Ｔ打順表_SUB (試合番号,日付) VALUES (?,?)", gNo, gDate)
+        Dim DS As New DataSet
+        For Each Table As String In {"Ｔ打順表_SUB", "Ｔ打順表"}
+            If Not Get_DataSet(ConnStr & mdbPath, "SELECT * FROM " & Table & " WHERE 試合番号=?", Table, DS, gNo) Then Return False
+            If 0 = DS.Tables(Table).Rows.Count AndAlso Not Cmd_Execute(Me, ConnStr & mdbPath, "INSERT INTO " & Table & " (試合番号,日付) VALUES (?,?)", gNo, gDate) Then Return False
+        Next
         For k As Integer = 0 To 1
             Dim Tgts As String = If(0 = k, "先", "後")
+            Dim Nums As New List(Of String)
+            For Slot As Integer = 11 To 30
+                Nums.Add(If(0 = DS.Tables("Ｔ打順表").Rows.Count, "", DS.Tables("Ｔ打順表").Rows(0)(Tgts & "背番号" & StrConv(Slot.ToString, VbStrConv.Wide)).ToString))
+            Next
             Dim RowData(,) As Integer = Nothing
             DataSort(k, RowData)
             Dim Sets As New List(Of String) From {Tgts & "攻チーム番号=?"}
             Dim Values As New List(Of Object) From {If(0 = k, team0, team1)}
             Dim SubSets As New List(Of String)
             Dim SubValues As New List(Of Object)
-            Dim Slot As Integer = 10
             For J As Integer = 1 To 10
                 For n As Integer = 1 To RowData(J, 0)
                     Dim Row As Integer = RowData(J, n)
@@ -527,13 +532,15 @@ Partial Public Class SlingShotMain
                         TgtName = StrConv(J.ToString, VbStrConv.Wide)
                         Sets.Add(Tgts & "位置" & TgtName & "=?") : Values.Add(XlsCrt.Cell("A1", 5, Row).Str)
                     Else
-                        Slot += 1
-                        If 30 < Slot Then Continue For
-                        TgtName = StrConv(Slot.ToString, VbStrConv.Wide)
+                        Dim Slot As Integer = Nums.IndexOf(XlsCrt.Cell("A1", 10, Row).Str)
+                        If Slot < 0 Then Slot = Nums.IndexOf("")
+                        If Slot < 0 Then Continue For
+                        Nums(Slot) = XlsCrt.Cell("A1", 10, Row).Str
+                        TgtName = StrConv((Slot + 11).ToString, VbStrConv.Wide)
                     End If
                     Sets.Add(Tgts & "背番号" & TgtName & "=?") : Values.Add(XlsCrt.Cell("A1", 10, Row).Str)
                     Sets.Add(Tgts & "氏名" & TgtName & "=?") : Values.Add(XlsCrt.Cell("A1", 9, Row).Str)
-                    If "" <> XlsCrt.Cell("A1", 31, Row).Str Then SubSets.Add(Tgts & "ＩＤ" & TgtName & "=?") : SubValues.Add(XlsCrt.Cell("A1", 31, Row).Str)
+                    If "" <> XlsCrt.Cell("A1", 31, Row).Str Then SubSets.Add(Tgts & "通算成績番号" & TgtName & "=?") : SubValues.Add(XlsCrt.Cell("A1", 31, Row).Str)
                 Next
             Next
             Values.Add(gNo)

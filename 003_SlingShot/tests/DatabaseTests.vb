@@ -92,7 +92,7 @@ Public Class DatabaseTests
         Assert.Equal({"1", "2", "3", "0", "3", "5"}, Query(mdb, "SELECT 先攻チーム番号,後攻チーム番号,先１回,後１回,先合計,先安打 FROM 試合情報 WHERE 試合番号=1"))
         Assert.Equal({"先制"}, Query(mdb, "SELECT 戦評タイトル FROM 速報 WHERE 試合番号=1"))
         Assert.Equal({"1", "遊", "6", "山田太郎"}, Query(mdb, "SELECT 先攻チーム番号,先位置１,先背番号１,先氏名１ FROM Ｔ打順表 WHERE 試合番号=1"))
-        Assert.Equal({"101"}, Query(mdb, "SELECT 先ＩＤ１ FROM Ｔ打順表_SUB WHERE 試合番号=1"))
+        Assert.Equal({"101"}, Query(mdb, "SELECT 先通算成績番号１ FROM Ｔ打順表_SUB WHERE 試合番号=1"))
     End Sub
 
 End Class
