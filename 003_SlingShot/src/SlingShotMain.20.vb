@@ -92,10 +92,12 @@ Partial Public Class SlingShotMain
             {PName(InningTB)(UNCombo(InningTB, BIndex - 1).SelectedIndex, 0) & " *" & HitName(0, hKind - 1) & " (" & BallLabel.Text.Length.ToString & "-" & StrikeLabel.Text.Length.ToString & If(BCountLabel.Text = "0", "", "/" & BSF_CountUp(32, "").Split(CType(",", Char()))(1)) & ")"}, _
             {PName(InningTB)(UNCombo(InningTB, BIndex - 1).SelectedIndex, 4) & " " & HitName(1, hKind - 1) & " to * (" & BallLabel.Text.Length.ToString & "-" & StrikeLabel.Text.Length.ToString & If(BCountLabel.Text = "0", "", "/" & BSF_CountUp(32, "").Split(CType(",", Char()))(1)) & ")"}}
         ' The extra-base hit is counted for the batter, and a home run also for the pitcher (column 15,
-        ' 本塁打; the pitcher's columns 20 and 21 hold wins and losses). BoB(13) then counts the hit and
-        ' puts the batter on first like a single.
+        ' 本塁打; the pitcher's columns 20 and 21 hold wins and losses), and listed on the 速報 sheet
+        ' (Record4_Add kind 2 本, 3 三, 4 二). BoB(13) then counts the hit and puts the batter on first
+        ' like a single.
         intCountUp(InningTB, PlayerIndex(InningTB, BIndex, 1), Code, 1, False)
         If 24 = Code Then intCountUp(InningTB Xor 3, PlayerIndex(InningTB Xor 1, 0, 3), 15, 1, False)
+        Record4_Add(InningTB, (hKind + 1).ToString, PName(InningTB)(UNCombo(InningTB, BIndex - 1).SelectedIndex, 2), PName(InningTB)(UNCombo(InningTB, BIndex - 1).SelectedIndex, 0))
         BoB(13, False)
         ' The batter runner goes on base by base (2, 3 or 4 bases in all), pushing the runners
         ' ahead of him as BoB does; a runner pushed past third scores.
