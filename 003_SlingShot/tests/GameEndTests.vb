@@ -58,9 +58,14 @@ Public Class GameEndTests
         For Each f As String In {report, Path.ChangeExtension(report, ".pdf"), zip}
             File.Delete(f)
         Next
-        Dim main As SlingShot.SlingShotMain = GameStart.NewGame()
-        ' 試合終了です, 試合情報・記録４号を編集, 試合速報を作成, Windmillデータを保存 (No), 試合データを保存, 再起動 (No)
-        For Each a As DialogResult In {DialogResult.OK, DialogResult.Yes, DialogResult.Yes, DialogResult.No, DialogResult.Yes, DialogResult.No}
+        ' The stored line-up (as SmartOrderPC's 印刷２ leaves it) with officials, and the bench swapped:
+        ' 11 山本 (21), 12 吉田 (20); 副審１ in 試合情報
+        Dim main As SlingShot.SlingShotMain = GameStart.NewGame(
+            "UPDATE Ｔ打順表 SET 球場名='中央公園球場',球審='松本　健',球審仮名='マツモト ケン',放送員='森　優子',放送員仮名='モリ ユウコ'," &
+            "先氏名１２=先氏名１１,先背番号１２=先背番号１１,先仮名１２=先仮名１１,先氏名１１='山本　花子',先背番号１１='21',先仮名１１='ヤマモト ハナコ';" &
+            "UPDATE 試合情報 SET 副審１='木村　翔'")
+        ' 選手・守備交代, 試合終了です, 試合情報・記録４号を編集, 試合速報を作成, Windmillデータを保存 (No), 試合データを保存, 再起動 (No)
+        For Each a As DialogResult In {DialogResult.OK, DialogResult.OK, DialogResult.Yes, DialogResult.Yes, DialogResult.No, DialogResult.Yes, DialogResult.No}
             GameStart.Answers.Enqueue(a)
         Next
         ' GameInfo (OK), the file dialogs and FileModeSelect (ZIP)
@@ -68,16 +73,25 @@ Public Class GameEndTests
         answers.SaveNames.Enqueue(report)
         answers.SaveNames.Enqueue(zip)
 
-        ' 1回表: ボール、ストライク、左前安打、中飛三つ; 1回裏: 中飛三つ
+        ' 1回表: 代打 吉田 (20)、ボール、ストライク、本塁打（左翼）、中飛三つ; 1回裏: 中飛三つ
+        main.ComboBox00.SelectedIndex = main.ComboBox00.FindStringExact("20")
+        main.pComboBox00.Text = "H"
+        main.PHButtonA.PerformClick()
         Press(main.BallButtonA)
         Press(main.StrikeButtonA)
-        Press(main.Hit1BA)
+        Press(main.HomeRunA)
         Press(main.Label7)
+        Press(main.BNextA)
         For i As Integer = 1 To 6
             Press(main.Label8, MouseButtons.Right)
             Press(main.Out0A, y:=1)
             If main.BNextA.Enabled Then Press(main.BNextA)
-            If 3 = i Then Press(main.INextA)
+            If 3 = i Then
+                ' 選手・守備交代 (OK): 代打 goes to centre field
+                Press(main.INextA)
+                main.pComboBox00.Text = "8"
+                main.P_ChangeA.PerformClick()
+            End If
         Next
         ' 記録速報 and Play By Play as PDF into a folder (as its menu item does once a folder is chosen)
         Dim live As String = Path.Combine(Path.GetTempPath(), "SlingShotLive")
@@ -105,10 +119,10 @@ Public Class GameEndTests
         Assert.True(0 <= xls.SheetNo2("イニング記録"))
         xls.CloseBook(False)
 
-        ' 試合速報（xls と PDF）: チーム名、安打 1、投手
+        ' 試合速報（xls と PDF）: チーム名、投手、本塁打、アナウンス
         Assert.True(File.Exists(report))
         Dim text As String = PdfText(Path.ChangeExtension(report, ".pdf"))
-        For Each s As String In {"試合速報", "青空クラブ", "若葉ソフト", "小林", "中央公園球場", "第１日目"}
+        For Each s As String In {"試合速報", "青空クラブ", "若葉ソフト", "小林", "中央公園球場", "第１日目", "(本)", "吉田", "アナウンス"}
             Assert.Contains(s, text)
         Next
 
@@ -126,11 +140,15 @@ Public Class GameEndTests
             Next
         End Using
 
-        ' Windmill: 試合情報、選手成績（打者 4+3 打席、安打 1）、速報 1 行
+        ' Windmill: 試合情報（副審１ も）、選手成績（打者 4+3 打席、本塁打 1）、速報 1 行
         Dim db As String = Path.Combine(logPath, "WindmillData.mdb")
-        Assert.Equal("1|0|0|1|0", Scalar(db, "SELECT 先攻チーム番号||'|'||先合計||'|'||後合計||'|'||先安打||'|'||後安打 FROM 試合情報 WHERE 試合番号=1"))
-        Assert.Equal("7|1", Scalar(db, "SELECT SUM(打席数)||'|'||SUM(安打) FROM 選手成績 WHERE 試合番号=1 AND 区分=1"))
+        Assert.Equal("1|1|0|1|0|木村　翔", Scalar(db, "SELECT 先攻チーム番号||'|'||先合計||'|'||後合計||'|'||先安打||'|'||後安打||'|'||副審１ FROM 試合情報 WHERE 試合番号=1"))
+        Assert.Equal("7|1|1", Scalar(db, "SELECT SUM(打席数)||'|'||SUM(安打)||'|'||SUM(本塁打) FROM 選手成績 WHERE 試合番号=1 AND 区分=1"))
         Assert.Equal("1", Scalar(db, "SELECT COUNT(*) FROM 速報 WHERE 試合番号=1"))
+        ' 打順表: 仮名・審判・ＩＤ は残り、代打はベンチの自分の欄（12）に、通算成績番号はシートから
+        Assert.Equal("中央公園球場|モリ ユウコ|ヤマダ ハナコ|21|ヤマモト ハナコ|20|吉田　花子|ヨシダ ハナコ", Scalar(db,
+            "SELECT 球場名||'|'||放送員仮名||'|'||先仮名１||'|'||先背番号１１||'|'||先仮名１１||'|'||先背番号１２||'|'||先氏名１２||'|'||先仮名１２ FROM Ｔ打順表 WHERE 試合番号=1"))
+        Assert.Equal("1|01001|01011", Scalar(db, "SELECT 先ＩＤ１||'|'||先通算成績番号１||'|'||先通算成績番号１２ FROM Ｔ打順表_SUB WHERE 試合番号=1"))
     End Sub
 
     ''' <summary>
