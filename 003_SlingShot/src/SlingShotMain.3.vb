@@ -403,4 +403,12 @@ Partial Public Class SlingShotMain
 
     End Sub
 
+    ''' <summary>
+    ''' Only Alt+letter reaches the mnemonics (守備交代 (S), the menus), as on Windows. Mono hands a
+    ''' plain letter on to them even after KeyDown suppressed it, and a menu takes it without Alt.
+    ''' </summary>
+    Protected Overrides Function ProcessMnemonic(charCode As Char) As Boolean
+        Return (ModifierKeys And Keys.Alt) = Keys.Alt AndAlso MyBase.ProcessMnemonic(charCode)
+    End Function
+
 End Class

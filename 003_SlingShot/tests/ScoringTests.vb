@@ -59,6 +59,23 @@ Public Class ScoringTests
         Assert.Equal("ファウルボール", SlingShot.My.MyProject.Forms.SubForm.Label80.Text)
     End Sub
 
+    ' S, F and L as Mono's message loop hands them on: KeyDown, then the character to the focused
+    ' control, where mnemonics are looked up. After a fielding change 守備交代 (&S) stays enabled;
+    ' a plain S clicks it no more than F or L opens a menu.
+    <Fact>
+    Public Sub PlainLettersReachNoMnemonic()
+        f.pComboBox10.Text = "9"
+        f.pComboBox15.Text = "8"
+        f.P_ChangeA.PerformClick()
+        For Each key As Windows.Forms.Keys In {Windows.Forms.Keys.S, Windows.Forms.Keys.F, Windows.Forms.Keys.L}
+            GameStart.Press(key)
+            Dim focused As Control = If(f.ActiveControl, f)
+            focused.PreProcessControlMessage(Message.Create(focused.Handle, &H102, New IntPtr(AscW(LCase(key.ToString()))), IntPtr.Zero))
+        Next
+        Assert.Equal({"守備側交代", "ストライク", "ファウルボール"}, Logged())
+        Assert.False(f.MenuBar.Items.OfType(Of ToolStripMenuItem).Any(Function(m) m.DropDown.Visible))
+    End Sub
+
     <Fact>
     Public Sub HitsMoveRunnersAndScore()
         GameStart.Press(Windows.Forms.Keys.F2, Windows.Forms.Keys.N)
