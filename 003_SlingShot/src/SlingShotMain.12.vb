@@ -426,8 +426,9 @@ Partial Public Class SlingShotMain
         If e.KeyCode = Keys.Down Or e.KeyCode = Keys.Up Then e.Handled = True
         e.Handled = Game
     End Sub
-    Private Sub GameNoCombo_Enter(sender As Object, e As EventArgs) Handles GameNoCombo.Enter
-        GameNoCombo.Select(0, GameNoCombo.Text.Length)
+    Private Sub GameNoCombo_Enter(sender As Object, e As EventArgs) Handles GameNoCombo.Enter, pComboBox00.Enter, pComboBox01.Enter, pComboBox02.Enter, pComboBox03.Enter, pComboBox04.Enter, pComboBox05.Enter, pComboBox06.Enter, pComboBox07.Enter, pComboBox08.Enter, pComboBox09.Enter, pComboBox10.Enter, pComboBox11.Enter, pComboBox12.Enter, pComboBox13.Enter, pComboBox14.Enter, pComboBox15.Enter, pComboBox16.Enter, pComboBox17.Enter, pComboBox18.Enter, pComboBox19.Enter
+        Dim cb As ComboBox = CType(sender, ComboBox)
+        cb.Select(0, cb.Text.Length)
     End Sub
     Private Sub GameNoCombo_KeyPress(sender As Object, e As KeyPressEventArgs) Handles GameNoCombo.KeyPress
         ' 数字とBackSpaceのみ。Enterで入力した試合番号を選択する
