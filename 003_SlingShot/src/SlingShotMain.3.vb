@@ -404,8 +404,9 @@ Partial Public Class SlingShotMain
     End Sub
 
     ''' <summary>
-    ''' Only Alt+letter reaches the mnemonics (守備交代 (S), the menus), as on Windows. Mono hands a
-    ''' plain letter on to them even after KeyDown suppressed it, and a menu takes it without Alt.
+    ''' Only Alt+letter reaches the mnemonics. On Windows, KeyDown's SuppressKeyPress keeps a plain
+    ''' S, P, E or X from 守備交代 and the other buttons, and a menu takes a letter only with Alt;
+    ''' Mono hands the letter on to both.
     ''' </summary>
     Protected Overrides Function ProcessMnemonic(charCode As Char) As Boolean
         Return (ModifierKeys And Keys.Alt) = Keys.Alt AndAlso MyBase.ProcessMnemonic(charCode)
