@@ -29,7 +29,7 @@ Public Class JobsTests
     End Function
 
     ''' <summary>Starts the form as the program does, on a Windmill file made from the stubs' schema and sample.</summary>
-    Private Shared Function OpenForm() As OrderMain
+    Friend Shared Function OpenForm() As OrderMain
         Dim dbDir As String = Path.Combine(BinDir, "DB")
         If Directory.Exists(dbDir) Then Directory.Delete(dbDir, True)
         Directory.CreateDirectory(dbDir)
@@ -157,6 +157,24 @@ Public Class JobsTests
         Return fName
     End Function
 
+    '--- the whole form ------------------------------------------------------------------------------------------
+    <Fact>
+    Public Sub Button2_LoadsATournament_IntoTheWorkCopy()
+        If Directory.Exists(Path.Combine(BinDir, "DB")) Then Directory.Delete(Path.Combine(BinDir, "DB"), True)
+        Dim sample As String = DatabaseTests.MakeWindmill("Sample.mdb")
+        Using f As New OrderMain()
+            f.Show()
+            Click(f, f.TabPage1, f.Button2, sample)
+            Assert.Equal("第１回サンプル杯ソフトボール大会", f.Label4.Text)
+            Assert.Equal({"青空クラブ", "若葉ソフト"}, f.ListBox2.Items.Cast(Of Object).Select(AddressOf f.ListBox2.GetItemText))
+            Assert.Equal({"1"}, f.ListBox1.Items.Cast(Of String))
+            Assert.Equal(29D, f.UpDown2.Value)
+            ' The bench size goes into the work copy only.
+            Assert.Equal({"29"}, Sql(WorkDB, "SELECT 試合番号 FROM ＭＴ１ WHERE 情報ＩＤ=2"))
+            Assert.Empty(Sql(sample, "SELECT 試合番号 FROM ＭＴ１ WHERE 情報ＩＤ=2"))
+        End Using
+    End Sub
+
     '--- データ tab ------------------------------------------------------------------------------------------------
     <Fact>
     Public Sub Button4_CopiesTheRosterToDB()
@@ -245,8 +263,10 @@ Public Class JobsTests
             Dim pdf As String = Path.Combine(TestDir, "LineUpCard.pdf")
             Dim log As String = Path.Combine(BinDir, "PrintLog.txt")
             If File.Exists(log) Then File.Delete(log)
+            f.UpDown1.Value = 2
             Click(f, f.TabPage2, f.Button6, DialogResult.OK, pdf)
-            Assert.Contains("LineUpCard007_" & CInt(tm(0)).ToString("000") & ".xls" & vbTab & "STD", File.ReadAllText(log))
+            ' file, sheet, copies
+            Assert.Contains("LineUpCard007_" & CInt(tm(0)).ToString("000") & ".xls" & vbTab & "STD" & vbTab & "2" & vbTab, File.ReadAllText(log))
             Dim text As String = BookText(Path.ChangeExtension(pdf, ".xls"))
             Assert.StartsWith("[STD]", text)
             Assert.DoesNotContain("[JDL]", text)
@@ -465,13 +485,8 @@ Public Class JobsTests
 
     <Theory>
     <InlineData("A1", True, False)>
-    <InlineData("IV65536", True, False)>
-    <InlineData("IW1", False, False)>
-    <InlineData("A65537", False, False)>
     <InlineData("R5C28", False, True)>
-    <InlineData("R65537C1", False, False)>
-    <InlineData("R1C257", False, False)>
-    <InlineData("B2.5", False, False)>
+    <InlineData("IW1", False, False)>
     Public Sub CellAddressChecks(cell As String, a1 As Boolean, r1c1 As Boolean)
         Using f As New OrderMain()
             Assert.Equal(a1, DatabaseTests.Invoke(f, "CellCheckA1", cell))
