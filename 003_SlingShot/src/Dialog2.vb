@@ -17,12 +17,8 @@ Public Class Dialog2
     End Sub
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        ' 打者は必須（brSettingExe が打順番号として読む）。同じ打順は二か所に置けない
-        Dim aRunners() As String = {ComboBox1.Text, ComboBox2.Text, ComboBox3.Text, ComboBox4.Text}
-        For x As Integer = aRunners.GetLowerBound(0) To aRunners.GetUpperBound(0)
-            If "" <> aRunners(x) AndAlso Array.IndexOf(aRunners, aRunners(x)) <> x Then aRunners(0) = ""
-        Next
-        If "" = aRunners(0) Then
+        ' 打者は必須（brSettingExe が打順番号として読む）
+        If "" = ComboBox1.Text Then
             MessageBox.Show(Me, "打者・走者の打順を確認してください。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If

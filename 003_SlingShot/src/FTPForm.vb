@@ -44,10 +44,7 @@ Public Class FTPForm
             TextBox2.Text = .UserName
             TextBox3.Text = ""
             If "" <> .ServerPassWord Then
-                Try
-                    TextBox3.Text = Settings.DecryptString(.ServerPassWord, CryptKey, CryptSalt)
-                Catch ex As Exception
-                End Try
+                TextBox3.Text = Settings.DecryptString(.ServerPassWord, CryptKey, CryptSalt)
             End If
             CheckBox3.Checked = .ftpSSL
             CheckBox4.Checked = .ftpPASV
