@@ -53,12 +53,6 @@ Namespace ExcelStandIn
 
         Friend ReadOnly Items As New List(Of Workbook)
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return Items.Count
-            End Get
-        End Property
-
         Public Function Open(Filename As String, Optional UpdateLinks As Object = Nothing, Optional [ReadOnly] As Object = Nothing) As Workbook
             Dim book As New Workbook(Me, Path.GetFullPath(Filename))
             Items.Add(book)
@@ -98,12 +92,6 @@ Namespace ExcelStandIn
                 Book.Write(stream)
             End Using
         End Sub
-
-        Public ReadOnly Property Name As String
-            Get
-                Return Path.GetFileName(FullName)
-            End Get
-        End Property
 
         Public ReadOnly Property Worksheets As Sheets
             Get

@@ -96,10 +96,6 @@ Namespace Global.System.Data.OleDb
             Return CInt(Run(Function(c) c.ExecuteNonQuery()))
         End Function
 
-        Public Function ExecuteScalar() As Object
-            Return Run(Function(c) c.ExecuteScalar())
-        End Function
-
         Private Function Run(action As Func(Of SqliteCommand, Object)) As Object
             If Connection Is Nothing OrElse Connection.State <> ConnectionState.Open Then
                 Throw New InvalidOperationException("ExecuteNonQuery requires an open Connection.")
@@ -118,20 +114,8 @@ Namespace Global.System.Data.OleDb
             SelectCommand = New OleDbCommand(selectCommandText, selectConnection)
         End Sub
 
-        Public Sub New(selectCommand As OleDbCommand)
-            Me.SelectCommand = selectCommand
-        End Sub
-
         Public Function Fill(dataSet As DataSet, srcTable As String) As Integer
             Return Fill(Function(a) a.Fill(dataSet, srcTable))
-        End Function
-
-        Public Function Fill(dataSet As DataSet) As Integer
-            Return Fill(Function(a) a.Fill(dataSet))
-        End Function
-
-        Public Function Fill(dataTable As DataTable) As Integer
-            Return Fill(Function(a) a.Fill(dataTable))
         End Function
 
         ' Like OleDb's, Fill opens a closed connection and closes it again.
