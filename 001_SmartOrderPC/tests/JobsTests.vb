@@ -33,7 +33,7 @@ Public Class JobsTests
         Dim dbDir As String = Path.Combine(BinDir, "DB")
         If Directory.Exists(dbDir) Then Directory.Delete(dbDir, True)
         Directory.CreateDirectory(dbDir)
-        File.Copy(DatabaseTests.MakeWindmill("Jobs.mdb"), WorkDB)
+        File.Copy(MakeWindmill("Jobs.mdb"), WorkDB)
         If Directory.Exists(TestDir) Then Directory.Delete(TestDir, True)
         Directory.CreateDirectory(TestDir)
         Dim f As New OrderMain()
@@ -161,7 +161,7 @@ Public Class JobsTests
     <Fact>
     Public Sub Button2_LoadsATournament_IntoTheWorkCopy()
         If Directory.Exists(Path.Combine(BinDir, "DB")) Then Directory.Delete(Path.Combine(BinDir, "DB"), True)
-        Dim sample As String = DatabaseTests.MakeWindmill("Sample.mdb")
+        Dim sample As String = MakeWindmill("Sample.mdb")
         Using f As New OrderMain()
             f.Show()
             Click(f, f.TabPage1, f.Button2, sample)
@@ -351,7 +351,7 @@ Public Class JobsTests
             Directory.CreateDirectory(game)
             f.ListBox1.SelectedIndex = 0
             Click(f, f.TabPage1, f.CreateButton, Path.Combine(game, "OrderList1.csv"), DialogResult.OK)
-            File.Copy(DatabaseTests.MakeWindmill("Transfer.mdb"), Path.Combine(game, "WindmillData.mdb"))
+            File.Copy(MakeWindmill("Transfer.mdb"), Path.Combine(game, "WindmillData.mdb"))
             Dim day As String = New Date(2024, 5, 3).ToShortDateString()
             Dim tm = Teams()
             Dim p0 = Players(tm(0)(0))(0)

@@ -158,8 +158,8 @@ Public Class GameEndTests
     ''' </summary>
     <Fact>
     Public Sub DbCopyFillsTheSavedFileFromTheTableList()
-        Dim source As String = GameStart.MakeWindmill("SlingShotCopySource.mdb")
-        Dim target As String = GameStart.MakeWindmill("SlingShotCopyTarget.mdb")
+        Dim source As String = MakeWindmill("SlingShotCopySource.mdb")
+        Dim target As String = MakeWindmill("SlingShotCopyTarget.mdb")
         Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & source), cmd As New Mono.Data.Sqlite.SqliteCommand(
             "INSERT INTO 選手成績 (選手名,打席数,盗塁,区分,試合番号) VALUES ('山田　花子',3,0,1,1),('佐藤　花子',0,0,1,1),('小林　花子',0,1,2,1)", cn)
             cn.Open()

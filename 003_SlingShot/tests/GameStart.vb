@@ -30,21 +30,6 @@ Friend Module GameStart
         End Get
     End Property
 
-    ' A Windmill file made from stubs/windmill-schema.sql and stubs/windmill-sample.sql.
-    Friend Function MakeWindmill(name As String) As String
-        Dim file As String = Path.Combine(Path.GetTempPath(), name)
-        IO.File.Delete(file)
-        Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & file & ";Version=3")
-            cn.Open()
-            For Each script As String In {"windmill-schema.sql", "windmill-sample.sql"}
-                Using cmd As New Mono.Data.Sqlite.SqliteCommand(IO.File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, script)), cn)
-                    cmd.ExecuteNonQuery()
-                End Using
-            Next
-        End Using
-        Return file
-    End Function
-
     ' setUp: SQL run on the Windmill file first (e.g. the game's own settings); start: False stops
     ' before 試合開始.
     Friend Function NewGame(Optional setUp As String = "", Optional start As Boolean = True) As SlingShotMain

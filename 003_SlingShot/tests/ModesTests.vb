@@ -136,7 +136,7 @@ Public Class ModesTests
     <Fact>
     Public Sub TransferIntoSecondWindmill()
         Dim zip As String = FinishedGame()
-        Dim second As String = GameStart.MakeWindmill("ModesSecond.mdb")
+        Dim second As String = MakeWindmill("ModesSecond.mdb")
         Dim main As SlingShot.SlingShotMain = SlingShot.My.MyProject.Forms.SlingShotMain
         Directory.CreateDirectory(GameStart.LogPath)
         SetField(main, "LogPath", GameStart.LogPath)
