@@ -110,8 +110,7 @@ Public Class FTPForm
     '転送
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Try
-            Dim n As Integer = Upload_Files()
-            MessageBox.Show(Me, n.ToString & " ファイルを転送しました。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show(Me, Upload_Files().ToString & " ファイルを転送しました。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As Exception
             MessageBox.Show(Me, ex.Message, "FTP転送エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -146,8 +146,7 @@ Partial Public Class GameInfo
         If sw AndAlso 0 < myCols.Tables(myTable).Rows.Count Then
             With myCols.Tables(myTable)
                 If Not IsDBNull(.Rows(0).Item("試合日")) Then
-                    Dim d1 As Date = CType(.Rows(0).Item("試合日"), Date)
-                    Me.Label27.Text = Format$(d1, "yyyy/M/d")
+                    Me.Label27.Text = Format$(CType(.Rows(0).Item("試合日"), Date), "yyyy/M/d")
                 End If
                 Me.Team0Label.Text = .Rows(0).Item("先攻チーム番号").ToString
                 Me.Team1Label.Text = .Rows(0).Item("後攻チーム番号").ToString
@@ -156,20 +155,16 @@ Partial Public Class GameInfo
                 End If
 
                 If Not IsDBNull(.Rows(0).Item("開始時間")) Then
-                    Dim d1 As Date = CType(.Rows(0).Item("開始時間"), Date)
-                    Me.Label28.Text = Format$(d1, "H:mm")
+                    Me.Label28.Text = Format$(CType(.Rows(0).Item("開始時間"), Date), "H:mm")
                 End If
                 If Not IsDBNull(.Rows(0).Item("終了時間")) Then
-                    Dim d1 As Date = CType(.Rows(0).Item("終了時間"), Date)
-                    Me.Label29.Text = Format$(d1, "H:mm")
+                    Me.Label29.Text = Format$(CType(.Rows(0).Item("終了時間"), Date), "H:mm")
                 End If
                 If Not IsDBNull(.Rows(0).Item("中断時間")) Then
-                    Dim d1 As Date = CType(.Rows(0).Item("中断時間"), Date)
-                    Me.Label30.Text = Format$(d1, "H:mm")
+                    Me.Label30.Text = Format$(CType(.Rows(0).Item("中断時間"), Date), "H:mm")
                 End If
                 If Not IsDBNull(.Rows(0).Item("試合時間")) Then
-                    Dim d1 As Date = CType(.Rows(0).Item("試合時間"), Date)
-                    Me.Label31.Text = Format$(d1, "H:mm")
+                    Me.Label31.Text = Format$(CType(.Rows(0).Item("試合時間"), Date), "H:mm")
                 End If
 
                 If Not IsDBNull(.Rows(0).Item("試合タイブレーカー")) Then
@@ -315,9 +310,8 @@ Partial Public Class GameInfo
         Next
 
         If Not IsDBNull(myDT.Rows(0).Item("先合計")) Then
-            Dim n As Decimal = CType(myDT.Rows(0).Item("先合計"), Decimal)
             ' Value throws if the stored number lies outside the control's Minimum and Maximum.
-            Me.NumericUpDown1.Value = n
+            Me.NumericUpDown1.Value = CType(myDT.Rows(0).Item("先合計"), Decimal)
         Else
             Me.NumericUpDown1.Value = 0
         End If

@@ -85,8 +85,7 @@ Module IconModule
             ' string, which is read here while the callback runs.
             d.IsID = (lpszName.ToInt32 And &HFFFF0000) = 0
             If Not d.IsID Then
-                Dim str As String = Marshal.PtrToStringAnsi(lpszName)
-                d.Name = str
+                d.Name = Marshal.PtrToStringAnsi(lpszName)
             Else
                 d.ID = CUInt(lpszName.ToInt32 And &HFFFF)
             End If

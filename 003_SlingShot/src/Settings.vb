@@ -209,8 +209,7 @@ Public Class Settings
         ' For example, an exe in C:\App gives C:\App\FTP\FTPSetting.config.
         AppDataPath = System.IO.Path.Combine(directoryPath, "FTP")
         '次に、ファイル設定パスを格納する
-        Dim filePath As String = System.IO.Path.Combine(AppDataPath, SettingFileName)
-        Return filePath
+        Return System.IO.Path.Combine(AppDataPath, SettingFileName)
     End Function
 
     ''' <summary>
