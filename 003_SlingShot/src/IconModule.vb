@@ -102,7 +102,7 @@ Module IconModule
     ''' ID 4.
     ''' </summary>
     Public Function MyExtractIcon(ByVal PathName As String, ByVal IndexOrID As Integer, ByVal SmallIcon As Boolean) As IntPtr
-        Dim hInst = LoadLibraryEx(PathName, CType(Nothing, IntPtr), RT_RCDATA)
+        Dim hInst = LoadLibraryEx(PathName, CType(Nothing, IntPtr), LOAD_LIBRARY_AS_DATAFILE Or LOAD_WITH_ALTERED_SEARCH_PATH)
         Const RT_GROUP_ICON As Integer = RT_ICON + 11
         If hInst = CType(Nothing, IntPtr) Then Return CType(Nothing, IntPtr)
 
