@@ -31,7 +31,7 @@ namespace JalvoRia.ExcelCreator.Html
 				index = extended.Index;
 
 			// 64 と 0x7FFF は自動の色
-			if (index == HSSFColor.Automatic.Index || index == 0x7FFF || index == 0)
+			if (index == HSSFColor.Automatic.Index || index == (int)xlColor.Auto || index == 0)
 				return Auto;
 
 			HSSFWorkbook hssf = workbook as HSSFWorkbook;
