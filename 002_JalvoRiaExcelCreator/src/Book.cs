@@ -130,8 +130,7 @@ namespace JalvoRia.ExcelCreator
 				return cell.StringCellValue;
 			case CellType.Numeric:
 				if (cell.CellType == CellType.Formula) {
-					double d = cell.NumericCellValue;
-					return DateUtil.IsCellDateFormatted(cell) ? cell.DateCellValue.ToString() : d.ToString(CultureInfo.CurrentCulture);
+					return DateUtil.IsCellDateFormatted(cell) ? cell.DateCellValue.ToString() : cell.NumericCellValue.ToString(CultureInfo.CurrentCulture);
 				}
 				return formatter.FormatCellValue(cell);
 			case CellType.Boolean:
