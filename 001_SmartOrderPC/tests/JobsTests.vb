@@ -454,10 +454,10 @@ Public Class JobsTests
         Using f = OpenForm()
             Click(f, f.TabPage2, f.Button1, OrderFile(7, Teams()(0)(0), cup:="別の大会"))
             Dialogs(DialogResult.OK)
-            Assert.Equal(0, DatabaseTests.Invoke(f, "PutOrder", 0, 16))       ' 大会名が違います。
+            Assert.Equal(0, PrivateMethod.Invoke(f, "PutOrder", 0, 16))       ' 大会名が違います。
             File.WriteAllText(Path.Combine(WorkFolder, "OrderA.csv"), "a,b,TeamList,0" & vbLf)
             Dialogs(DialogResult.OK)
-            Assert.Equal(0, DatabaseTests.Invoke(f, "PutOrder", 0, 16))       ' 読込みできません。
+            Assert.Equal(0, PrivateMethod.Invoke(f, "PutOrder", 0, 16))       ' 読込みできません。
         End Using
     End Sub
 
@@ -494,9 +494,9 @@ Public Class JobsTests
     <InlineData("IW1", False, False)>
     Public Sub CellAddressChecks(cell As String, a1 As Boolean, r1c1 As Boolean)
         Using f As New OrderMain()
-            Assert.Equal(a1, DatabaseTests.Invoke(f, "CellCheckA1", cell))
-            Assert.Equal(r1c1, DatabaseTests.Invoke(f, "CellCheckR1C1", cell))
-            If r1c1 Then Assert.Equal("AB5", DatabaseTests.Invoke(f, "ConvertR1C1ToA1", cell))
+            Assert.Equal(a1, PrivateMethod.Invoke(f, "CellCheckA1", cell))
+            Assert.Equal(r1c1, PrivateMethod.Invoke(f, "CellCheckR1C1", cell))
+            If r1c1 Then Assert.Equal("AB5", PrivateMethod.Invoke(f, "ConvertR1C1ToA1", cell))
         End Using
     End Sub
 End Class
