@@ -397,8 +397,7 @@ Partial Public Class SlingShotMain
 
         intCountUp(InningTB, PlayerIndex(InningTB, zUNo, 1), 13, 1, False)
         intCountUp(InningTB Xor 3, PlayerIndex(InningTB Xor 1, 0, 3), 7, 1, False)
-        ' WM_SETTINGCHANGE is &H1A, so this adds to column 26 of the pitcher row.
-        PitchersData(WM_SETTINGCHANGE, InningTB Xor 1, 1)
+        PitchersData(26, InningTB Xor 1, 1)
         H_ECountup(InningTB, 0)
         At_Bats(True, 13, 0, 0, 0)
     End Sub
@@ -513,7 +512,7 @@ Partial Public Class SlingShotMain
 
         Select Case xHCode
             Case 13
-                PitchersData(WM_SETTINGCHANGE, InningTB Xor 1, 1)
+                PitchersData(26, InningTB Xor 1, 1)
             Case 18
                 PitchersData(27, InningTB Xor 1, 1, xPos)
             Case 19

@@ -65,7 +65,7 @@ Partial Public Class SlingShotMain
     End Sub
 
     Private Sub Hit2B_Click(sender As Object, e As EventArgs) Handles Hit2BA.Click
-        LongHits(WM_SETTINGCHANGE)
+        LongHits(26)
     End Sub
 
     Private Sub Hit3B_Click(sender As Object, e As EventArgs) Handles Hit3BA.Click
@@ -417,7 +417,7 @@ Partial Public Class SlingShotMain
 
         PlayIndex += 1
         Dim TempStr() As String = New String() {}
-        XUndone(0, PlayIndex, "次のイニング", WM_SETTINGCHANGE, ParId, TempStr, True)
+        XUndone(0, PlayIndex, "次のイニング", 26, ParId, TempStr, True)
         Create_PlayByPlay(True, 1, PlayIndex, 0, "", "")
         ' InningStart may return an empty array. Row 0 holds Japanese lines and row 1 English.
         If 0 < Str.Length Then

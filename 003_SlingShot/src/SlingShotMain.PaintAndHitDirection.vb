@@ -529,7 +529,7 @@ Partial Public Class SlingShotMain
         ' Bits 16 and up of hitDir hold the play index this hit belongs to. This is only valid
         ' while hitDir >= 0.
         ActRecord = hitDir \ 65536
-        Code = 1024 * ((hitDir And HWND_BROADCAST) \ 256)
+        Code = 1024 * ((hitDir And &HFFFF) \ 256)
         ' Setting hitDir to -1 ends direction-picking mode. MouseMove and MouseDown test hitDir >=
         ' 0.
         hitDir = -1

@@ -18,8 +18,7 @@ Partial Public Class SlingShotMain
     ''' </summary>
     Private Function ButtonCheck(ByVal intBcode As Integer, ByVal intOpt As Integer) As Boolean
         Select Case intBcode
-            ' WM_SETTINGCHANGE is 26, so this range covers CmdButton 21 to 26.
-            Case 0 To 6, 14 To 19, 21 To WM_SETTINGCHANGE
+            Case 0 To 6, 14 To 19, 21 To 26
                 ButtonCheck = CmdButton(intBcode).Enabled
 
             Case 7
@@ -129,7 +128,7 @@ Partial Public Class SlingShotMain
                 XlsCrt.Cell("A1", 1, RowNo(Page)).Long = 0      ' 三振
                 XlsCrt.Cell("A1", 2, RowNo(Page)).Long = 0     ' 失策
                 XlsCrt.Cell("A1", 3, RowNo(Page)).Long = 0     ' 合計塁打
-                For i = 11 To WM_SETTINGCHANGE
+                For i = 11 To 26
                     XlsCrt.Cell("A1", i, RowNo(Page)).Long = 0
                 Next
                 XlsCrt.Cell("A1", 63, RowNo(Page)).Str = DefP
@@ -349,7 +348,7 @@ Partial Public Class SlingShotMain
                     Next
                     XlsCrt.Cell("A1", 7, RecRow).Long = 0     ' 合計塁打
                     XlsCrt.Cell("A1", 8, RecRow).Long = 0
-                    For i = 11 To WM_SETTINGCHANGE
+                    For i = 11 To 26
                         XlsCrt.Cell("A1", i, RecRow).Long = 0
                     Next
                 End If

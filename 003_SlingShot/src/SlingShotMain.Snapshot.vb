@@ -159,7 +159,7 @@ Partial Public Class SlingShotMain
                 XlsCrt.Cell("A1", 1, 13 + j).Long = InnData(j)
             Next
             For j = ResponP.GetLowerBound(0) To ResponP.GetUpperBound(0)
-                XlsCrt.Cell("A1", WM_SETTINGCHANGE, j + 1).Long = ResponP(j)
+                XlsCrt.Cell("A1", 26, j + 1).Long = ResponP(j)
             Next
             XlsCrt.Cell("A1", 30, 5).Long = PitchNum.Length
             For j = PitchNum.GetLowerBound(1) To PitchNum.GetUpperBound(1)
@@ -301,7 +301,7 @@ Partial Public Class SlingShotMain
                 InnData(j) = XlsCrt.Cell("A1", 1, 13 + j).Long
             Next
             For j = ResponP.GetLowerBound(0) To ResponP.GetUpperBound(0)
-                ResponP(j) = XlsCrt.Cell("A1", WM_SETTINGCHANGE, j + 1).Long
+                ResponP(j) = XlsCrt.Cell("A1", 26, j + 1).Long
             Next
             j = XlsCrt.Cell("A1", 30, 5).Long
             ' PitchNum keeps its current first bound, and the saved total is divided by 4, so the
