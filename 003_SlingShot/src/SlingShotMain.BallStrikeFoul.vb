@@ -209,17 +209,17 @@ Partial Public Class SlingShotMain
                 ' the pitch flag 1. Other buttons only blink.
                 If (1 = ClickMode AndAlso My.Computer.Keyboard.ShiftKeyDown) OrElse (2 = ClickMode AndAlso 1 = ButtonCode) Then
                     pbFlag = 1
-                    bFlag = 0 = (DataVer And &H4)
+                    bFlag = 0 = (DataVer And R2024)
                 End If
             Case MouseButtons.Right
                 pbFlag = 1
-                bFlag = 0 = (DataVer And &H4)
+                bFlag = 0 = (DataVer And R2024)
             Case Else
                 bFlag = True
         End Select
         ' Without DataVer bit 4, a flagged pitch and a fourth ball are both refused here with a
         ' blink.
-        If 0 = (DataVer And &H4) Then bFlag = bFlag Or 3 <= BallLabel.Text.Length
+        If 0 = (DataVer And R2024) Then bFlag = bFlag Or 3 <= BallLabel.Text.Length
 
         If bFlag Then
             Blink_Button(BallButtonA)
@@ -231,7 +231,7 @@ Partial Public Class SlingShotMain
     Private Sub Ball_Excec(ByVal pbFlag As Integer)
         bCountFlag = 0 = pbFlag
         ' With DataVer bit 4, a flagged fourth ball becomes a walk at once.
-        If 0 <> (DataVer And &H4) And 1 = pbFlag And 3 <= BallLabel.Text.Length Then
+        If 0 <> (DataVer And R2024) And 1 = pbFlag And 3 <= BallLabel.Text.Length Then
             BaseOnBalls(pbFlag * 8, True)
         Else
 
@@ -290,7 +290,7 @@ Partial Public Class SlingShotMain
 
         End If
 
-        If 0 = (DataVer And &H1) Then
+        If 0 = (DataVer And R2020) Then
             bCountUp(1, False)
         Else
             ' With DataVer bit 1 set, an intentional walk adds no pitch and tallies the walk
@@ -566,7 +566,7 @@ Partial Public Class SlingShotMain
         bCountFlag = 0 = psFlag
 
         ' With DataVer bit 4, a flagged third strike records the out and the strikeout at once.
-        If 0 <> (DataVer And &H4) And 1 = psFlag And 2 <= StrikeLabel.Text.Length Then
+        If 0 <> (DataVer And R2024) And 1 = psFlag And 2 <= StrikeLabel.Text.Length Then
             OutCheck(8, "", True)
             OutCheck(2, "2", True)
             Kill_Exec(0 Or psFlag * 8, False)
@@ -590,15 +590,15 @@ Partial Public Class SlingShotMain
             Case MouseButtons.Left
                 If (1 = ClickMode AndAlso My.Computer.Keyboard.ShiftKeyDown) OrElse (2 = ClickMode AndAlso 1 = ButtonCode) Then
                     psFlag = 1
-                    bFlag = 0 = (DataVer And &H4)
+                    bFlag = 0 = (DataVer And R2024)
                 End If
             Case MouseButtons.Right
                 psFlag = 1
-                bFlag = 0 = (DataVer And &H4)
+                bFlag = 0 = (DataVer And R2024)
             Case Else
                 bFlag = True
         End Select
-        If 0 = (DataVer And &H4) Then bFlag = bFlag Or 2 <= StrikeLabel.Text.Length
+        If 0 = (DataVer And R2024) Then bFlag = bFlag Or 2 <= StrikeLabel.Text.Length
 
         If bFlag Then
             Blink_Button(StrikeButtonA)

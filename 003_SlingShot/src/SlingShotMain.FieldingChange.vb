@@ -174,7 +174,7 @@ Partial Public Class SlingShotMain
 
         ' Modifier rules apply only when bit 2 of DataVer is set. Otherwise every click goes
         ' through with BFlag 0.
-        If 0 <> (DataVer And &H2) Then
+        If 0 <> (DataVer And R2023) Then
             BFlag = 0
             If (e.Button And Windows.Forms.MouseButtons.Left) = Windows.Forms.MouseButtons.Left Then
                 ' ClickMode 1 reads Shift and Ctrl. ClickMode 2 reads ButtonCode 1 and 2 instead.

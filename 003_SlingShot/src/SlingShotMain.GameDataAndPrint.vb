@@ -686,7 +686,7 @@ Partial Public Class SlingShotMain
         StrikeLabel.Text = New String("●"c, If(2 < C4, 2, C4))
         ' With DataVer bit &H4 set, the buttons stay enabled past three balls or two strikes.
         ' KillA follows the strike count either way.
-        If (DataVer And &H4) = 0 Then
+        If (DataVer And R2024) = 0 Then
             BallButtonA.CtmEnabled = 3 > C3
             StrikeButtonA.CtmEnabled = 2 > C4
         End If

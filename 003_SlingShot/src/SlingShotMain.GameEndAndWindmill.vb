@@ -694,7 +694,7 @@ Partial Public Class SlingShotMain
 
             Dim datFlg As Boolean
             datFlg = True
-            If 0 = DataVer Then
+            If R2019 = DataVer Then
                 ' For DataVer 0 a row is listed only when column 22 is positive, or it is a type
                 ' "0" row with column 5 equal to 1 and its team count positive.
                 datFlg = 0 < XlsCrt.Cell("A1", 22, ix2).Long OrElse

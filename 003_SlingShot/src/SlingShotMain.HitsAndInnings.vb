@@ -143,7 +143,7 @@ Partial Public Class SlingShotMain
     Private Sub StrikeLabel_TextChanged(sender As Object, e As EventArgs)
         ' Bit 4 of DataVer enables the right-click penalty strike. Once two strike marks are
         ' shown, only the penalty entry is offered.
-        If (DataVer And 4) = 0 Then
+        If (DataVer And R2024) = 0 Then
             ToolTip1.SetToolTip(StrikeButtonA, "左：ストライク")
         ElseIf 2 > StrikeLabel.Text.Length Then
             ToolTip1.SetToolTip(StrikeButtonA, "左：ストライク" & Chr(13) & Chr(10) & "右：ペナルティストライク")
@@ -453,7 +453,7 @@ Partial Public Class SlingShotMain
             BallButtonA.CtmEnabled = False
             StrikeButtonA.CtmEnabled = False
         Else
-            If 0 = (DataVer And 4) Then
+            If 0 = (DataVer And R2024) Then
                 IPButtonA.CtmEnabled = True
             Else
                 IPButtonA.CtmEnabled = RunnerCheck()

@@ -104,12 +104,12 @@ Partial Public Class SlingShotMain
 
                 ' With bit 2 of DataVer clear, T and C both call TempolaryRunner23(0, 0) whatever
                 ' the modifier.
-                If (DataVer And 2) = 0 Then
+                If (DataVer And R2023) = 0 Then
                     TempolaryRunner23(0, 0)
 
                 Else
                     ' Bit 2 is set here, so the second argument is always Modify, which is 0 or 1.
-                    TempolaryRunner23(If(e.KeyCode = Keys.T, 0, 1), If((DataVer And 2) = 0, 0, Modify))
+                    TempolaryRunner23(If(e.KeyCode = Keys.T, 0, 1), If((DataVer And R2023) = 0, 0, Modify))
 
                 End If
             End If
@@ -261,7 +261,7 @@ Partial Public Class SlingShotMain
 
                     Case 1
                         ' Bit 4 of DataVer enables the Shift variants of B and S.
-                        If (DataVer And 4) <> 0 Then
+                        If (DataVer And R2024) <> 0 Then
                             Ball_Excec(1)
 
                         End If
@@ -282,7 +282,7 @@ Partial Public Class SlingShotMain
                     e.SuppressKeyPress = True
 
                 Case 1
-                    If (DataVer And 4) <> 0 _
+                    If (DataVer And R2024) <> 0 _
                     And StrikeButtonA.Enabled = True Then
                         Strike_Exec(1)
                     End If

@@ -25,12 +25,12 @@ Partial Public Class SlingShotMain
         FoulButtonA.CtmEnabled = True
         ' When bit 4 of DataVer is clear, IP is always available; when it is set, IP needs a
         ' runner on base.
-        If (DataVer And 4) = 0 Then
+        If (DataVer And R2024) = 0 Then
             IPButtonA.CtmEnabled = True
         Else
             IPButtonA.CtmEnabled = RunnerCheck()
         End If
-        If (DataVer And 4) = 0 Then
+        If (DataVer And R2024) = 0 Then
             IPButtonA.CtmEnabled = True
         Else
             IPButtonA.CtmEnabled = RunnerCheck()

@@ -11,9 +11,9 @@ Partial Public Class SlingShotMain
 
         XlsCrt.Pdf.EmbedFonts = {"*"}
 
-        DataVer = If(Now < CDate("2020/4/1"), 0, 1) 'データバージョン(0～)
-        If Now > CDate("2023/4/1") Then DataVer = DataVer Or 2
-        If Now > CDate("2024/4/1") Then DataVer = DataVer Or 4
+        DataVer = If(Now < CDate("2020/4/1"), R2019, R2020) 'データバージョン(0～)
+        If Now > CDate("2023/4/1") Then DataVer = DataVer Or R2023
+        If Now > CDate("2024/4/1") Then DataVer = DataVer Or R2024
 
         MaximizeBox = False
         Label117.Text = My.Application.Info.Copyright
@@ -431,7 +431,7 @@ NEW_Game:
         TableLayoutPanel15.Enabled = False
         TRButtonA1.CtmEnabled = False
         TRButtonA2.CtmEnabled = False
-        TableLayoutPanel18.Visible = ((DataVer And 2) <> 0)
+        TableLayoutPanel18.Visible = ((DataVer And R2023) <> 0)
         SubForm.Label80.Text = ""
 
         GameEnd.Enabled = False

@@ -433,7 +433,7 @@ Partial Public Class SlingShotMain
         WPcheck1()
 
         ' The right-click penalty ball is listed only when bit 2 of DataVer is set.
-        If 0 = (DataVer And &H4) Then
+        If 0 = (DataVer And R2024) Then
             ToolTip1.SetToolTip(BallButtonA, "左：ボール")
         Else
             If BallLabel.Text.Length < 3 Then

@@ -246,7 +246,7 @@ Partial Public Class SlingShotMain
                         ' value unless the logged delay parses.
                         My.Forms.GameInfo.NumericUpDown1.Value = delay
                         Dim startMode As Integer = 0
-                        DataVer = 0
+                        DataVer = R2019
                         If 0 < strData.Length Then
                             If Not Integer.TryParse(strData(0), version) Then
                                 version = 0

@@ -250,7 +250,7 @@ Partial Public Class SlingShotMain
                         RArray(pchindex, 1) = "：" & PosiArray(IValue) & " ＃" & StrConv(UNCombo(InningTB, RorderF - 1).Text, VbStrConv.Wide, 0) & " ⇒ ＴＲ ＃"
                         pchindex += 1
                     End If
-                    If "1" = Order_Posi(InningTB, RorderF - 1) AndAlso (DataVer And 2) <> 0 Then
+                    If "1" = Order_Posi(InningTB, RorderF - 1) AndAlso (DataVer And R2023) <> 0 Then
                         If (TRpitcher And 15) <> RorderF Then
                             RArray(pchindex, 0) = "1"
                             RArray(pchindex, 1) = "：" & PosiArray(IValue) & " ＃" & StrConv(UNCombo(InningTB, RorderF - 1).Text, VbStrConv.Wide, 0) & " ⇒ ＴＲ ＃"
@@ -268,7 +268,7 @@ Partial Public Class SlingShotMain
             ToolTip1.SetToolTip(TRButtons(IValue), ttmsg)
             ' The second tooltip line appears only for position "2" runners under DataVer bit 2,
             ' and only when getTR(1) picks someone different.
-            If "2" = RArray(IValue, 0) AndAlso (DataVer And 2) <> 0 Then
+            If "2" = RArray(IValue, 0) AndAlso (DataVer And R2023) <> 0 Then
                 Dim TRTgt2 As Integer = getTR(1)
                 If TRTgt <> TRTgt2 Then
                     ToolTip1.SetToolTip(TRButtons(IValue), ttmsg & vbCrLf & "右" & RArray(IValue, 1) & StrConv(UNCombo(InningTB, TRTgt2 - 1).Text, VbStrConv.Wide, 0))
@@ -338,7 +338,7 @@ Partial Public Class SlingShotMain
                 For RunnerIndex = Runner.GetUpperBound(1) To Runner.GetLowerBound(1) + 1 Step -1
                     If Integer.TryParse(Runner(InningTB, RunnerIndex).Text, valueStat) Then
                         If "2" = Order_Posi(InningTB, valueStat - 1) Then Exit For
-                        If (TRpitcher And 15) <> valueStat AndAlso (DataVer And 2) <> 0 AndAlso "1" = Order_Posi(InningTB, valueStat - 1) Then
+                        If (TRpitcher And 15) <> valueStat AndAlso (DataVer And R2023) <> 0 AndAlso "1" = Order_Posi(InningTB, valueStat - 1) Then
                             typeTR = True : Exit For
                         End If
                     End If
@@ -353,7 +353,7 @@ Partial Public Class SlingShotMain
                 For RunnerIndex = Runner.GetLowerBound(1) + 1 To Runner.GetUpperBound(1)
                     If Integer.TryParse(Runner(InningTB, RunnerIndex).Text, valueStat) Then
                         If "2" = Order_Posi(InningTB, valueStat - 1) Then Exit For
-                        If (TRpitcher And 15) <> valueStat AndAlso (DataVer And 2) <> 0 AndAlso "1" = Order_Posi(InningTB, valueStat - 1) Then
+                        If (TRpitcher And 15) <> valueStat AndAlso (DataVer And R2023) <> 0 AndAlso "1" = Order_Posi(InningTB, valueStat - 1) Then
                             typeTR = True : Exit For
                         End If
                     End If

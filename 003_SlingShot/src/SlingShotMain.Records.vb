@@ -450,7 +450,7 @@ Partial Public Class SlingShotMain
             Dim ix As Integer = 0
             ' 球団のゲーム数
             CloseIp(ShIx And 1) = XlsCrt.Cell("A1", 4, 1).Long + XlsCrt.Cell("A1", 19, 1).Long
-            If 0 = (DataVer And 0) Then
+            If 0 = (DataVer And R2019) Then
                 ' Walks upward so RowDelete never shifts a row that is still to be checked.
                 For j = RowNo(ShIx) To 1 Step -1
                     If (0 = XlsCrt.Cell("A1", 4, j).Long AndAlso

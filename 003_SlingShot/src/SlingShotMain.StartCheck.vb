@@ -20,7 +20,7 @@ Partial Public Class SlingShotMain
             MessageBox.Show(Me, "試合番号を設定してください", "SlingShot", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
-        TableLayoutPanel18.Visible = ((DataVer And 2) <> 0)
+        TableLayoutPanel18.Visible = ((DataVer And R2023) <> 0)
         TRButtonA1.CtmEnabled = False
         TRButtonA2.CtmEnabled = False
         OutLabel.Visible = False

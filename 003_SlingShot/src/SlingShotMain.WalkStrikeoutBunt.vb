@@ -155,7 +155,7 @@ Partial Public Class SlingShotMain
             End If
             ' 3 - length is the number of balls short of three, so 1 ball gives 2. This runs
             ' before BallLabel is read into PName.
-            If (DataVer And 1) = 0 Then
+            If (DataVer And R2020) = 0 Then
                 bCountUp(3 - BallLabel.Text.Length, False)
             End If
             PName = " 故意四球 (" & BallLabel.Text.Length.ToString & "-" &
