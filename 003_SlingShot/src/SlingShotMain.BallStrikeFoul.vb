@@ -52,7 +52,7 @@ Partial Public Class SlingShotMain
             zValue = (If(MnuPaperA4V.Checked, 297, 210) - 13 - 9) / 25.4 * 72 * If(MnuPaperA4V.Checked, 0.94, 0.96)
             XlsCrt.SheetNo = XlsCrt.SheetNo2(bkSheet(ix))
 
-            xMaxend = XlsCrt.GetMaxData(CType(0, MaxEndPoint)).Y
+            xMaxend = XlsCrt.GetMaxData(MaxEndPoint.MaxPoint).Y
             ' Old breaks are cleared first so a rerun does not leave breaks at earlier positions.
             For xIndex As Integer = 0 To xMaxend
                 XlsCrt.Cell("A1", 3, xIndex + 1).Break = False

@@ -622,7 +622,7 @@ Partial Public Class SlingShotMain
         For i As Integer = 0 To SheetNo.GetUpperBound(0)
             XlsCrt.SheetNo = SheetNo(i)
             ' RowNo holds each sheet's last used row as read when the book is opened.
-            RowNo(i) = XlsCrt.GetMaxData(CType(0, MaxEndPoint)).Y
+            RowNo(i) = XlsCrt.GetMaxData(MaxEndPoint.MaxPoint).Y
         Next
         XlsCrt.SheetNo = SheetNo(5)
         ' Columns 12 to 15 of the row after the last data row on 速報 start at 0.

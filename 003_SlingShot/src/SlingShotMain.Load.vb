@@ -440,7 +440,7 @@ NEW_Game:
             OPEN_ClickLog(Path.Combine(LogPath, ClickLog))
             XlsCrt.SelectBook(BookID(3))
 
-            Dim CNT As Integer = XlsCrt.GetMaxData(CType(0, MaxEndPoint)).Y - 1
+            Dim CNT As Integer = XlsCrt.GetMaxData(MaxEndPoint.MaxPoint).Y - 1
             ' ExeMode is 3 during the replay and is reset to 0 once every row has run.
             ExeMode = 3
             PlayIndex = -1
