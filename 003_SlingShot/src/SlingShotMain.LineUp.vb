@@ -482,7 +482,7 @@ Partial Public Class SlingShotMain
             ' During a game the selection reverts to the registered player while INextA is
             ' enabled, or for a batting-side row that is not highlighted. Slot 9 maps to 0 and is
             ' excluded from the second test.
-            If CType(INextA, Control).Enabled OrElse (II = InningTB AndAlso ((I + 1) Mod (UNCombo.Length \ 2)) > 0 AndAlso OrderLabel(II, (I + 1) Mod (UNCombo.Length \ 2)).BackColor = SystemColors.Control) Then
+            If INextA.Enabled OrElse (II = InningTB AndAlso ((I + 1) Mod (UNCombo.Length \ 2)) > 0 AndAlso OrderLabel(II, (I + 1) Mod (UNCombo.Length \ 2)).BackColor = SystemColors.Control) Then
                 A.SelectedIndex = PlayerIndex(II, I + 1, 0)
             End If
         End If

@@ -132,14 +132,14 @@ Partial Public Class SlingShotMain
                     Case Keys.OemQuotes
                         If Not INextA.Enabled Then
                             For ix As Integer = UNCombo.GetLowerBound(1) To UNCombo.GetUpperBound(1)
-                                RestorePosition(CInt(Index \ 10), ix)
+                                RestorePosition(Index \ 10, ix)
                             Next
                         End If
                     Case Keys.OemPipe
-                        Exit_Order(CInt(Index \ 10))
+                        Exit_Order(Index \ 10)
                     Case Keys.OemMinus
                         If INextA.Enabled Then Exit Sub
-                        RestorePosition(CInt(Index \ 10), Index Mod 10)
+                        RestorePosition(Index \ 10, Index Mod 10)
                 End Select
             End If
         End If

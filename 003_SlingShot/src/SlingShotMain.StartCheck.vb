@@ -366,7 +366,7 @@ Partial Public Class SlingShotMain
                 Batting(Index)(PlayerIndex(Index, 0, 2), 4) = PlayerIndex(Index, 0, 3)
             End If
             ' PitchCount runs only when the pitcher changed and TieInn is 0.
-            If CBool(Pitcher3) And (0 = TieInn) Then
+            If Pitcher3 And (0 = TieInn) Then
                 'Pitcher情報記録
                 PitchCount()
             End If

@@ -441,7 +441,7 @@ Partial Public Class SlingShotMain
                 If strExt = IO.Path.GetExtension(wrkExeName) Then
                     wrkStartInfo = New ProcessStartInfo(wrkExeName)
                     For Each Verb In wrkStartInfo.Verbs
-                        If strCommand = CStr(Verb) Then
+                        If strCommand = Verb Then
                             Return True
                         End If
                     Next

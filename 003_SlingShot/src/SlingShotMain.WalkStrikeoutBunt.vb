@@ -135,7 +135,7 @@ Partial Public Class SlingShotMain
         Dim rData() As String
 
         ' Bit 8 of bFlagX yields 0 or 1, used as the PenDes row. Bit 1 marks an intentional walk.
-        PenaltyBit = CInt(bFlagX And 8) \ 8
+        PenaltyBit = (bFlagX And 8) \ 8
         bCountFlag = (PenaltyBit = 0)
         PName = ""
         PName1 = ""
@@ -254,7 +254,7 @@ Partial Public Class SlingShotMain
         ' The low three bits select the kind: 1 swinging, 2 looking, 3 bunt, anything else penalty
         ' or plain. Bit 8 is the penalty flag.
         kCode = kCodeX And 7
-        PenaltyBit = CInt(kCodeX And 8) \ 8
+        PenaltyBit = (kCodeX And 8) \ 8
         bCountFlag = (PenaltyBit = 0)
 
         Exit_OrderMode()
@@ -279,8 +279,8 @@ Partial Public Class SlingShotMain
             ' StrikeOut always appends "@...@", so IndexOf finds it. p1/p2 are the texts before
             ' the marker, and rData(0) is what sat between the markers: ">" or the two text boxes
             ' joined by ">".
-            Dim p1 As String = CStr(strPbP(0).Substring(0, strPbP(0).IndexOf("@")))
-            Dim p2 As String = CStr(strPbP(1).Substring(0, strPbP(1).IndexOf("@")))
+            Dim p1 As String = strPbP(0).Substring(0, strPbP(0).IndexOf("@"))
+            Dim p2 As String = strPbP(1).Substring(0, strPbP(1).IndexOf("@"))
             Dim rData(0) As String
             rData(0) = strPbP(0).Replace(p1, "").Replace("@", "")
 

@@ -698,7 +698,7 @@ Partial Public Class SlingShotMain
             ' LIndex is the side, taken from the name length: "Label63" has 7 characters and gives
             ' 0, "Label104" has 8 and gives 1. uIndex is zero-based, so text "1" gives 0 and "FP"
             ' gives 9. Any other non-numeric text makes Integer.Parse throw.
-            Dim uIndex As Integer = CInt(If("FP" = .Text, 10, Integer.Parse(.Text))) - 1, LIndex As Integer = .Name.Length - "Labelnn".Length
+            Dim uIndex As Integer = If("FP" = .Text, 10, Integer.Parse(.Text)) - 1, LIndex As Integer = .Name.Length - "Labelnn".Length
             ' RestorePosition runs only while INextA is disabled, and then only for the side equal
             ' to InningTB unless H_RFlag is False.
             If Not Me.INextA.Enabled And ((InningTB Xor LIndex) = 0 Or Not H_RFlag) Then RestorePosition(LIndex, uIndex)
