@@ -16,9 +16,9 @@ Partial Public Class SlingShotMain
         pComboBox10.TextChanged, pComboBox11.TextChanged, pComboBox12.TextChanged, pComboBox13.TextChanged, pComboBox14.TextChanged, pComboBox15.TextChanged, pComboBox16.TextChanged, _
         pComboBox17.TextChanged, pComboBox18.TextChanged, pComboBox19.TextChanged
 
-        Dim ComboBox00 As ComboBox = CType(sender, ComboBox)
+        Dim pCombo As ComboBox = CType(sender, ComboBox)
         '
-        Dim Pos As Integer = Integer.Parse(ComboBox00.Name.Replace("pComboBox", ""))
+        Dim Pos As Integer = Integer.Parse(pCombo.Name.Replace("pComboBox", ""))
         ' PositionT holds both teams' boxes, half each. With 20 boxes, pComboBox13 gives Division
         ' 1 and Pos 3.
         Dim Division As Integer = Pos \ (PositionT.Length \ 2)
@@ -28,17 +28,17 @@ Partial Public Class SlingShotMain
             '
             '試合中、スタート時と同一ならば標準色（色無し）、異なるならば赤色
             '
-            If ComboBox00.Text = OldPosition(Division)(0, Pos) Then
-                ComboBox00.BackColor = SystemColors.Control
+            If pCombo.Text = OldPosition(Division)(0, Pos) Then
+                pCombo.BackColor = SystemColors.Control
             Else
-                ComboBox00.BackColor = Color.Red '変更
+                pCombo.BackColor = Color.Red '変更
             End If
         Else
             '
             '試合中でない場合は、DP選手の次の打順ラベルに枠線を付ける
             '
             If Pos < PositionT.GetUpperBound(1) Then
-                OrderLabel(Division, Pos + 1).BorderStyle = If("DP" = ComboBox00.Text, BorderStyle.FixedSingle, BorderStyle.None)
+                OrderLabel(Division, Pos + 1).BorderStyle = If("DP" = pCombo.Text, BorderStyle.FixedSingle, BorderStyle.None)
             End If
         End If
         '
