@@ -576,8 +576,8 @@ Partial Public Class SlingShotMain
     End Sub
     Private Sub Excel_Create(ByVal strOutFileName As String)
 
-        Dim AssemblyName As String = My.Application.Info.Title & ".SlingShotTemplate.xls"
-        Dim FileStream As IO.Stream = Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream(AssemblyName)
+        Dim resName As String = My.Application.Info.Title & ".SlingShotTemplate.xls"
+        Dim FileStream As IO.Stream = Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream(resName)
         ' The embedded template is written to strOutFileName and saved, then reopened from disk.
         ' From here on the workbook lives in that file.
         XlsCrt.OpenBookEmbedEx(strOutFileName, FileStream, BookID(0))
