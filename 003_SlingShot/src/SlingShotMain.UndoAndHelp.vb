@@ -221,7 +221,6 @@ Partial Public Class SlingShotMain
             MnuBRSetting.Enabled = (Game = True) And TableLayoutPanel5.Enabled And MnuBRSetting.Enabled
         End Sub
         Private Sub brSettingExe(ByRef aRunner() As String)
-            Const WHowMany As Integer = 0
             Dim aBatter() As String
             Dim initFlag As Boolean
 
@@ -243,7 +242,7 @@ Partial Public Class SlingShotMain
             Next
             ' aRunner(0) must be a numeric order number from 1 to 9 by this point. An empty batter
             ' makes Integer.Parse throw.
-            OrderLabel(InningTB, Integer.Parse(aRunner(WHowMany))).BackColor = BLabel.BackColor
+            OrderLabel(InningTB, Integer.Parse(aRunner(0))).BackColor = BLabel.BackColor
             For Index As Integer = aRunner.GetLowerBound(0) + 1 To aRunner.GetUpperBound(0)
                 If "" <> aRunner(Index) Then
                     OrderLabel(InningTB, Integer.Parse(aRunner(Index))).BackColor = RLabel.BackColor
