@@ -530,7 +530,7 @@ Partial Public Class SlingShotMain
                 If 0 > SheetNo(ik) Then Exit For
 
                 XlsCrt.SheetNo = SheetNo(ik)
-                RowNo(ik) = XlsCrt.GetMaxData(0).Y
+                RowNo(ik) = XlsCrt.GetMaxData(JalvoRia.ExcelCreator.MaxEndPoint.MaxPoint).Y
 
             Next
 
