@@ -432,7 +432,7 @@ Partial Public Class SlingShotMain
         End If
         WPcheck1()
 
-        ' The right-click penalty ball is listed only when bit 2 of DataVer is set.
+        ' The right-click penalty ball is listed only when DataVer has R2024 set.
         If 0 = (DataVer And R2024) Then
             ToolTip1.SetToolTip(BallButtonA, "左：ボール")
         Else
