@@ -42,7 +42,7 @@ Partial Public Class OrderMain
             pKana(1, n) = ""                                    '仮名
             pKana(2, n) = ""                                    '通算成績番号
             pKana(3, n) = ""                                    '選手名
-            If IsNothing(Player(n)) Then Continue For           '空データはNext
+            If IsNothing(Player(n)) OrElse dt Is Nothing Then Continue For           '空データはNext
             Dim dr As DataRow() = dt.Select("背番号='" & Player(n) & "'")
             If 0 >= dr.Length Then Continue For
             ' Only the first row with this number is used.
@@ -68,7 +68,7 @@ Partial Public Class OrderMain
         For n As Integer = 0 To TeamNames.GetUpperBound(1)
             ' Names are read from row 1 and the number written to row 0 of the same column; with
             ' duplicate names the first row wins.
-            Dim dr As DataRow() = dt.Select("チーム名='" & TeamNames(1, n) & "'")
+            Dim dr As DataRow() = If(dt Is Nothing, New DataRow() {}, dt.Select("チーム名='" & TeamNames(1, n).Replace("'", "''") & "'"))
             If 0 < dr.Length Then
                 TeamNames(0, n) = dr(0)("チーム番号").ToString()
             Else
@@ -97,7 +97,7 @@ Partial Public Class OrderMain
         Dim setCnt As Integer = 0
 
         For n As Integer = 0 To Player.GetUpperBound(0)
-            If IsNothing(Player(n)) Then Continue For           '空データはNext
+            If IsNothing(Player(n)) OrElse dt Is Nothing Then Continue For           '空データはNext
             Dim dr As DataRow() = dt.Select("背番号='" & Player(n) & "'")
             If 0 >= dr.Length Then Continue For
             ReDim Preserve pID(setCnt)
