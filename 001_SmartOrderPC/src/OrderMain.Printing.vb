@@ -69,7 +69,12 @@ Partial Public Class OrderMain
         Try : aType = CreateObject("Excel.Application").GetType() : Catch : End Try
         If aType Is Nothing Then Return False
         Dim aObject As Object = aType.InvokeMember(Nothing, System.Reflection.BindingFlags.CreateInstance, Nothing, Nothing, Nothing)
-        Dim Version As Integer = aType.InvokeMember("Version", System.Reflection.BindingFlags.GetProperty, Nothing, aObject, Nothing)
+        Dim Version As Integer
+        Try
+            Version = aType.InvokeMember("Version", System.Reflection.BindingFlags.GetProperty, Nothing, aObject, Nothing)
+        Finally
+            aType.InvokeMember("Quit", System.Reflection.BindingFlags.InvokeMethod, Nothing, aObject, Nothing)
+        End Try
         Return (14 <= Version)
     End Function
 
@@ -109,6 +114,7 @@ Partial Public Class OrderMain
             MessageBox.Show(Me, "ファイルを開くことができません。", "印刷エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End Try
+        Try
         For Each as1 In arraySheets
             Dim sheetType As TypeCode = System.Type.GetTypeCode(as1.GetType())
             ' An empty string or 0 means the whole workbook. The colour setting goes to every
@@ -164,8 +170,10 @@ Partial Public Class OrderMain
             End If
         Next as1
 
+        Finally
         'Excelの終了
         wbo.GetType.InvokeMember("Close", System.Reflection.BindingFlags.InvokeMethod, Nothing, wbo, Nothing)
+        End Try
     End Sub
 
 
@@ -278,7 +286,7 @@ Partial Public Class OrderMain
                 pdfName = GetSaveFileName(pdfFn & "(*.pdf)|*.pdf", 1, "pdf", Path.GetFileNameWithoutExtension(OutFilePath) & ".pdf")
                 If "" = pdfName Then Exit Sub
 
-                Dim xlsName As String = pdfName.Replace(".pdf", ".xls")
+                Dim xlsName As String = Path.ChangeExtension(pdfName, ".xls")
                 ' Declining the overwrite reopens the dialog. Cancelling it leaves without a PDF,
                 ' after any printing already done.
                 If File.Exists(xlsName) AndAlso DialogResult.Yes <> MessageBox.Show(Me, xlsName & " は既に存在します。" & vbCrLf & "上書きしますか？", "名前を付けて保存の確認", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2) Then Continue Do
@@ -338,7 +346,7 @@ Partial Public Class OrderMain
                     pdfName = GetSaveFileName("スコアカード(*.pdf)|*.pdf", 1, "pdf", Path.GetFileNameWithoutExtension(OutFilePath) & ".pdf")
                     If "" = pdfName Then Exit Sub
 
-                    Dim xlsName As String = pdfName.Replace(".pdf", ".xls")
+                    Dim xlsName As String = Path.ChangeExtension(pdfName, ".xls")
                     If File.Exists(xlsName) AndAlso DialogResult.Yes <> MessageBox.Show(Me, xlsName & " は既に存在します。" & vbCrLf & "上書きしますか？", "名前を付けて保存の確認", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2) Then Continue Do
 
                     File.Copy(OutFilePath, xlsName, True)
@@ -433,7 +441,7 @@ Partial Public Class OrderMain
                 pdfName = GetSaveFileName("スコアカード(*.pdf)|*.pdf", 1, "pdf", Path.GetFileNameWithoutExtension(OutFilePath) & ".pdf")
                 If "" = pdfName Then Exit Sub
 
-                Dim xlsName As String = pdfName.Replace(".pdf", ".xls")
+                Dim xlsName As String = Path.ChangeExtension(pdfName, ".xls")
                 If File.Exists(xlsName) AndAlso DialogResult.Yes <> MessageBox.Show(Me, xlsName & " は既に存在します。" & vbCrLf & "上書きしますか？", "名前を付けて保存の確認", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2) Then Continue Do
 
                 File.Copy(OutFilePath, xlsName, True)
