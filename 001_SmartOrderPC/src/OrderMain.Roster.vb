@@ -93,6 +93,7 @@ Partial Public Class OrderMain
                 MessageBox.Show(Me, "出力するデータがありません。", TitleStr(0), MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             Else
+                ReDim Preserve DataA(CmLabel.GetUpperBound(0), fileC - 1)
                 ' The team count is shown in full-width digits.
                 MessageBox.Show(Me, "出力するデータが" +
                                     StrConv(fileC.ToString, vbWide, 0) +
@@ -179,6 +180,7 @@ Partial Public Class OrderMain
                 If ((2 = SaveMode) AndAlso
                     (fname = SaveFile(0))) Then
                     SaveFile(0) = ""
+                ElseIf (2 = SaveMode) Then
                     flNo = 1
                 End If
                 If (".xls" = System.IO.Path.GetExtension(fname)) Then
@@ -232,8 +234,8 @@ Partial Public Class OrderMain
                     End If
                 Next
                 Crt1.CloseBook(True)
-                ' The title index is SaveMode + flNo: 1 for a new roster, 2 for adding to another
-                ' file, 3 when the target is the chosen roster itself.
+                ' The title index is SaveMode + flNo: 1 for a new roster, 2 when the target is the
+                ' chosen roster itself, 3 for adding to another file.
                 MessageBox.Show(Me, "ファイルを保存しました。", TitleStr(SaveMode + flNo), MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                 ' The settings file is always rewritten as a new xls book.
