@@ -345,6 +345,8 @@ Partial Public Class OrderMain
             Crt1.CloseBook(False)
 
             Get_TeamID(DBPath, StaffName)
+        Else
+            Crt1.CloseBook(False)
         End If
     End Sub
 
