@@ -10,6 +10,7 @@ Public Class Document
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
 
+        Dim livePath0 As String = Nothing
         ' Compare against the menu state before it is overwritten below, so the folder prompt
         ' appears only when Excel or PDF turns from off to on, never when it was already on.
         If (SlingShotMain.MnuExcel0.Checked Xor cExcel0.Checked) And cExcel0.Checked _
@@ -23,8 +24,7 @@ Public Class Document
             End If
             fb.ShowNewFolderButton = True
             If fb.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                SlingShotMain.LivePath(0) = fb.SelectedPath
-                FTPForm.Label7.Text = SlingShotMain.LivePath(0)
+                livePath0 = fb.SelectedPath
             Else
                 ' Cancelling the folder prompt leaves the dialog open and applies no setting.
                 Exit Sub
@@ -32,15 +32,6 @@ Public Class Document
 
         End If
 
-        SlingShotMain.MenuJapaneseL.Checked = cJapaneseL.Checked
-        SlingShotMain.MenuEnglishL.Checked = cEnglishL.Checked
-        SlingShotMain.MnuPrintOut0.Checked = cPrintOut0.Checked
-        SlingShotMain.MnuExcel0.Checked = cExcel0.Checked
-        SlingShotMain.MnuPDF0.Checked = cPDF0.Checked
-
-        SlingShotMain.MnuInningL.Checked = rInning.Checked
-        SlingShotMain.MnuNeedL.Checked = rNeed.Checked
-        SlingShotMain.MenuBandW.Checked = CheckBandW.Checked
         ' Same off-to-on test for play-by-play; it must also run before the menu items below are
         ' overwritten.
         If (SlingShotMain.MnuExcel1.Checked Xor cExcel1.Checked) And cExcel1.Checked _
@@ -58,15 +49,29 @@ Public Class Document
                 SlingShotMain.LivePath(1) = fb.SelectedPath
                 ' Label7 shows the play-by-play folder only while no live score sheet folder is
                 ' set.
-                If "" = SlingShotMain.LivePath(0) Then
+                If "" = If(livePath0, SlingShotMain.LivePath(0)) Then
                     FTPForm.Label7.Text = SlingShotMain.LivePath(1)
                 End If
             Else
-                ' Cancelling here returns after the live score sheet settings above have already
-                ' been applied.
+                ' Cancelling here also leaves the dialog open and applies no setting.
                 Exit Sub
             End If
         End If
+
+        If livePath0 IsNot Nothing Then
+            SlingShotMain.LivePath(0) = livePath0
+            FTPForm.Label7.Text = SlingShotMain.LivePath(0)
+        End If
+
+        SlingShotMain.MenuJapaneseL.Checked = cJapaneseL.Checked
+        SlingShotMain.MenuEnglishL.Checked = cEnglishL.Checked
+        SlingShotMain.MnuPrintOut0.Checked = cPrintOut0.Checked
+        SlingShotMain.MnuExcel0.Checked = cExcel0.Checked
+        SlingShotMain.MnuPDF0.Checked = cPDF0.Checked
+
+        SlingShotMain.MnuInningL.Checked = rInning.Checked
+        SlingShotMain.MnuNeedL.Checked = rNeed.Checked
+        SlingShotMain.MenuBandW.Checked = CheckBandW.Checked
 
         SlingShotMain.MenuJapaneseP.Checked = cJapaneseP.Checked
         SlingShotMain.MenuEnglishP.Checked = cEnglishP.Checked
