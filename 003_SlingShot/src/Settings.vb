@@ -173,9 +173,13 @@ Public Class Settings
         Dim filePath As String = GetSettingPath()
         ' Written without a BOM by SaveToXmlFile; reading uses the same encoding.
         Dim sr As StreamReader = New StreamReader(filePath, New UTF8Encoding(False))
-        Dim s As XmlSerializer = New XmlSerializer(GetType(Settings))
-        Dim obj = s.Deserialize(sr)
-        sr.Close()
+        Dim obj As Object = Nothing
+        Try
+            Dim s As XmlSerializer = New XmlSerializer(GetType(Settings))
+            obj = s.Deserialize(sr)
+        Finally
+            sr.Close()
+        End Try
         ' The Shared fields already hold the loaded values once Deserialize returns; this only
         ' swaps the object that Instance hands out.
         Instance = DirectCast(obj, Settings)
@@ -192,9 +196,12 @@ Public Class Settings
         ' Only the public instance properties are written, the password exactly as held. The FTP
         ' folder must already exist, since StreamWriter does not create directories, and append
         ' False replaces the whole file.
-        Dim s As XmlSerializer = New XmlSerializer(GetType(Settings))
-        s.Serialize(sw, Instance)
-        sw.Close()
+        Try
+            Dim s As XmlSerializer = New XmlSerializer(GetType(Settings))
+            s.Serialize(sw, Instance)
+        Finally
+            sw.Close()
+        End Try
     End Sub
 
     ''' <summary>
