@@ -306,7 +306,7 @@ Partial Public Class SlingShotMain
         Batting(InningTB)(PlayerIndex(InningTB, zUNo, 0), 1) = If(posBatt(1) = PictBatter(InningTB).Location, 1, 2)
 
         If LeftHand(InningTB Xor 1).Checked Then
-            Batting(InningTB Xor 1)(PlayerIndex(InningTB Xor 1, zUNo, 0), 2) = Batting(InningTB Xor 1)(PlayerIndex(InningTB Xor 1, zUNo, 0), 2) Or 1
+            Batting(InningTB Xor 1)(PlayerIndex(InningTB Xor 1, 0, 2), 2) = Batting(InningTB Xor 1)(PlayerIndex(InningTB Xor 1, 0, 2), 2) Or 1
             intCountUp(InningTB Xor 3, PlayerIndex(InningTB Xor 1, 0, 3), 30, 1, True)
         End If
         PictBatter(InningTB).Visible = False
