@@ -304,7 +304,7 @@ Partial Public Class SlingShotMain
                 ' instead of 3.
                 If 1 = U_No Then
                     PlayerIndex(Index, 0, 2) = PlayerIndex(Index, U_No, 2)
-                    PlayerIndex(Index, 0, 3) = Batting(Index)(PlayerIndex(Index, 0, 2), 4)
+                    If 0 <= PlayerIndex(Index, 0, 2) Then PlayerIndex(Index, 0, 3) = Batting(Index)(PlayerIndex(Index, 0, 2), 4)
                 End If
             End If
         Next
@@ -448,7 +448,7 @@ Partial Public Class SlingShotMain
                     B_Check0 = False : Exit Function
                 End If
             End If
-            For j As Integer = i + 1 To PositionB.GetUpperBound(1)
+            For j As Integer = i + 1 To PositionB.GetUpperBound(0)
                 If (PositionB(i, 1) = PositionB(j, 1)) Then B_Check0 = False : Exit Function
                 ' "[!HR]" matches a single character other than H or R, so H, R and two-letter
                 ' values may repeat here; a second DP or OP is caught by Runner_MA.
