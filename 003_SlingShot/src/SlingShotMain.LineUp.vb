@@ -424,7 +424,7 @@ Partial Public Class SlingShotMain
 
     Private Sub GameNoCombo_KeyDown(sender As Object, e As KeyEventArgs) Handles GameNoCombo.KeyDown
         If e.KeyCode = Keys.Down Or e.KeyCode = Keys.Up Then e.Handled = True
-        e.Handled = Game
+        If Game Then e.Handled = True
     End Sub
     Private Sub GameNoCombo_Enter(sender As Object, e As EventArgs) Handles GameNoCombo.Enter, pComboBox00.Enter, pComboBox01.Enter, pComboBox02.Enter, pComboBox03.Enter, pComboBox04.Enter, pComboBox05.Enter, pComboBox06.Enter, pComboBox07.Enter, pComboBox08.Enter, pComboBox09.Enter, pComboBox10.Enter, pComboBox11.Enter, pComboBox12.Enter, pComboBox13.Enter, pComboBox14.Enter, pComboBox15.Enter, pComboBox16.Enter, pComboBox17.Enter, pComboBox18.Enter, pComboBox19.Enter
         Dim cb As ComboBox = CType(sender, ComboBox)
