@@ -407,6 +407,12 @@ Partial Public Class SlingShotMain
                     Order_Posi(i, j) = PositionT(i, j).Text
                 Next
             Next
+            XlsCrt.SheetNo = LogSheet(2)
+            For i = FP.GetLowerBound(0) To FP.GetUpperBound(0)
+                For j = FP.GetLowerBound(1) To FP.GetUpperBound(1)
+                    FP(i, j) = XlsCrt.Cell("A1", 10 + i, 19 + j).Str
+                Next
+            Next
             If FP_Inning = InningCt AndAlso FP(InningTB, 1) = UNCombo(InningTB, DPNo(InningTB)).Text Then
                 Order_Posi(InningTB, DPNo(InningTB)) = FP(InningTB, 0)
             End If
@@ -434,11 +440,6 @@ Partial Public Class SlingShotMain
             Next
             ' InningCt \ 2 is the current inning's column; for example, InningCt 5 marks column 2.
             PointL(InningTB, InningCt \ 2).BackColor = BLabel.BackColor
-            For i = FP.GetLowerBound(0) To FP.GetUpperBound(0)
-                For j = FP.GetLowerBound(1) To FP.GetUpperBound(1)
-                    FP(i, j) = XlsCrt.Cell("A1", 10 + i, 19 + j).Str
-                Next
-            Next
             ButtonMove()
             For i = OrderLabel.GetLowerBound(0) To OrderLabel.GetUpperBound(0)
                 For j = OrderLabel.GetLowerBound(1) To OrderLabel.GetUpperBound(1)
