@@ -37,9 +37,10 @@ Partial Public Class SlingShotMain
 
         ' The resource name must be the assembly title, a dot, then GameReports. If no resource
         ' has that name the stream is Nothing.
-        Dim TmpRes As IO.Stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream(My.Application.Info.Title & "." & GameReports)
+        Using TmpRes As IO.Stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream(My.Application.Info.Title & "." & GameReports)
 
         XlsCrt.OpenBookEmbedEx(ExeDir, TmpRes, BookID(1))
+        Try
         XlsCrt.SelectBook(BookID(1))
 
         Dim L0 As Integer
@@ -509,10 +510,15 @@ Partial Public Class SlingShotMain
 
         Next
 
+        Catch
+            XlsCrt.CloseBookEx(False, BookID(1))
+            Throw
+        End Try
         ' Closing saves the .xls and writes the .pdf. This must come before any copy or print
         ' below.
         XlsCrt.CloseBookEx(True, BookID(1), ExeDir.Replace(".xls", ".pdf"), False)
         TmpRes.Close()
+        End Using
 
         XlsCrt.SelectBook(BookID(0))
 
