@@ -11,10 +11,11 @@ Partial Public Class SlingShotMain
     Private Sub Create_LiveReportsExeE(ByVal Index As Integer, ByVal pCt As Integer) '試合用記録EXE版
         Dim GRPath As String = Path.Combine(Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location), "記録速報" & ".xls")
         Dim RernStr As String = My.Application.Info.Title & "." & GameReports '埋め込みリソース名
-        Dim strm As Stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream(RernStr)
+        Using strm As Stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream(RernStr)
         ' The template comes from the embedded resource named after the assembly title. If the
         ' title changes, the stream is Nothing.
         XlsCrt.OpenBookEmbedEx(GRPath, strm, BookID(1))
+        Try
         XlsCrt.SelectBook(BookID(1))
         Dim CurPos() As Integer
         With XlsCrt
@@ -255,8 +256,12 @@ Partial Public Class SlingShotMain
         Next
         ' The book is saved next to the executable as both .xls and .pdf. The resource stream is
         ' closed only after the book is closed.
+        Catch
+            XlsCrt.CloseBookEx(False, BookID(1))
+            Throw
+        End Try
         XlsCrt.CloseBookEx(True, BookID(1), GRPath.Replace(".xls", ".pdf"), False)
-        strm.Close()
+        End Using
         ' The main scoring book is selected again for later work.
         XlsCrt.SelectBook(BookID(0))
         Dim MainBookPath As String
