@@ -462,11 +462,9 @@ Partial Public Class SlingShotMain
                 End If
             Next
 
-            ' With nobody on base the method returns here, before anything is written to the sheet
-            ' or the undo list.
-            If 0 = ct Then
-                Exit Sub
-            ElseIf 1 = ct Then
+            ' With nobody on base no runner moves, and the play is still written to the sheet and
+            ' the undo list below.
+            If 1 = ct Then
                 RunnerGo(p, True)
             ElseIf 1 < ct Then
                 ' Working back from the lead runner, a runner advances only when the base behind
