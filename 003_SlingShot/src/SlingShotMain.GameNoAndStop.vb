@@ -285,6 +285,8 @@ Partial Public Class SlingShotMain
                                                     End If
                                                 Next Pi
                                             Next Pi2
+                                            ReDim Preserve pni(Nc - 1)
+                                            ReDim Preserve pnu(Nc - 1)
                                             '
                                             For Pi As Integer = UNCombo.GetLowerBound(1) To UNCombo.GetUpperBound(1) Step 1
                                                 UNCombo(Tp, Pi).Items.Clear()
