@@ -89,6 +89,7 @@ Partial Public Class SlingShotMain
                 k += 1
             End If
         ElseIf OldName(0, OldName.GetUpperBound(1)) <> OldPosition(AttackF)(0, OldPosition(AttackF).GetUpperBound(1)) Then
+            Ref1 = {"FP ", ""}
             Ref1(0) = Ref1(0) & PName(AttackF)(UN_Index(OldPosition(AttackF)(1, OldPosition(AttackF).GetUpperBound(1)), AttackF), 0) & " " & Get_SeatName(True, OldName(0, OldName.GetUpperBound(1)), AttackF, 0, OldName, True) & " ⇒ " & Get_SeatName(True, OldPosition(AttackF)(0, OldPosition(AttackF).GetUpperBound(1)), AttackF, 0, OldPosition(AttackF), True)
             Ref1(1) = Ref1(1) & PName(AttackF)(UN_Index(OldPosition(AttackF)(1, OldPosition(AttackF).GetUpperBound(1)), AttackF), 4) & " " & Get_SeatName(False, OldName(0, OldName.GetUpperBound(1)), AttackF, 0, OldName, True) & " to " & Get_SeatName(False, OldPosition(AttackF)(0, OldPosition(AttackF).GetUpperBound(1)), AttackF, 0, OldPosition(AttackF), True)
             ReDim Preserve TextBuff(1, k)
