@@ -154,7 +154,7 @@ Partial Public Class SlingShotMain
                 If posBatt(I) = PictBatter(wrkIndex).Location Then
                     ' Flipping the low bit swaps the batter picture to its paired box: slot 0 goes
                     ' to 1, 1 to 0, 2 to 3 and 3 to 2.
-                    BoxChange(wrkIndex, (I And 1) Xor 1)
+                    BoxChange(wrkIndex, I Xor 1)
                     Exit For
                 End If
             Next
@@ -475,5 +475,6 @@ Partial Public Class SlingShotMain
             ' Unix: Mono's shell execute of a document fails; xdg-open opens it with its viewer
             If PlatformID.Unix = Environment.OSVersion.Platform Then aProg.StartInfo = New ProcessStartInfo("xdg-open", """" + strPath + """")
             aProg.Start()
+            aProg.Dispose()
         End Sub
 End Class
