@@ -180,8 +180,8 @@ Partial Public Class SlingShotMain
     Private Sub MnuExcel1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuPrintOut1.CheckedChanged, MnuExcel1.CheckedChanged, MnuPDF1.CheckedChanged, MenuEnglishP.CheckedChanged, MenuJapaneseP.CheckedChanged
         MnuCreateP.Enabled = Game And (MnuExcel1.Checked Or MnuPDF1.Checked Or MnuPrintOut1.Checked) And (MenuJapaneseP.Checked Or MenuEnglishP.Checked)
     End Sub
-    Private Sub MnuExcel0_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuExcel0.CheckedChanged, MnuPDF0.CheckedChanged, MenuEnglishP.CheckedChanged, MenuJapaneseP.CheckedChanged
-        MnuCreateL.Enabled = Game And (MnuExcel0.Checked Or MnuPDF0.Checked Or MnuPrintOut0.Checked) And (MenuJapaneseP.Checked Or MenuEnglishP.Checked)
+    Private Sub MnuExcel0_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuExcel0.CheckedChanged, MnuPDF0.CheckedChanged, MenuEnglishL.CheckedChanged, MenuJapaneseL.CheckedChanged
+        MnuCreateL.Enabled = Game And (MnuExcel0.Checked Or MnuPDF0.Checked Or MnuPrintOut0.Checked) And (MenuJapaneseL.Checked Or MenuEnglishL.Checked)
     End Sub
     Private Sub MnuExcel0_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuExcel0.Click, MnuPDF0.Click, MnuExcel1.Click, MnuPDF1.Click
         Dim ctl As ToolStripMenuItem = DirectCast(sender, ToolStripMenuItem)
@@ -394,7 +394,7 @@ Partial Public Class SlingShotMain
         MenuBandW.Visible = MenuJapaneseL.Checked And MnuPrintOut0.Checked
     End Sub
     Private Sub MnuPrintOut0_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuPrintOut0.CheckedChanged
-        MnuCreateL.Enabled = Game And (MnuExcel0.Checked Or MnuPDF0.Checked Or MnuPrintOut0.Checked) And (MenuJapaneseP.Checked Or MenuEnglishP.Checked)
+        MnuCreateL.Enabled = Game And (MnuExcel0.Checked Or MnuPDF0.Checked Or MnuPrintOut0.Checked) And (MenuJapaneseL.Checked Or MenuEnglishL.Checked)
         MenuBandW.Visible = MenuJapaneseL.Checked And MnuPrintOut0.Checked
     End Sub
     Private Sub MnuJDL_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuJDL.Click
@@ -450,6 +450,8 @@ Partial Public Class SlingShotMain
         myFormat.LineAlignment = StringAlignment.Center
         Dim Font1 As New Font("MS UI Gothic", 12)
         e.Graphics.DrawString(e.ToolTipText, Font1, System.Drawing.SystemBrushes.ControlText, e.Bounds, myFormat)
+        Font1.Dispose()
+        myFormat.Dispose()
         ToolTip1.InitialDelay = 200
         ToolTip1.AutoPopDelay = 5000
     End Sub
@@ -459,6 +461,7 @@ Partial Public Class SlingShotMain
         ' The size is measured with the bold font, while Draw paints the text in the regular
         ' 12-point font.
         e.ToolTipSize = TextRenderer.MeasureText(ToolTip1.GetToolTip(e.AssociatedControl), Font1)
+        Font1.Dispose()
     End Sub
     Private Sub INextA_EnabledChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles INextA.EnabledChanged
         ' The WP and PB buttons are enabled only while INextA is disabled and WPmode is nonzero.
