@@ -391,7 +391,8 @@ NEW_Game:
                 Select Case MessageBox.Show(Me, "プログラムを再起動しますか？" & vbTab, "SlingShot", MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2)
                     Case DialogResult.Yes
                         Application.Restart()
-                        GoTo NEW_Game
+                        Close()
+                        End
                     Case Else
                         Close()
                         End
