@@ -200,6 +200,10 @@ REEPLAY:
             ClickDBFn = ReadDlg.FileName
             ReadPath = TmpFolder
             Try
+                If Directory.Exists(TmpFolder) Then
+                    Directory.Delete(TmpFolder, True)
+                End If
+                Directory.CreateDirectory(TmpFolder)
                 System.IO.Compression.ZipFile.ExtractToDirectory(ClickDBFn, ReadPath)
             Catch ex As Exception
                 MessageBox.Show(Me, ex.Message, "ファイルエラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -489,6 +493,7 @@ READOK:
         XlsCrt.SheetNo = 0
 
         Dim stt As New IO.StreamReader(CsvPath, System.Text.Encoding.UTF8)
+        Try
         Dim Buf() As String = stt.ReadLine.Split(","c)
 
         ' The header line must carry "OrderList" in field 3 and "0" in field 4; otherwise nothing
@@ -612,6 +617,9 @@ READOK:
         Else
             XlsCrt.CloseBook(False)
         End If
+        Finally
+            stt.Close()
+        End Try
     End Sub
 
 End Class
