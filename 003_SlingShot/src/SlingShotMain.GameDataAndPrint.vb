@@ -153,6 +153,7 @@ Partial Public Class SlingShotMain
         XlsCrt.OpenBookEmbed(xlsPath, BacF)
         XlsCrt.SheetNo = 0
         Dim SR As New StreamReader(CsvPath, System.Text.Encoding.UTF8)
+        Try
         Dim ReadS() As String = SR.ReadLine.Split(",")
 
         ' ファイルの書式チェック -----
@@ -213,6 +214,11 @@ Partial Public Class SlingShotMain
             Temp1 = XlsCrt.Cell("A1", I, J - 1).Str
             If Temp1 <> "" Then gDate(I - 5) = Temp1
         Next
+        Catch
+            SR.Close()
+            XlsCrt.CloseBook(False)
+            Throw
+        End Try
         SR.Close()
         XlsCrt.CloseBook(True)
 
@@ -346,6 +352,7 @@ Partial Public Class SlingShotMain
         ' ブックまたはシートを印刷
         ' Excel2010は PrintOutの挙動が不審。該当現象は、設定が複数ページ指定の白黒印刷で発生したもので、あらかじめ1ページで印刷した際に白黒の設定がされていた場合の問題だと思われる。
         ' 対策としては、白黒印刷設定を挟まず、PDFを選択しておくか印刷シートを白黒に設定すればよい。
+        Try
         If "" = pdfFName Then
             ' The argument is the first page to print.
             eparam = New Object() {1}
@@ -383,6 +390,7 @@ Partial Public Class SlingShotMain
                 )
             End If
         End If
+        Finally
         ' Only the book is closed here; objXlApp is not quit.
         eBOOK.GetType().InvokeMember(
                 "Close",
@@ -391,6 +399,7 @@ Partial Public Class SlingShotMain
                 eBOOK,
                 Nothing
                 )
+        End Try
     End Sub
 
     Private Sub Print_PDF(ByVal pFilePath As String)
