@@ -192,7 +192,7 @@ Partial Public Class SlingShotMain
 
             TableLayoutPanel14.Top = LList.Y - TableLayoutPanel14.Height - 5
             TableLayoutPanel15.Top = LList.Y - TableLayoutPanel15.Height - 5
-            TableLayoutPanel15.Left = LList.X + (TableLayoutPanel9.Width - TableLayoutPanel14.Width) \ 2
+            TableLayoutPanel15.Left = LList.X + (TableLayoutPanel9.Width - TableLayoutPanel15.Width) \ 2
             ' Panels 14, 17 and 18 side by side end flush with TableLayoutPanel8's right edge.
             TableLayoutPanel14.Left = RList.X + (TableLayoutPanel8.Width - (TableLayoutPanel14.Width + TableLayoutPanel17.Width + TableLayoutPanel18.Width))
             '打撃成績ヘッダー
