@@ -182,7 +182,7 @@ Partial Public Class SlingShotMain
                             If Index = XlsCrt.Cell("A1", 3, Index0).Long Then
                                 InData0 = XlsCrt.Cell("A1", Col, Index0).Str
                                 If Cult Then
-                                    If "" <> InData0 Then Continue For
+                                    If "" <> InData0 Then InData0 = InData1 : Continue For
                                     InData0 = InData1 : Exit For
                                 ElseIf "" = InData0 Then
                                     InData0 = InData1 : Exit For
