@@ -641,8 +641,12 @@ Partial Public Class SlingShotMain
         Try : ExcelType = CreateObject("Excel.Application").GetType() : Catch : End Try
         If ExcelType Is Nothing Then Return False
         Dim objXlApp0 As Object = ExcelType.InvokeMember(Nothing, Reflection.BindingFlags.CreateInstance, Nothing, Nothing, Nothing)
-        Return CInt(ExcelType.InvokeMember("Version", Reflection.BindingFlags.GetProperty, Nothing, objXlApp0,
+        Try
+            Return CInt(ExcelType.InvokeMember("Version", Reflection.BindingFlags.GetProperty, Nothing, objXlApp0,
                                             Nothing)) >= 14
+        Finally
+            ExcelType.InvokeMember("Quit", Reflection.BindingFlags.InvokeMethod, Nothing, objXlApp0, Nothing)
+        End Try
     End Function
 
     '-----------------------------------------------------------------------------------------------------------------
