@@ -260,7 +260,8 @@ Public Class JobsTests
             Click(f, f.TabPage2, f.Button1, OrderFile(7, tm(0)))
             Assert.Equal({"7", tm(0), tm(1)}, {f.Label6.Text, f.Label8.Text, f.Label9.Text})
 
-            Dim pdf As String = Path.Combine(TestDir, "LineUpCard.pdf")
+            ' An upper-case extension typed in the save dialog still keeps the xls copy beside the PDF.
+            Dim pdf As String = Path.Combine(TestDir, "LineUpCard.PDF")
             Dim log As String = Path.Combine(BinDir, "PrintLog.txt")
             If File.Exists(log) Then File.Delete(log)
             f.UpDown1.Value = 2
@@ -400,7 +401,8 @@ Public Class JobsTests
     Public Sub OKButton_MakesARosterOfTwoEntryForms_AndAddsThemAsASheetOfIt()
         Using f = OpenForm()
             Dim forms As String = """" & EntryForm({"1", "青空クラブ", "青空　監督", "青空　コーチ"}) & """ """ &
-                                  EntryForm({"2", "若葉ソフト", "若葉　監督", "", "", "", "", "", "", "", "", "若葉　記録"}) & """"
+                                  EntryForm({"2", "若葉ソフト", "若葉　監督", "", "", "", "", "", "", "", "", "若葉　記録"}) & """ """ &
+                                  EntryForm({"x", "三日月", "三日月　監督"}) & """"   ' refused: its team number is no number
             Dim boxes() As TextBox = {f.CellText0, f.CellText1, f.CellText2, f.CellText3, f.CellText4, f.CellText5, f.CellText6,
                                       f.CellText7, f.CellText8, f.CellText9, f.CellText10, f.CellText11, f.CellText12}
             f.CellText0.Text = "1"
