@@ -31,6 +31,14 @@ Public Class ScoringRulesTests
     End Sub
 
     <Fact>
+    Public Sub StoredOrderWithAPlayerNoLongerOnTheRosterLoads()
+        ' The stored bench player 11 (number 20) has left 青空クラブ: the number boxes offer the other ten.
+        Dim f As SlingShotMain = GameStart.NewGame("UPDATE Ｔ打順表 SET 先背番号１１='99'", start:=False)
+        Assert.Equal(10, f.ComboBox00.Items.Count)
+        Assert.DoesNotContain("20", f.ComboBox00.Items.Cast(Of String))
+    End Sub
+
+    <Fact>
     Public Sub CountsStopAtThreeBallsAndTwoStrikes()
         Dim f As SlingShotMain = GameStart.NewGame()
         GameStart.Press(Windows.Forms.Keys.S, Windows.Forms.Keys.S, Windows.Forms.Keys.S, Windows.Forms.Keys.F)
