@@ -31,8 +31,8 @@ Partial Public Class SlingShotMain
         Dim r As Integer
         ' Appends below the last used row of the play-by-play sheet.
         r = XlsCrt.GetMaxData().Y + 1
-        ' Flag writes 0 in column A instead of the inning index.
-        XlsCrt.Cell("A1", 3, r).Long = IIf(Flag, 0, Index)  'A列 番号
+        ' Column D holds the play index that undo deletes rows by; Flag writes 0 there instead.
+        XlsCrt.Cell("A1", 3, r).Long = IIf(Flag, 0, Index)  'D列 インデックス
 
         If Cult Then
             XlsCrt.Cell("A1", 1, r).Str = "安打：" & InnData(0).ToString & " 得点：" & InnData(1).ToString() & " 残塁：" & InnData(2).ToString()
