@@ -254,12 +254,12 @@ Partial Public Class SlingShotMain
                 XlsCrt.Cell("K39", i, 0).Long = PointTl(i)
             Next
         Next
-        ' The book is saved next to the executable as both .xls and .pdf. The resource stream is
-        ' closed only after the book is closed.
         Catch
             XlsCrt.CloseBookEx(False, BookID(1))
             Throw
         End Try
+        ' The book is saved next to the executable as both .xls and .pdf. The resource stream is
+        ' closed only after the book is closed.
         XlsCrt.CloseBookEx(True, BookID(1), GRPath.Replace(".xls", ".pdf"), False)
         End Using
         ' The main scoring book is selected again for later work.
