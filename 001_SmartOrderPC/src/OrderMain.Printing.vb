@@ -600,7 +600,7 @@ Partial Public Class OrderMain
             Dim sw As StreamWriter = New StreamWriter(tmpName, (0 <> Index), encoding1)
             ' Each team block has five lines: index with team number and name, names sorted by
             ' number, the sorted numbers, starters as list positions, and positions.
-            sw.Write(Index.ToString.ToString & "," & tNo.ToString & "," & Tname)
+            sw.Write(Index.ToString & "," & tNo.ToString & "," & Tname)
             sw.Write(Environment.NewLine)
             sw.Write(String.Join(",", SelectNames))
             sw.Write(Environment.NewLine)
