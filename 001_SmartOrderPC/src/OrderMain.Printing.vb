@@ -594,10 +594,9 @@ Partial Public Class OrderMain
         If oCount < SelectNames.Length Then oCount = SelectNames.Length
         Dim tmpName As String = Path.Combine(ZipFolder, "tmpOrderList" & GameNo & ".csv")
         Try
-            Dim encoding1 As System.Text.Encoding = System.Text.Encoding.UTF8
             ' Index 0 creates the temp file and Index 1 appends to it, so the calls for one game
             ' must come in that order. The final export at Index 1 copies both teams' blocks.
-            Dim sw As StreamWriter = New StreamWriter(tmpName, (0 <> Index), encoding1)
+            Dim sw As StreamWriter = New StreamWriter(tmpName, (0 <> Index), System.Text.Encoding.UTF8)
             ' Each team block has five lines: index with team number and name, names sorted by
             ' number, the sorted numbers, starters as list positions, and positions.
             sw.Write(Index.ToString & "," & tNo.ToString & "," & Tname)
@@ -618,8 +617,7 @@ Partial Public Class OrderMain
 
         If 1 = Index Then
             Try
-                Dim encoding1 As System.Text.Encoding = System.Text.Encoding.UTF8
-                Dim sw As StreamWriter = New StreamWriter(fName, False, encoding1)
+                Dim sw As StreamWriter = New StreamWriter(fName, False, System.Text.Encoding.UTF8)
                 sw.Write(My.Application.Info.ProductName.ToString & "," & My.Application.Info.Version.ToString & ",OrderList,0")
                 sw.Write(Environment.NewLine)
                 sw.Write(Label4.Text & "," & TieBreak.ToString & "," & GameNo & "," & oCount.ToString & "," & JDL)
