@@ -517,7 +517,6 @@ Partial Public Class SlingShotMain
         ' Closing saves the .xls and writes the .pdf. This must come before any copy or print
         ' below.
         XlsCrt.CloseBookEx(True, BookID(1), ExeDir.Replace(".xls", ".pdf"), False)
-        TmpRes.Close()
         End Using
 
         XlsCrt.SelectBook(BookID(0))
