@@ -417,7 +417,6 @@ Partial Public Class SlingShotMain
                 Order_Posi(InningTB, DPNo(InningTB)) = FP(InningTB, 0)
             End If
 
-            XlsCrt.SheetNo = LogSheet(2)
             ' The saved texts are assigned after Home_IN, BSF_CountUp and OutCheck, so both labels
             ' end on the snapshot values whatever those calls display.
             Home_IN(XlsCrt.Cell("A1", 7, 2).Str, 16)
