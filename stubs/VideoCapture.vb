@@ -32,6 +32,11 @@ Namespace Global.OpenCvSharp
             Return 0 < files.Count
         End Function
 
+        ' Gives the camera back: the capture is closed.
+        Public Sub Release()
+            files.Clear()
+        End Sub
+
         ' Waits for the next frame, as a camera does.
         Public Function Grab() As Boolean
             If Not IsOpened() Then Return False

@@ -650,6 +650,10 @@ Partial Public Class OrderMain
             Do While Me.BackgroundWorker1.IsBusy
                 Application.DoEvents()
             Loop
+            ' The camera and the picture box's graphics are released; Create_Capture makes new ones
+            ' when the tab is opened again.
+            If Me.capt IsNot Nothing Then Me.capt.Release()
+            If Me.graphic IsNot Nothing Then Me.graphic.Dispose()
             Me.Button2.Enabled = True
             Me.prevData = ""
             Me.Label18.Text = ""
