@@ -622,7 +622,10 @@ Partial Public Class OrderMain
             Me.qrReader.AutoRotate = True
 
             'ZXing.BarcodeReaderオブジェクトがBitmapクラスのものしかメソッドを持っていない。
-            Dim result As ZXing.Result = Me.qrReader.Decode(BitmapConverter.ToBitmap(frame))
+            Dim result As ZXing.Result
+            Using view As Bitmap = BitmapConverter.ToBitmap(frame)
+                result = Me.qrReader.Decode(view)
+            End Using
             If Not IsNothing(result) AndAlso prevData <> result.Text Then
                 rtn = result.Text
                 Me.prevData = rtn
